@@ -1,0 +1,73 @@
+Namespace RAT4
+Partial Class FrmGroupEditor
+    Inherits Telerik.WinControls.UI.RadForm
+
+    Friend WithEvents RadLabel37 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel31 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents txtDiscordServerCode As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents RadLabel35 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents txtDiscordPrivateChannel As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents RadLabel36 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents txtDiscordPublicChannel As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents spnPingCheckMaxPing As Telerik.WinControls.UI.RadSpinEditor
+    Friend WithEvents txtDiscordThumbnailURL As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents spnPingCheckMaxFailures As Telerik.WinControls.UI.RadSpinEditor
+    Friend WithEvents RadLabel41 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel39 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel40 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel38 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents txtItemSpawnCommand As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtItemSpawnFooter As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents RadLabel46 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel42 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel43 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel44 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents txtItemSpawnItem As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents RadLabel45 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents txtItemSpawnHeader As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtChatSuppressionText As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtBloodMoonTonight As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtPlayerPositionUpdateFailed As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents RadLabel54 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel56 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel57 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel60 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel61 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents txtDiscordEmbedURL As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents RadLabel47 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents ttGroups As System.Windows.Forms.ToolTip
+    Friend WithEvents btnAttrNew As Telerik.WinControls.UI.RadButton
+    Friend WithEvents btnAttrReset As Telerik.WinControls.UI.RadButton
+    Friend WithEvents btnAttrDelete As Telerik.WinControls.UI.RadButton
+    Friend WithEvents btnGroupReset As Telerik.WinControls.UI.RadButton
+    Friend WithEvents btnGroupDelete As Telerik.WinControls.UI.RadButton
+    Friend WithEvents btnGroupNew As Telerik.WinControls.UI.RadButton
+    Friend WithEvents btnGroupSave As Telerik.WinControls.UI.RadButton
+    Friend WithEvents ctxAttributes As Telerik.WinControls.UI.RadContextMenu
+    Friend WithEvents ctxDeleteAttribute As Telerik.WinControls.UI.RadMenuItem
+    Friend WithEvents RadContextMenuManager1 As Telerik.WinControls.UI.RadContextMenuManager
+    Friend WithEvents RadLabel48 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents pvServerVoting As Telerik.WinControls.UI.RadPageViewPage
+    Friend WithEvents RadLabel49 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents spnServerVoteMaxItems As Telerik.WinControls.UI.RadSpinEditor
+    Friend WithEvents RadLabel50 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel51 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents txtServerVoteServerError As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents RadLabel52 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents txtServerVoteRewardClaimed As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents RadLabel53 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents txtServerVoteRewardAlreadyClaimed As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents RadLabel55 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents txtServerVoteDisabledMessage As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents cmbServerVoteRewardBags As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents RadLabel58 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents chkServerVoteEnabled As Telerik.WinControls.UI.RadCheckBox
+    Friend WithEvents RadLabel59 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents txtServerVotePlayerHasNotVoted As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents RadLabel62 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents txtServerVoteURL As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents chkPingCheckEnabled As Telerik.WinControls.UI.RadCheckBox
+    Friend WithEvents chkBankEnabled As Telerik.WinControls.UI.RadCheckBox
+    Friend WithEvents chkTeleEnabled As Telerik.WinControls.UI.RadCheckBox
+End Class
+End Namespace

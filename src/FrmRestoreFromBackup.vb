@@ -1,0 +1,165 @@
+Imports System.IO
+Imports SharpCompress.Archives
+Imports SharpCompress.Archives.Zip
+
+Namespace RAT4
+Public Class FrmRestoreFromBackup
+
+	Private Sub FrmRestoreFromBackup_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+		DisplayDefaults()
+		PopulateBackupSets()
+		If My.Forms.m_frmSettings IsNot Nothing Then
+			If frmSettings.lstBackups.SelectedIndex > -1 Then
+				' This assumes the settings list and this drop-down hold the same backups in the
+				' same order.
+				cmbBackupSet.SelectedIndex = frmSettings.lstBackups.SelectedIndex
+			End If
+		End If
+	End Sub
+
+	Private Sub DisplayDefaults()
+		txtBackupFolder.Text = Config.Backup.OutputLocation
+		txtUserDataFolder.Text = Config.UserDataFolder
+	End Sub
+
+	Private Sub PopulateBackupSets()
+		Try
+			cmbBackupSet.Items.Clear()
+			If Directory.Exists(Config.Backup.OutputLocation) Then
+				Dim backupFiles As String() = Directory.GetFileSystemEntries(Config.Backup.OutputLocation, "*.zip", SearchOption.TopDirectoryOnly)
+				If backupFiles.Length > 0 Then
+					For Each file As String In backupFiles
+						' Items keep only the file name; PerformRestore rebuilds the full path
+						' with the same folder and a backslash.
+						cmbBackupSet.Items.Add(file.Replace(Config.Backup.OutputLocation & "\", ""))
+					Next
+				End If
+			Else
+				' A missing folder is reported only when backups are enabled.
+				If Config.Backup.Enabled = True Then
+					RestoreLog("Backup destination folder not found, unable to list for retrieval.")
+				End If
+			End If
+		Catch ex As Exception
+			RestoreLog("PopulateBackupSets - Error retrieving backup sets: " & ex.Message)
+		End Try
+	End Sub
+
+	Private Sub RestoreLog(ByVal message As String)
+		txtRestoreLog.AppendText(message & vbNewLine)
+	End Sub
+
+	Private Sub btnBeginRestore_Click(sender As Object, e As EventArgs) Handles btnBeginRestore.Click
+		' All of these checks run before the user is asked to confirm overwriting.
+		If cmbBackupSet.SelectedIndex = -1 Then
+			MsgBox("Please select a backup set to restore.", vbExclamation)
+		Else
+			If frmMain.telCon.IsConnected Then
+				MsgBox("Please disconnect the telnet connection before restoring a backup.", vbExclamation)
+			Else
+				If IsRunning(Config.ServerPath & "\7DaysToDieServer.exe") Then
+					MsgBox("Please stop the server before restoring a backup.", vbExclamation)
+				Else
+					Dim result As MsgBoxResult = MsgBox("The restore will overwrite existing files for that restore type, do you want to overwrite the existing data?", vbQuestion + vbYesNo)
+					If result = vbNo Then
+						Exit Sub
+					End If
+					PerformRestore()
+				End If
+			End If
+		End If
+	End Sub
+
+	Private Sub PerformRestore()
+		Dim backupName As String = cmbBackupSet.SelectedItem.ToString
+		Dim zipFile As String = Config.Backup.OutputLocation & "\" & backupName
+		Dim userDataFolder As String = Config.UserDataFolder
+		' The set name must have at least three underscore-separated parts, or indexing throws.
+		' For example, "Navezgane_MyGame_3.zip" gives world "Navezgane", game "MyGame" and "3".
+		Dim gameWorld As String = backupName.Split("_"c)(0)
+		Dim gameName As String = backupName.Split("_"c)(1)
+		Dim backupNumDate As String = backupName.Split("_"c)(2).Replace(".zip", "")
+		Dim backupSourceLocation As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\7DaysToDie\GeneratedWorlds\" & Config.GameWorld
+		Dim backupVanillaDestination As String = Config.UserDataFolder & "\GeneratedWorlds\" & Config.GameWorld
+		Dim backupSaveGameLocation As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\7DaysToDie\Saves\" & Config.GameWorld & "\" & Config.GameName
+		Dim backupSaveDestination As String = Config.UserDataFolder & "\Saves\" & Config.GameWorld & "\" & Config.GameName
+		Dim gwBackupDestination As String = ""
+		Dim sgBackupDestination As String = ""
+
+		' A non-empty user data folder replaces the AppData paths for both the world and the save.
+		If Config.UserDataFolder <> "" Then
+			gwBackupDestination = backupVanillaDestination
+			sgBackupDestination = backupSaveDestination
+		Else
+			gwBackupDestination = backupSourceLocation
+			sgBackupDestination = backupSaveGameLocation
+		End If
+
+		' A failure stops the remaining items, and items already restored stay restored.
+		Try
+			If chkRestoreGameWorld.Checked = True Then
+				RestoreLog("Restoring Game World...")
+				' The world comes from its own archive, named after the world part of the set
+				' name, not from the selected set.
+				Dim gwFileLocation As String = Config.Backup.OutputLocation & "\" & gameWorld & ".zip"
+
+				Using archive As ZipArchive = ZipArchive.Open(gwFileLocation)
+					archive.ExtractToDirectory(gwBackupDestination)
+				End Using
+
+			End If
+
+			If chkRestoreSaveGame.Checked = True Then
+				RestoreLog("Restoring Save Game...")
+
+				Using archive As ZipArchive = ZipArchive.Open(zipFile)
+					archive.ExtractToDirectory(sgBackupDestination)
+				End Using
+
+			End If
+
+			If chkRestoreServerConfigFile.Checked = True Then
+				RestoreLog("Restoring serverconfig.xml...")
+				' Side files share the set's base name plus a suffix, so "W_G_3.zip" becomes
+				' "W_G_3_serverconfig.xml".
+				Dim serverConfigFreshInstance As String = Config.Backup.OutputLocation & "\" & backupName.Replace(".zip", "") & "_serverconfig.xml"
+				File.Copy(serverConfigFreshInstance, Config.ServerPath & "\serverconfig.xml", True)
+			End If
+
+			If chkRestoreCustomBatchFile.Checked = True Then
+				RestoreLog("Restoring custom start batch file...")
+				Dim batchFreshInstance As String = Config.Backup.OutputLocation & "\" & backupName.Replace(".zip", "") & "_server_start.bat"
+				File.Copy(batchFreshInstance, Config.ServerPath & "\server_start.bat", True)
+			End If
+
+			If chkRestoreRATDB.Checked = True Then
+				RestoreLog("Restoring RAT Database...")
+				' The connection is closed first so the database file is not held open while it is
+				' overwritten.
+				frmMain.ratDB.CloseConnection()
+				Dim ratDBFreshInstance As String = Config.Backup.OutputLocation & "\" & backupName.Replace(".zip", "") & "_7d2d_rat4.db"
+				File.Copy(ratDBFreshInstance, GetRATDataFolder() & "\7d2d_rat4.db", True)
+			End If
+
+			If chkRestoreRATSchedules.Checked = True Then
+				RestoreLog("Restoring RAT Schedule file...")
+				Dim scheduleFreshInstance As String = Config.Backup.OutputLocation & "\" & backupName.Replace(".zip", "") & "_schedule.dat"
+				File.Copy(scheduleFreshInstance, Config.ServerPath & "\_schedule.dat", True)
+			End If
+
+			If chkRestoreRATCooldowns.Checked = True Then
+				RestoreLog("Restoring RAT Cooldown file...")
+				Dim cooldownFreshInstance As String = Config.Backup.OutputLocation & "\" & backupName.Replace(".zip", "") & "_cooldowns.dat"
+				File.Copy(cooldownFreshInstance, Config.ServerPath & "\cooldowns.dat", True)
+			End If
+
+			RestoreLog("Restore complete.")
+
+		Catch ex As Exception
+			RestoreLog("Error restoring backup: " & ex.Message)
+		End Try
+
+	End Sub
+
+End Class
+End Namespace

@@ -1,0 +1,77 @@
+Namespace RAT4
+Partial Class frmSettings
+    Inherits Telerik.WinControls.UI.RadForm
+
+    Friend WithEvents RadLabel165 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents txtCSWorldGenSeed As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents spnCSWorldGenSize As Telerik.WinControls.UI.RadSpinEditor
+    Friend WithEvents RadLabel167 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel168 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel169 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel163 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel164 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents txtCSTelnetPort As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtCSTelnetPassword As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents RadLabel159 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel160 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel161 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel162 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents cmbCSServerVisibility As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents txtCSServerPort As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtCSServerName As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtCSServerPassword As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents btnCSServerPath As Telerik.WinControls.UI.RadButton
+    Friend WithEvents txtCSServerPath As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents RadLabel158 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents btnCSCreateServer As Telerik.WinControls.UI.RadButton
+    Friend WithEvents RadLabel65 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadPanel22 As Telerik.WinControls.UI.RadPanel
+    Friend WithEvents txtCreateServerSteamCMDPath As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents btnCreateServerInstallSteamCMD As Telerik.WinControls.UI.RadButton
+    Friend WithEvents RadLabel133 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel157 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents btnCreateServerSetSteamCMDPath As Telerik.WinControls.UI.RadButton
+    Friend WithEvents RadPanel23 As Telerik.WinControls.UI.RadPanel
+    Friend WithEvents RadLabel172 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel170 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel171 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadPanel24 As Telerik.WinControls.UI.RadPanel
+    Friend WithEvents txtCSSaveGameName As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents RadLabel173 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel178 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents rdoCSExperimentalVersion As Telerik.WinControls.UI.RadRadioButton
+    Friend WithEvents rdoCSStableVersion As Telerik.WinControls.UI.RadRadioButton
+    Friend WithEvents settingsServerConfiguration As Telerik.WinControls.UI.RadPageViewPage
+    Friend WithEvents RadPageView1 As Telerik.WinControls.UI.RadPageView
+    Friend WithEvents RadPageViewPage5 As Telerik.WinControls.UI.RadPageViewPage
+    Friend WithEvents RadPageViewPage7 As Telerik.WinControls.UI.RadPageViewPage
+    Friend WithEvents RadPageViewPage8 As Telerik.WinControls.UI.RadPageViewPage
+    Friend WithEvents RadLabel121 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadPanel21 As Telerik.WinControls.UI.RadPanel
+    Friend WithEvents RadLabel120 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents nudServerTwitchPermission As Telerik.WinControls.UI.RadSpinEditor
+    Friend WithEvents RadLabel127 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents swServerTwitchBloodMoonAllowed As Telerik.WinControls.UI.RadToggleSwitch
+    Friend WithEvents RadLabel119 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadPanel99 As Telerik.WinControls.UI.RadPanel
+    Friend WithEvents swServerMaxQueuedMeshLayers As Telerik.WinControls.UI.RadSpinEditor
+    Friend WithEvents RadLabel122 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel177 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents swServerDynamicMeshLandClaimOnly As Telerik.WinControls.UI.RadToggleSwitch
+    Friend WithEvents RadLabel123 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents swServerDynamicMeshEnabled As Telerik.WinControls.UI.RadToggleSwitch
+    Friend WithEvents nudServerDynamicMeshLandClaimBuffer As Telerik.WinControls.UI.RadSpinEditor
+    Friend WithEvents nudServerDynamicMeshMaxItemCache As Telerik.WinControls.UI.RadSpinEditor
+    Friend WithEvents RadLabel124 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel125 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel83 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel15 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel82 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadPanel13 As Telerik.WinControls.UI.RadPanel
+    Friend WithEvents swServerMaxChunkAge As Telerik.WinControls.UI.RadSpinEditor
+    Friend WithEvents swServerSaveDataLimit As Telerik.WinControls.UI.RadSpinEditor
+    Friend WithEvents RadLabel175 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel176 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel166 As Telerik.WinControls.UI.RadLabel
+End Class
+End Namespace

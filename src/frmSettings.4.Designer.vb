@@ -1,0 +1,76 @@
+Namespace RAT4
+Partial Class frmSettings
+    Inherits Telerik.WinControls.UI.RadForm
+
+    Friend WithEvents RadLabel32 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents cmbServerCommandExecutionLogDisplay As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents RadLabel85 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel84 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadPanel11 As Telerik.WinControls.UI.RadPanel
+    Friend WithEvents RadLabel128 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents cmbFeralSense As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents RadLabel34 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents nudServerBloodmoonMaxEnemyCount As Telerik.WinControls.UI.RadSpinEditor
+    Friend WithEvents nudServerBloodmoonFrequency As Telerik.WinControls.UI.RadSpinEditor
+    Friend WithEvents nudServerBloodmoonDeviation As Telerik.WinControls.UI.RadSpinEditor
+    Friend WithEvents nudServerBloodmoonWarning As Telerik.WinControls.UI.RadSpinEditor
+    Friend WithEvents RadLabel35 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel36 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel37 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel43 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents cmbZombieSpeedNormal As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents cmbZombieSpeedNight As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents cmbZombieSpeedFeral As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents RadLabel46 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents cmbZombieSpeedBloodmoon As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents RadLabel45 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel44 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel58 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadPanel15 As Telerik.WinControls.UI.RadPanel
+    Friend WithEvents nudServerClaimMaxPerPlayer As Telerik.WinControls.UI.RadSpinEditor
+    Friend WithEvents cmbServerClaimDecayMode As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents nudServerClaimSize As Telerik.WinControls.UI.RadSpinEditor
+    Friend WithEvents nudServerClaimDeadZone As Telerik.WinControls.UI.RadSpinEditor
+    Friend WithEvents nudServerClaimExpiryTime As Telerik.WinControls.UI.RadSpinEditor
+    Friend WithEvents nudServerClaimOnlineDurability As Telerik.WinControls.UI.RadSpinEditor
+    Friend WithEvents nudServerClaimOfflineDurability As Telerik.WinControls.UI.RadSpinEditor
+    Friend WithEvents RadLabel51 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel57 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel52 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel56 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel53 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel55 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel54 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadPanel14 As Telerik.WinControls.UI.RadPanel
+    Friend WithEvents RadLabel47 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents nudServerBlockDamagePlayer As Telerik.WinControls.UI.RadSpinEditor
+    Friend WithEvents nudServerBlockDamageAI As Telerik.WinControls.UI.RadSpinEditor
+    Friend WithEvents nudServerBlockDamageAIBloodmoon As Telerik.WinControls.UI.RadSpinEditor
+    Friend WithEvents nudServerPlayerXPMultiplier As Telerik.WinControls.UI.RadSpinEditor
+    Friend WithEvents RadLabel63 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel48 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel62 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel49 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel61 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel50 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel60 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel80 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadPanel1 As Telerik.WinControls.UI.RadPanel
+    Friend WithEvents RadLabel131 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents swLocalServerWriteServerConfigOnStart As Telerik.WinControls.UI.RadToggleSwitch
+    Friend WithEvents RadLabel129 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents swLocalServerKeepAlive As Telerik.WinControls.UI.RadToggleSwitch
+    Friend WithEvents btnExportServerConfigFile As Telerik.WinControls.UI.RadButton
+    Friend WithEvents RadLabel92 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents btnImportServerConfigFile As Telerik.WinControls.UI.RadButton
+    Friend WithEvents swLocalServerEnabled As Telerik.WinControls.UI.RadToggleSwitch
+    Friend WithEvents RadLabel3 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel64 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel5 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents txtServerUserDataFolder As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtServerExecutableName As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtStartUpConnectionDelay As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtServerConfigFilename As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents btnSetServerPath As Telerik.WinControls.UI.RadButton
+End Class
+End Namespace

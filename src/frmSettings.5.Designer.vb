@@ -1,0 +1,73 @@
+Namespace RAT4
+Partial Class frmSettings
+    Inherits Telerik.WinControls.UI.RadForm
+
+    Friend WithEvents txtServerPath As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtServerParams As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents btnServerSetUserDataFolder As Telerik.WinControls.UI.RadButton
+    Friend WithEvents RadLabel2 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel7 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel4 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel1 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel79 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel76 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel77 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadPanel8 As Telerik.WinControls.UI.RadPanel
+    Friend WithEvents RadLabel156 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel152 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel153 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel151 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel150 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel94 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents swTelnetShowTerminalWindow As Telerik.WinControls.UI.RadToggleSwitch
+    Friend WithEvents RadLabel93 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents swTelnetEnabled As Telerik.WinControls.UI.RadToggleSwitch
+    Friend WithEvents btnShowTelnetPassword As Telerik.WinControls.UI.RadButton
+    Friend WithEvents txtTelnetPort As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents nudTelnetBlockFailedConnectionsFor As Telerik.WinControls.UI.RadSpinEditor
+    Friend WithEvents nudTelnetMaxConnectionAttempts As Telerik.WinControls.UI.RadSpinEditor
+    Friend WithEvents txtTelnetPassword As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents RadPanel7 As Telerik.WinControls.UI.RadPanel
+    Friend WithEvents RadLabel155 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel154 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel95 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents swWDEnabled As Telerik.WinControls.UI.RadToggleSwitch
+    Friend WithEvents txtWDPort As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtWDURL As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents RadPanel2 As Telerik.WinControls.UI.RadPanel
+    Friend WithEvents RadLabel149 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel148 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel147 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel146 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel145 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel144 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel143 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents ddDisabledProtocols As Telerik.WinControls.UI.RadCheckedDropDownList
+    Friend WithEvents RadLabel28 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents txtServerLoginConfirmation As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents cmbServerVisibility As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents txtServerPort As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtServerName As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtServerPassword As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtServerDescription As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents txtServerWebsiteURL As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents btnShowServerPassword As Telerik.WinControls.UI.RadButton
+    Friend WithEvents btnResetWDToken As Telerik.WinControls.UI.RadButton
+    Friend WithEvents RadLabel179 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents swLocalServerResetWebtokenOnConnect As Telerik.WinControls.UI.RadToggleSwitch
+    Friend WithEvents RadLabel180 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents cmbServerRegion As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents btnInstallAllocsMod As Telerik.WinControls.UI.RadButton
+    Friend WithEvents btnCreateServerShowPassword As Telerik.WinControls.UI.RadButton
+    Friend WithEvents RadLabel174 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadPanel25 As Telerik.WinControls.UI.RadPanel
+    Friend WithEvents btnExportRATStartup As Telerik.WinControls.UI.RadButton
+    Friend WithEvents btnImportRATStartup As Telerik.WinControls.UI.RadButton
+    Friend WithEvents chkUseCustomStartup As Telerik.WinControls.UI.RadCheckBox
+    Friend WithEvents txtCustomServerStartup As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents RadLabel181 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel6 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents swIgnoreEOSSanctions As Telerik.WinControls.UI.RadToggleSwitch
+    Friend WithEvents RadLabel182 As Telerik.WinControls.UI.RadLabel
+End Class
+End Namespace

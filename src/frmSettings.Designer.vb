@@ -1,0 +1,71 @@
+Namespace RAT4
+Partial Class frmSettings
+    Inherits Telerik.WinControls.UI.RadForm
+
+    Friend WithEvents btnServerInstallPath As Telerik.WinControls.UI.RadButton
+    Friend WithEvents txtServerInstallPath As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents RadLabel104 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents ofdMain As Telerik.WinControls.UI.RadOpenFileDialog
+    Friend WithEvents sfdMain As Telerik.WinControls.UI.RadSaveFileDialog
+    Friend WithEvents btnServerForceUpdate As Telerik.WinControls.UI.RadButton
+    Friend WithEvents RadPageViewPage6 As Telerik.WinControls.UI.RadPageViewPage
+    Friend WithEvents RadLabel103 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadPanel18 As Telerik.WinControls.UI.RadPanel
+    Friend WithEvents RadLabel118 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel117 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel116 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents btnBackupNow As Telerik.WinControls.UI.RadButton
+    Friend WithEvents lblLastBackupTime As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadButton2 As Telerik.WinControls.UI.RadButton
+    Friend WithEvents RadLabel114 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents swArchiveInactivePlayers As Telerik.WinControls.UI.RadToggleSwitch
+    Friend WithEvents nudArchiveInactivePlayerDays As Telerik.WinControls.UI.RadSpinEditor
+    Friend WithEvents RadLabel113 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel112 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel111 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel110 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel109 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents swBackupDeleteEnabled As Telerik.WinControls.UI.RadToggleSwitch
+    Friend WithEvents nudBackupKeepMax As Telerik.WinControls.UI.RadSpinEditor
+    Friend WithEvents nudBackupInterval As Telerik.WinControls.UI.RadSpinEditor
+    Friend WithEvents btnBackupOutputLocation As Telerik.WinControls.UI.RadButton
+    Friend WithEvents cmbBackupCompressionType As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents swBackupEnabled As Telerik.WinControls.UI.RadToggleSwitch
+    Friend WithEvents swBackupCompressionEnabled As Telerik.WinControls.UI.RadToggleSwitch
+    Friend WithEvents txtBackupDestinationPath As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents RadLabel105 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel106 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel107 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel108 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel115 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadPanel19 As Telerik.WinControls.UI.RadPanel
+    Friend WithEvents lstBackups As Telerik.WinControls.UI.RadListControl
+    Friend WithEvents btnBackupRestore As Telerik.WinControls.UI.RadButton
+    Friend WithEvents RadLabel126 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadPanel20 As Telerik.WinControls.UI.RadPanel
+    Friend WithEvents ddLanguage As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents RadLabel132 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents txtRemoteWDPort As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents swRemoteAutoReconnect As Telerik.WinControls.UI.RadToggleSwitch
+    Friend WithEvents btnArchiveInactivePlayers As Telerik.WinControls.UI.RadButton
+    Friend WithEvents RadLabel27 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents swPromptOnRatClose As Telerik.WinControls.UI.RadToggleSwitch
+    Friend WithEvents chkRATMinimizeToTray As Telerik.WinControls.UI.RadCheckBox
+    Friend WithEvents chkRATTrayPopup As Telerik.WinControls.UI.RadCheckBox
+    Friend WithEvents chkRATMinimizeOnClose As Telerik.WinControls.UI.RadCheckBox
+    Friend WithEvents lblAllocsDownload As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel134 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents VisualStudio2022LightTheme1 As Telerik.WinControls.Themes.VisualStudio2022LightTheme
+    Friend WithEvents RadLabel142 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel139 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel140 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel137 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel138 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel136 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel135 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel141 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel91 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents RadLabel90 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents pvCreateServer As Telerik.WinControls.UI.RadPageViewPage
+End Class
+End Namespace
