@@ -17,7 +17,7 @@ Public Class FrmItemSpawner
         Dim Player As Players._player = frmMain.GetSelectedPlayer
         ddlPlayerName.Text = Player.Info.Name
 
-        For Each KVP As KeyValuePair(Of String, Players._player) In Players.ij
+        For Each KVP As KeyValuePair(Of String, Players._player) In Players.PlayerList
             Dim p As Players._player = KVP.Value
             If p.Info.Status = "Online" Then
                 ddlPlayerName.Items.Add(p.Info.Name)

@@ -5,7 +5,7 @@ Module PingCheck
     Friend Async Function CheckOnlinePlayerPings() As Task(Of Boolean)
 
         ' Players are checked one at a time, and each check is awaited before the next starts.
-        For Each pl As Players._player In Players.ij.Values.Where(Function(p) p.Info.Status = "Online")
+        For Each pl As Players._player In Players.PlayerList.Values.Where(Function(p) p.Info.Status = "Online")
             Await CheckPing(pl)
         Next
 

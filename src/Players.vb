@@ -327,7 +327,7 @@ Module Players
 
       If result = DialogResult.Yes Then
         r = frmMain.ratDB.SqlCommand("DELETE FROM players WHERE cross_id = @cross_id", New Dictionary(Of String, Object) From {{"cross_id", Player.Info.CrossID}})
-        r = frmMain.ratDB.SqlCommand("DELETE FROM inv_hist WHERE cross_id = @cross_id", New Dictionary(Of String, Object) From {{"cross_id", Player.Info.CrossID}})
+        r = frmMain.ratDB.SqlCommand("DELETE FROM inv_history WHERE cross_id = @cross_id", New Dictionary(Of String, Object) From {{"cross_id", Player.Info.CrossID}})
       End If
     End If
 

@@ -8,7 +8,7 @@ Module Security
         ' Copies the online players into a list first, so the loop below does not enumerate the
         ' live player dictionary across the awaits.
         Dim onlinePlayers As New List(Of _player)
-        For Each onlinePlayer As _player In (From pl In Players.ij.Values Where pl.Info.Status = "Online")
+        For Each onlinePlayer As _player In (From pl In Players.PlayerList.Values Where pl.Info.Status = "Online")
             onlinePlayers.Add(onlinePlayer)
         Next
         Try
@@ -62,7 +62,7 @@ Module Security
         ' One timestamp for the whole pass, so all items written in this run share the same
         ' snapshot time.
         objTS = TimeToUnix(DateTime.Now)
-        For Each p As _player In (From pl In Players.ij.Values Where pl.Info.Status = "Online")
+        For Each p As _player In (From pl In Players.PlayerList.Values Where pl.Info.Status = "Online")
             Dim json As String
             Dim jsonToken As Newtonsoft.Json.Linq.JObject
             Dim invItems As New List(Of _invItem)

@@ -1370,7 +1370,7 @@ Module Server
             ' Commands are separated by CR. Each piece is sent as is, so an empty piece goes out
             ' as an empty line.
             Dim commands As String() = Config.RemoteConnectionCommands.Split(vbCr)
-            For Each command In commands
+            For Each command As String In commands
                 Send(command)
             Next
 

@@ -65,7 +65,7 @@ Module ServerVoting
                         ' claim grants nothing.
                         Case 1
                             Server.Send(cev.ParseAllTokens(GetGroupAttr(ev.PlayerInfo.Info.GroupName, "server_voting_claimed_txt"), ev.PlayerInfo))
-                            GetGrabBag(ev, GetGroupAttr(ev.PlayerInfo.Info.GroupName, "server_voting_bag_id"), GetGroupAttr(ev.PlayerInfo.Info.GroupName, "server_voting_max_items"), ev.PlayerInfo, claimSingle)
+                            commands.GetGrabBag(ev, GetGroupAttr(ev.PlayerInfo.Info.GroupName, "server_voting_bag_id"), GetGroupAttr(ev.PlayerInfo.Info.GroupName, "server_voting_max_items"), ev.PlayerInfo, claimSingle)
                         Case Else
                             ' Sending is wrapped so that a failure here still lets the error get
                             ' logged.

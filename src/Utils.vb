@@ -377,7 +377,7 @@ Module Utils
         Dim sql As String = "SELECT * from countries WHERE code = @code"
         Dim queryParams As New Dictionary(Of String, Object)
         queryParams.Add("@code", countryCode)
-        Dim r As Data.DataTableReader = frmMain.ratDB.QueryResultsNew(sql, queryParams)
+        Dim r As DataTableReader = frmMain.ratDB.QueryResultsNew(sql, queryParams)
         Dim img1 As Image = Nothing
         If Not r Is Nothing AndAlso r.HasRows Then
             r.Read()

@@ -327,7 +327,7 @@ Partial Public Class frmMain
                 End If
                 ' Persist first, then reload, so the grid shows what was written to the database.
                 WritePlayerToDB(p)
-                GetPlayers()
+                Players.GetPlayers()
 
         End Select
     End Sub
@@ -657,7 +657,7 @@ Partial Public Class frmMain
 
         Players.DeleteRATPlayerData(Nothing)
         ' Players are reloaded before the grid rows are cleared.
-        GetPlayers()
+        Players.GetPlayers()
         gridPlayers.Rows.Clear()
 
     End Sub
@@ -715,7 +715,7 @@ Partial Public Class frmMain
         DeleteRATPlayerData(p)
         ' Players are reloaded before the list is redrawn, so the deleted player no longer
         ' appears.
-        GetPlayers()
+        Players.GetPlayers()
         DisplayPlayersList()
 
 

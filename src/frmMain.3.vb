@@ -294,7 +294,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub mnuMainFileCreateRATInstance_Click(sender As Object, e As EventArgs) Handles mnuMainFileCreateRATInstance.Click
-        FrmNewRATInstance.ShowDialog()
+        FrmRATInstance.ShowDialog()
     End Sub
 
     Private Sub gridPlayers_CellClick(sender As Object, e As Telerik.WinControls.UI.GridViewCellEventArgs) Handles gridPlayers.CellClick

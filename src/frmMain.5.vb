@@ -71,7 +71,7 @@ Partial Public Class frmMain
 
             Try
                 '[Delegate]
-                Me.Invoke(New DiscordGuildAvailableDelegate(AddressOf DiscordGuildAvailable), e)
+                Me.Invoke(New DiscordGuildAvailableDelegate(AddressOf GuildAvailable), e)
 
             Catch ex As Exception
 
@@ -102,7 +102,7 @@ Partial Public Class frmMain
 
             Try
                 '[Delegate]
-                Me.Invoke(New DiscordGuildUnavailableDelegate(AddressOf DiscordGuildUnavailable), e)
+                Me.Invoke(New DiscordGuildUnavailableDelegate(AddressOf GuildUnavailable), e)
 
             Catch ex As Exception
 
@@ -130,7 +130,7 @@ Partial Public Class frmMain
 
             Try
                 '[Delegate]
-                Me.Invoke(New DiscordMessageDelegate(AddressOf DiscordMessage), dMessage)
+                Me.Invoke(New DiscordMessageDelegate(AddressOf IncMessage), dMessage)
 
             Catch ex As Exception
 

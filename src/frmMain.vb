@@ -161,7 +161,7 @@ Namespace RAT4
 			RATLog("Loaded events", False, Nothing, False)
 
 
-			GetPlayers()
+			Players.GetPlayers()
 
 			RATLog("Loaded player list", False, Nothing, False)
 
@@ -286,7 +286,7 @@ Namespace RAT4
 		End Sub
 
 		''' <summary>
-		''' Rebuilds every grid row from ij.Values. Any exception is logged and swallowed.
+		''' Rebuilds every grid row from PlayerList.Values. Any exception is logged and swallowed.
 		''' </summary>
 		Friend Sub DisplayPlayersList()
 
@@ -303,7 +303,7 @@ Namespace RAT4
 				gridPlayers.GridViewElement.PagingPanelElement.NumericButtonsCount = 3
 				gridPlayers.BeginUpdate()
 
-				For Each thisPlayer In ij.Values
+				For Each thisPlayer In PlayerList.Values
 
 					If thisPlayer.Info.Country <> "" Then
 						countryFlag = GetImageFromCountryCode(thisPlayer.Info.Country)
@@ -352,7 +352,7 @@ Namespace RAT4
 
 					' An empty admin level or "10000" is shown as 1000; any other value is kept.
 					' For example, "10000" becomes 1000 and "0" stays "0". This also changes the
-					' player object in ij, not just the grid.
+					' player object in PlayerList, not just the grid.
 					thisPlayer.Stats.AdminLevel = If(thisPlayer.Stats.AdminLevel <> "10000" AndAlso thisPlayer.Stats.AdminLevel <> "", thisPlayer.Stats.AdminLevel, 1000)
 
 					'Check if the group the player is in is still active

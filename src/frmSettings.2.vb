@@ -15,7 +15,7 @@ Partial Public Class frmSettings
 	''' SaveSettings already called My.Settings.Save, so Reload rereads the values just written and
 	''' drops nothing.
 	''' </summary>
-	Private Sub menuSettingsSave_Click(sender As Object, e As EventArgs)
+	Private Sub menuSettingsSave_Click(sender As Object, e As EventArgs) Handles menuSettingsSave.Click
 		SaveSettings()
 		My.Settings.Reload()
 	End Sub
@@ -395,7 +395,7 @@ Partial Public Class frmSettings
 			Return System.Drawing.Color.FromArgb(30, 30, 30)
 		End If
 	End Function
-	Private Sub frmSettings_Load(sender As Object, e As EventArgs)
+	Private Sub frmSettings_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 		txtSteamCMDPath.ForeColor = getForeColor()
 		txtServerExecutableName.ForeColor = getForeColor()
 		txtServerUserDataFolder.ForeColor = getForeColor()

@@ -87,11 +87,6 @@ Partial Public Class frmSettings
     Friend WithEvents nudServerQuestProgressionDailyLimit As Telerik.WinControls.UI.RadSpinEditor
 
     ''' <summary>
-    ''' This String property has no initial value, so it is Nothing until something assigns it. Code
-    ''' that reads it must allow for Nothing as well as an empty string.
-    ''' </summary>
-    Private Property ShowSettingsPage As String
-    ''' <summary>
     ''' dBot is Nothing when the form is constructed and stays so until assigned. Any member access
     ''' on it before then throws a NullReferenceException.
     ''' </summary>

@@ -41,7 +41,7 @@ Module modGroups
             ' PlayerGroups is keyed by group tag, not group name. An unknown key throws, and the
             ' outer catch returns the empty structure without trying DEFAULT.
             groupAttr = PlayerGroups(groupName.ToUpper).GAttrs.FirstOrDefault(Function(tmpAttr) tmpAttr.AKey.ToUpper = attr.ToUpper)
-            groupAttr.AValue = RAT4.clsEventVariables.ParseAllTokens(groupAttr.AValue, Nothing, Nothing)
+            groupAttr.AValue = cev.ParseAllTokens(groupAttr.AValue, Nothing, Nothing)
 
             ' FirstOrDefault on a list of structures returns an empty structure with AKey Nothing
             ' when nothing matches, so AKey is the "not found" test.
@@ -79,7 +79,7 @@ Module modGroups
             ' Same lookup as GetGroupAttrObj. An unknown group throws into the outer catch and
             ' returns Nothing rather than "".
             groupAttr = PlayerGroups(groupName.ToUpper).GAttrs.FirstOrDefault(Function(tmpAttr) tmpAttr.AKey.ToUpper = attr.ToUpper)
-            groupAttr.AValue = RAT4.clsEventVariables.ParseAllTokens(groupAttr.AValue, Nothing, Nothing)
+            groupAttr.AValue = cev.ParseAllTokens(groupAttr.AValue, Nothing, Nothing)
 
             If IsNothing(groupAttr.AKey) Then
                 If groupName.ToUpper = "DEFAULT" Then

@@ -108,7 +108,7 @@ Module modTracking
             Dim FileName = $"{GetRATDataFolder()}\logs\{CleanString(Server.Config.DisplayName)}_playerpositions_{DateTime.Today.ToString("yyyyMMdd")}.csv"
 
             Dim PlayerPositions As String = ""
-            For Each Player In Players.ij.Values.Where(Function(p) p.Info.Status = "Online")
+            For Each Player In Players.PlayerList.Values.Where(Function(p) p.Info.Status = "Online")
                 ' The field order must match the header written below.
                 PlayerPositions &= $"{Now()},{cev.CurrentGameTime("FULL")},{Player.Info.CrossID},{Player.Info.Name},{Player.Info.Position}" & vbNewLine
             Next
@@ -149,7 +149,7 @@ Module modTracking
                 PlayerPositionsData = JsonConvert.DeserializeObject(Of List(Of _playerPosition))(jsonData)
             End If
 
-            For Each Player In Players.ij.Values.Where(Function(p) p.Info.Status = "Online")
+            For Each Player In Players.PlayerList.Values.Where(Function(p) p.Info.Status = "Online")
                 Dim p As New _playerPosition
                 p.TimeStamp = Now()
                 p.GameTime = cev.CurrentGameTime("FULL")

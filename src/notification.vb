@@ -10,7 +10,7 @@ Module notification
     ''' removes it. The template must exist in the manager.
     ''' </summary>
     Friend Sub Show(Title As String, line1 As String, line2 As String, line3 As String, Optional NotifyName As String = "RATRestart")
-        Dim toastNotification = New Telerik.RadToastNotificationManager.RadToastNotification()
+        Dim toastNotification = New RadToastNotification()
 
         ' ShowNotification looks notifications up by name, so the GUID keeps the copy apart from
         ' its template.

@@ -1,0 +1,11 @@
+#!/usr/bin/env bash
+# Builds the program, its stand-ins and the tests, then runs the tests under Mono with a display,
+# a fresh data folder and fresh settings. The runner is copied beside the tests, so that the
+# program's Application.StartupPath holds its support_files and themes.
+set -euo pipefail
+cd "$(dirname "$0")/.."
+dotnet build tests/App.Tests.vbproj -nologo -v q
+out=tests/bin/Debug/net48
+cp ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/* "$out/"
+export MONO_IOMAP=all XDG_CONFIG_HOME="$(mktemp -d)" XDG_DATA_HOME="$(mktemp -d)"
+xvfb-run -a -s "-screen 0 1280x1024x24" mono "$out/xunit.console.exe" "$out/App.Tests.dll" -noshadow -parallel none "$@"
