@@ -1,5 +1,29 @@
-''' <summary>Waiting on the UI loop, and reading the program's DB.</summary>
+''' <summary>The program started once for all tests, the UI loop, and the program's DB.</summary>
 Friend Module TestHelpers
+
+	''' <summary>True when the licence dialog was shown, and agreed, at the start.</summary>
+	Friend AgreementSeen As Boolean
+
+	''' <summary>
+	''' Starts the program as a user does: its main form's default instance is shown, and the user
+	''' agrees to the licence when the dialog appears. Later calls return the running window.
+	''' </summary>
+	Friend Function StartProgram() As frmMain
+		Dim main As frmMain = My.MyProject.Forms.frmMain
+		If main.Visible Then Return main
+		Dim user As New Timer With {.Interval = 100}
+		AddHandler user.Tick, Sub()
+								  For Each f In Application.OpenForms.OfType(Of FrmEULA).ToList
+									  AgreementSeen = True
+									  f.btnAgree.PerformClick()
+								  Next
+							  End Sub
+		user.Start()
+		main.Show()
+		WaitFor(Function() Not main.IsRATStartup, 60)
+		user.Stop()
+		Return main
+	End Function
 
 	''' <summary>Runs the message loop until the condition holds; fails after the timeout.</summary>
 	Friend Sub WaitFor(condition As Func(Of Boolean), seconds As Integer)

@@ -8,4 +8,4 @@ dotnet build tests/App.Tests.vbproj -nologo -v q
 out=tests/bin/Debug/net48
 cp ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/* "$out/"
 export MONO_IOMAP=all XDG_CONFIG_HOME="$(mktemp -d)" XDG_DATA_HOME="$(mktemp -d)"
-xvfb-run -a -s "-screen 0 1280x1024x24" mono "$out/xunit.console.exe" "$out/App.Tests.dll" -noshadow -parallel none "$@"
+xvfb-run -a -s "-screen 0 1280x1024x24" mono "$out/xunit.console.exe" "$out/App.Tests.dll" -noappdomain -parallel none "$@"
