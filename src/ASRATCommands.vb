@@ -1,6 +1,10 @@
 Namespace RAT4
 Module ASRATCommands
-    Private dBot As _discord3 = frmMain.dBot
+    Private ReadOnly Property dBot As _discord3 ' the bot frmMain.NewBot made last
+        Get
+            Return frmMain.dBot
+        End Get
+    End Property
     Private ratDB As DBSQLite._dbSQLite = frmMain.ratDB
 
     Friend Sub ListEventVars(rawParams As String, Optional dataObject As Dictionary(Of String, Object) = Nothing)

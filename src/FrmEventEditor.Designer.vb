@@ -111,7 +111,7 @@ Partial Class FrmEventEditor
             "Player Party Chat", "Player Public Chat", "Player Spawn Died", "Player Spawn Join", "Player Spawn Teleport",
             "Player Unbanned", "RAT Connected", "Server Down", "Server Failed Ping Check", "Server Failed RAM Check",
             "Server Ready", "Server Restart", "Server Shutdown Minute", "Server Shutdown Second", "Server Shutdown Now",
-            "Server Shutdown Cancel", "Server Up", "Text Match", "Timer Tick"})
+            "Server Shutdown Canceled", "Server Up", "Text Match", "Timer Tick"})
         Me.cmbType.Location = New System.Drawing.Point(500, 38)
         Me.cmbType.MaxDropDownItems = 12
         Me.cmbType.Name = "cmbType"

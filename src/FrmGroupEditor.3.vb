@@ -170,12 +170,12 @@ Partial Public Class FrmGroupEditor
         'Item Spawns:
         UpdateKnownAttr("spawn_item_header_txt", txtItemSpawnHeader.Text)
         UpdateKnownAttr("spawn_item_row_txt", txtItemSpawnItem.Text)
-        UpdateKnownAttr("tele_dests_list_item_txt", txtItemSpawnFooter.Text)
-        UpdateKnownAttr("spawn_item_footer_txt", txtItemSpawnCommand.Text)
+        UpdateKnownAttr("spawn_item_footer_txt", txtItemSpawnFooter.Text)
+        UpdateKnownAttr("spawn_item_cmd", txtItemSpawnCommand.Text)
 
         'Misc
         UpdateKnownAttr("rat_player_positions_csv_enabled", chkPlayerPositionWriteCSV.Checked.ToString.ToLower)
-        UpdateKnownAttr("rat_player_positions_json_enabled", chkChatModEnabled.Checked.ToString.ToLower)
+        UpdateKnownAttr("rat_player_positions_json_enabled", chkPlayerPositionWriteJSON.Checked.ToString.ToLower)
         UpdateKnownAttr("player_positions_failed", txtPlayerPositionUpdateFailed.Text)
         UpdateKnownAttr("blood_moon_tonight", txtBloodMoonTonight.Text)
 

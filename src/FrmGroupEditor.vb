@@ -35,10 +35,6 @@ Partial Public Class FrmGroupEditor
     ''' </summary>
     Private IsDisplayingGroupList As Boolean
 
-    ''' <summary>
-    ''' Starts as Nothing. It must be assigned a list before any member is used, or the access
-    ''' throws a NullReferenceException.
-    ''' </summary>
-    Private BagList As List(Of _GrabBag)
+    Private BagList As New List(Of _GrabBag)
 End Class
 End Namespace

@@ -2,8 +2,8 @@ Imports System.Net
 
 Namespace RAT4
 ''' <summary>
-''' Shows this machine's host name, its local IP (Utils.GetMyLocalIP) and its public IP, each with
-''' what DNS returns for it (Utils.GetDnsInfo). Looked up again each time the dialog is shown.
+''' Shows this machine's host name and its local IP (Utils.GetMyLocalIP), with what DNS returns for
+''' it (Utils.GetDnsInfo). Looked up again each time the dialog is shown.
 ''' </summary>
 Public Class FrmNetworkInfo
 
@@ -17,28 +17,19 @@ Public Class FrmNetworkInfo
         Catch ex As Exception
             Utils.RATLog("Error getting the local IP: " & ex.Message, False, Nothing, False)
         End Try
-        Dim externalIP As String = Await Task.Run(Function() CStr(Utils.GetWebData("https://api.ipify.org")))
 
-        Dim lines As New List(Of String) From {"Host name: " & Dns.GetHostName(), ""}
-        lines.AddRange(Await DescribeIP("Local IP", localIP))
-        lines.Add("")
-        lines.AddRange(Await DescribeIP("External IP", externalIP))
+        Dim lines As New List(Of String) From {"Host name: " & Dns.GetHostName(), "", "Local IP: " & localIP}
+        ' Only a real address is looked up: DNS of "?" would describe nothing.
+        If IPAddress.TryParse(localIP, Nothing) Then
+            Dim entry As IPHostEntry = Await Utils.GetDnsInfo(localIP)
+            lines.Add("    DNS name: " & If(entry.HostName, "(not resolvable)"))
+            If entry.AddressList IsNot Nothing Then
+                For Each address As IPAddress In entry.AddressList
+                    lines.Add("    Address: " & address.ToString)
+                Next
+            End If
+        End If
         txtInfo.Text = String.Join(vbCrLf, lines)
     End Sub
-
-    Private Async Function DescribeIP(caption As String, ip As String) As Task(Of List(Of String))
-        Dim lines As New List(Of String) From {caption & ": " & If(ip = "", "?", ip)}
-        ' Only a real address is looked up: DNS of "" would describe this host instead.
-        If Not IPAddress.TryParse(ip, Nothing) Then Return lines
-
-        Dim entry As IPHostEntry = Await Utils.GetDnsInfo(ip)
-        lines.Add("    DNS name: " & If(entry.HostName, "(not resolvable)"))
-        If entry.AddressList IsNot Nothing Then
-            For Each address As IPAddress In entry.AddressList
-                lines.Add("    Address: " & address.ToString)
-            Next
-        End If
-        Return lines
-    End Function
 End Class
 End Namespace

@@ -31,7 +31,7 @@ Public Class FrmRestoreFromBackup
 					For Each file As String In backupFiles
 						' Items keep only the file name; PerformRestore rebuilds the full path
 						' with the same folder and a backslash.
-						cmbBackupSet.Items.Add(file.Replace(Config.Backup.OutputLocation & "\", ""))
+						cmbBackupSet.Items.Add(Path.GetFileName(file))
 					Next
 				End If
 			Else
@@ -94,6 +94,8 @@ Public Class FrmRestoreFromBackup
 			gwBackupDestination = backupSourceLocation
 			sgBackupDestination = backupSaveGameLocation
 		End If
+		' A world the backup took from the server's own Data\Worlds goes back there.
+		If Not Directory.Exists(gwBackupDestination) AndAlso Directory.Exists(Config.ServerPath & "\Data\Worlds\" & Config.GameWorld) Then gwBackupDestination = Config.ServerPath & "\Data\Worlds\" & Config.GameWorld
 
 		' A failure stops the remaining items, and items already restored stay restored.
 		Try
@@ -103,6 +105,7 @@ Public Class FrmRestoreFromBackup
 				' name, not from the selected set.
 				Dim gwFileLocation As String = Config.Backup.OutputLocation & "\" & gameWorld & ".zip"
 
+				If Directory.Exists(gwBackupDestination) Then Directory.Delete(gwBackupDestination, True)
 				Using archive As ZipArchive = ZipArchive.Open(gwFileLocation)
 					archive.ExtractToDirectory(gwBackupDestination)
 				End Using
@@ -112,6 +115,7 @@ Public Class FrmRestoreFromBackup
 			If chkRestoreSaveGame.Checked = True Then
 				RestoreLog("Restoring Save Game...")
 
+				If Directory.Exists(sgBackupDestination) Then Directory.Delete(sgBackupDestination, True)
 				Using archive As ZipArchive = ZipArchive.Open(zipFile)
 					archive.ExtractToDirectory(sgBackupDestination)
 				End Using
@@ -122,14 +126,14 @@ Public Class FrmRestoreFromBackup
 				RestoreLog("Restoring serverconfig.xml...")
 				' Side files share the set's base name plus a suffix, so "W_G_3.zip" becomes
 				' "W_G_3_serverconfig.xml".
-				Dim serverConfigFreshInstance As String = Config.Backup.OutputLocation & "\" & backupName.Replace(".zip", "") & "_serverconfig.xml"
-				File.Copy(serverConfigFreshInstance, Config.ServerPath & "\serverconfig.xml", True)
+				Dim serverConfigFreshInstance As String = Config.Backup.OutputLocation & "\" & backupName.Replace(".zip", "") & "_" & Config.ServerConfigFilename
+				File.Copy(serverConfigFreshInstance, Config.ServerPath & "\" & Config.ServerConfigFilename, True)
 			End If
 
 			If chkRestoreCustomBatchFile.Checked = True Then
 				RestoreLog("Restoring custom start batch file...")
-				Dim batchFreshInstance As String = Config.Backup.OutputLocation & "\" & backupName.Replace(".zip", "") & "_server_start.bat"
-				File.Copy(batchFreshInstance, Config.ServerPath & "\server_start.bat", True)
+				Dim batchFreshInstance As String = Config.Backup.OutputLocation & "\" & backupName.Replace(".zip", "") & "rat_server_start.bat"
+				File.Copy(batchFreshInstance, CustomStartFile, True)
 			End If
 
 			If chkRestoreRATDB.Checked = True Then
@@ -144,13 +148,14 @@ Public Class FrmRestoreFromBackup
 			If chkRestoreRATSchedules.Checked = True Then
 				RestoreLog("Restoring RAT Schedule file...")
 				Dim scheduleFreshInstance As String = Config.Backup.OutputLocation & "\" & backupName.Replace(".zip", "") & "_schedule.dat"
-				File.Copy(scheduleFreshInstance, Config.ServerPath & "\_schedule.dat", True)
+				File.Copy(scheduleFreshInstance, GetRATDataFolder() & "\" & Config.DisplayName & "_schedule.dat", True)
 			End If
 
 			If chkRestoreRATCooldowns.Checked = True Then
 				RestoreLog("Restoring RAT Cooldown file...")
 				Dim cooldownFreshInstance As String = Config.Backup.OutputLocation & "\" & backupName.Replace(".zip", "") & "_cooldowns.dat"
-				File.Copy(cooldownFreshInstance, Config.ServerPath & "\cooldowns.dat", True)
+				File.Copy(cooldownFreshInstance, GetRATDataFolder() & "\" & Config.DisplayName & "_cooldowns.dat", True)
+				cooldown.Import()
 			End If
 
 			RestoreLog("Restore complete.")

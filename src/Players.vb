@@ -517,7 +517,7 @@ Module Players
 
     RATLog("Archiving Inactive Players: Begin", False, Nothing, False)
     If Server.Config.UserDataFolder <> "" Then
-      savegamefolder = Server.Config.UserDataFolder & "\" & Server.Config.GameWorld & "\" & Server.Config.GameName
+      savegamefolder = Server.Config.UserDataFolder & "\Saves\" & Server.Config.GameWorld & "\" & Server.Config.GameName
     Else
       savegamefolder = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) + "\7DaysToDie\Saves\" & Server.Config.GameWorld & "\" & Server.Config.GameName
     End If

@@ -9,7 +9,11 @@ Imports System.Threading
 Namespace RAT4
 Module commands
 
-    Dim dBot As _discord3 = frmMain.dBot
+    Private ReadOnly Property dBot As _discord3 ' the bot frmMain.NewBot made last
+        Get
+            Return frmMain.dBot
+        End Get
+    End Property
     Dim ratDB As DBSQLite._dbSQLite = frmMain.ratDB
     ''' <summary>
     ''' Get a list of params for the specified RAT command.  
@@ -294,9 +298,9 @@ Module commands
 
         Dim playerDR As DataTableReader
 
-        rawParams = cev.ParseAllTokens(rawParams, ev.PlayerInfo)
         Dim recParams As String() = rawParams.Split(":")
-        fullWhereClause = "SELECT * FROM players WHERE " & whereClause & whereClauseOptions
+        recParams(0) = cev.ParseAllTokens(recParams(0), ev.PlayerInfo) ' the template's {player_*} are each row's, filled below
+        fullWhereClause = "SELECT * FROM players LEFT JOIN players_rat USING (cross_id) WHERE " & whereClause & whereClauseOptions
 
         playerDR = ratDB.QueryResultsNew(fullWhereClause, sqlParams)
 
@@ -330,7 +334,7 @@ Module commands
                     tmpRecord = tmpRecord.Replace("{player_ping}", playerDR.Item("ping"))
                     tmpRecord = tmpRecord.Replace("{player_country}", playerDR.Item("country"))
                     tmpRecord = tmpRecord.Replace("{player_position}", playerDR.Item("pos"))
-                    tmpRecord = tmpRecord.Replace("{player_currency}", playerDR.Item("currency"))
+                    tmpRecord = tmpRecord.Replace("{player_currency}", playerDR.Item("bank_balance"))
 
                     message = message & tmpRecord & vbCrLf
                 End While
@@ -396,7 +400,7 @@ Module commands
 
         Try
 
-            Dim playerName As String = cev.GetEventVar("RAT_MESSAGE").Substring(cev.GetEventVar("RAT_MESSAGE").IndexOf(" ") + 1)
+            Dim playerName As String = cev.GetEventVar("chat_content").Substring(cev.GetEventVar("chat_content").IndexOf(" ") + 1)
             sqlStr = "SELECT last_seen FROM players WHERE player_name = @player_name"
             sqlParams.Add("player_name", playerName)
 

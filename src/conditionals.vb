@@ -12,7 +12,11 @@ Module conditionals
             Case "D" : Return GetEpochTime(DateTime.UtcNow.AddDays(CDbl(TE)))
         End Select
     End Function
-    Dim dBot As _discord3 = frmMain.dBot
+    Private ReadOnly Property dBot As _discord3 ' the bot frmMain.NewBot made last
+        Get
+            Return frmMain.dBot
+        End Get
+    End Property
     Friend Async Function StartProcess(ByVal ev As cev._event) As Task(Of Boolean)
         Dim RV As Boolean = False
         Dim Conditionals As String() = ev.Parameters.Split(New String() {vbNewLine}, StringSplitOptions.None)
@@ -103,7 +107,7 @@ Module conditionals
                         Case "HASFUNDS"
                             If HasFunds(ev) = False Then RV = True Else RV = False
                         Case "ISBLOODMOON"
-                            RV = GetEventVar("bloodmoon_now")
+                            RV = Not CBool(GetEventVar("bloodmoon_now"))
                         Case "ISGROUP"
                             Dim groups As String() = DataArray(1).Split(",")
                             RV = True

@@ -574,7 +574,7 @@ Partial Class frmEventImportExport
         RadListDataItem38.Text = "Server Shutdown Minute"
         RadListDataItem39.Text = "Server Shutdown Second"
         RadListDataItem40.Text = "Server Shutdown Now"
-        RadListDataItem41.Text = "Server Shutdown Cancel"
+        RadListDataItem41.Text = "Server Shutdown Canceled"
         RadListDataItem42.Text = "Server Up"
         RadListDataItem43.Text = "Text Match"
         RadListDataItem44.Enabled = False

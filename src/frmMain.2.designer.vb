@@ -2221,6 +2221,10 @@ Partial Class frmMain
         Me.niMain.TrayContextMenu = Me.niMainContext
         Me.niMain.TrayIcon = CType(resources.GetObject("niMain.TrayIcon"), System.Drawing.Icon)
         '
+        'toastManager
+        '
+        Me.toastManager.ToastNotifications.Add(New Telerik.WinControls.UI.RadToastNotification With {.Name = "RATRestart", .Xml = "<toast><visual><binding template=""ToastGeneric""><text>[title]</text><text>[line1]</text><text>[line2]</text><text>[line3]</text></binding></visual></toast>"})
+        '
         'niMainContext
         '
         Me.niMainContext.Items.AddRange(New Telerik.WinControls.RadItem() {Me.mnuNiShowRAT, Me.mnuNiCloseRAT})

@@ -72,6 +72,7 @@ Partial Public Class frmMain
 
     '   / NotifyI Icon Menu Events
     Private Sub mnuNiShowRAT_click(sender As Object, e As EventArgs) Handles mnuNiShowRAT.Click
+        Show()
         BringToFront()
         TopMost = True
         Activate()

@@ -170,7 +170,7 @@ Partial Public Class frmMain
         If Server.Config.Discord.Enabled = False Then
             lblSBDiscord.Image = ilStatusBar.Images("GrayLight.png")
         Else
-            If dBot.IsConnected() Then
+            If Not dBot.IsConnected() Then
                 SetStatusBarImage(lblSBDiscord, False)
             Else
                 SetStatusBarImage(lblSBDiscord, True)

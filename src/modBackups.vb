@@ -54,9 +54,9 @@ Module modBackups
                                 Exit For
                             Else
                                 zipFilesOnDisk += 1
-                                ' The names follow World_Game_Stamp.zip, so index 2 is the stamp
-                                ' of the run that made the archive.
-                                Dim backupFTimeStamp As String = fi.Name.Split("_")(2).Replace(".zip", "")
+                                ' The names follow World_Game_Stamp.zip, so what follows "World_Game_" is the
+                                ' stamp of the run that made the archive.
+                                Dim backupFTimeStamp As String = fi.Name.Substring((Config.GameWorld & "_" & Config.GameName & "_").Length).Replace(".zip", "")
 
                                 ' This pattern also matches the archive itself, so the archive and
                                 ' that run's single files are all removed together.
@@ -85,9 +85,9 @@ Module modBackups
                                 My.Computer.FileSystem.DeleteDirectory(BackupFolder & "\" & di.Name, Microsoft.VisualBasic.FileIO.DeleteDirectoryOption.DeleteAllContents)
 
                                 ' Same as the zip branch: the folder name is World_Game_Stamp, so
-                                ' index 2 is that run's stamp. It is used to remove the single
-                                ' files copied beside it.
-                                Dim backupFTimeStamp As String = di.Name.Split("_")(2).Replace(".zip", "")
+                                ' what follows "World_Game_" is that run's stamp. It is used to
+                                ' remove the single files copied beside it.
+                                Dim backupFTimeStamp As String = di.Name.Substring((Config.GameWorld & "_" & Config.GameName & "_").Length).Replace(".zip", "")
 
                                 Dim regexSearch = String.Format("*_{0}*.*", backupFTimeStamp)
 
@@ -134,12 +134,12 @@ Module modBackups
 
 
             Dim UserDataFolderLocation As String
-            ' With no user data folder set, the admin and web permission files are read from the
-            ' game's default Saves folder in the roaming profile.
+            ' The admin and web permission files are read from the game's Saves folder: the
+            ' user data folder's, or the default one in the roaming profile when none is set.
             If Config.UserDataFolder = "" Then
                 UserDataFolderLocation = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\7DaysToDie\Saves" & ""
             Else
-                UserDataFolderLocation = Config.UserDataFolder
+                UserDataFolderLocation = Config.UserDataFolder & "\Saves"
             End If
 
             Try
@@ -404,8 +404,67 @@ Module modBackups
 
     End Function
 
+    ''' <summary>
+    ''' Restores one archive of the backup folder: a save game (it holds Region/) into the save
+    ''' folder of the world and game named in the set name, or a game world (it holds map_info.xml)
+    ''' into the generated worlds folder. The target folder is emptied first.
+    ''' </summary>
     Friend Async Function Restore(ByVal filePath As String) As Task(Of Dictionary(Of String, String))
+        Dim feedback As New Dictionary(Of String, String)
+        Dim success As Boolean = True
+        Dim zipPath As String = Config.Backup.OutputLocation & "\" & filePath
+        Dim isGameWorld As Boolean = False
+        Dim isSaveGame As Boolean = False
 
+        Using archive As ZipArchive = ZipArchive.Open(zipPath)
+            For Each entry In archive.Entries
+                If Path.GetFileName(entry.Key) = "map_info.xml" Then
+                    isGameWorld = True
+                    Exit For
+                End If
+                If entry.Key.StartsWith("Region/") Then
+                    isSaveGame = True
+                    Exit For
+                End If
+            Next
+        End Using
+
+        If Not isSaveGame And Not isGameWorld Then
+            feedback.Add("success", False.ToString)
+            feedback.Add("error", "Unable to determine if ZIP file is a Save Game or World Save archive.")
+            Return feedback
+        End If
+
+        Dim targetPath As String
+        If isSaveGame Then
+            ' The set name is World_Game_Stamp.zip; the save folder is the one GetSavedGamesFolder uses.
+            Dim gameInfo As String() = filePath.Split("_")
+            If Config.UserDataFolder <> "" Then
+                targetPath = Config.UserDataFolder & "\Saves\" & gameInfo(0) & "\" & gameInfo(1)
+            Else
+                targetPath = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\7DaysToDie\Saves\" & gameInfo(0) & "\" & gameInfo(1)
+            End If
+        Else
+            targetPath = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\7DaysToDie\GeneratedWorlds\" & Config.GameWorld
+        End If
+
+        Await Task.Run(
+                Sub()
+                    Try
+                        If Directory.Exists(targetPath) Then Directory.Delete(targetPath, True)
+                        Using archive As ZipArchive = ZipArchive.Open(zipPath)
+                            archive.ExtractToDirectory(targetPath)
+                        End Using
+                    Catch ex As Exception
+                        feedback.Add("error", If(isSaveGame, "Error restoring save game", "Error restoring game world"))
+                        feedback.Add("error_details", ex.Message)
+                        success = False
+                    End Try
+                End Sub
+            )
+
+        feedback.Add("success", success.ToString)
+        Return feedback
     End Function
 
 End Module

@@ -214,6 +214,7 @@ Module timers
         Dim timerAction As String = thisTimer.Tag.ToString.ToUpper
 
         cooldown.Export()
+        cev.ProcessEvent("Timer Tick", timerAction)
     End Sub
     Private Sub DiscordReconnect(sender As Object, e As EventArgs)
         Dim thisTimer As Timer = sender

@@ -111,7 +111,6 @@ Namespace Telerik.WinControls.UI
 		Public Property ThemeName As String
 		Public Property ShowClearButton As Boolean
 		Public Property AutoScroll As Boolean
-		Public Property NullText As String
 		Public ReadOnly Property RootElement As RootRadElement
 			Get
 				If _root Is Nothing Then _root = New RootRadElement(Me)
@@ -190,17 +189,16 @@ Namespace Telerik.WinControls.UI
 		End Property
 	End Class
 
-	''' <summary>On/off switch; Value is True when on, and the caption shows OnText or OffText.</summary>
+	''' <summary>On/off switch; Value is True when on, and the caption shows ON or OFF.</summary>
 	Public Class RadToggleSwitch
 		Inherits CheckBox
 		Implements ISupportInitialize
-		Private _on As String = "ON", _off As String = "OFF"
 		Public Property ThemeName As String
 		Public Event ValueChanged As EventHandler
 		Public Sub New()
 			Appearance = Appearance.Button
 			TextAlign = ContentAlignment.MiddleCenter
-			MyBase.Text = _off
+			MyBase.Text = "OFF"
 		End Sub
 		Public Property Value As Boolean
 			Get
@@ -210,27 +208,9 @@ Namespace Telerik.WinControls.UI
 				Checked = value
 			End Set
 		End Property
-		Public Property OnText As String
-			Get
-				Return _on
-			End Get
-			Set(value As String)
-				_on = value
-				MyBase.Text = If(Checked, _on, _off)
-			End Set
-		End Property
-		Public Property OffText As String
-			Get
-				Return _off
-			End Get
-			Set(value As String)
-				_off = value
-				MyBase.Text = If(Checked, _on, _off)
-			End Set
-		End Property
 		Protected Overrides Sub OnCheckedChanged(e As EventArgs)
 			MyBase.OnCheckedChanged(e)
-			MyBase.Text = If(Checked, _on, _off)
+			MyBase.Text = If(Checked, "ON", "OFF")
 			RaiseEvent ValueChanged(Me, e)
 		End Sub
 		Public Sub BeginInit() Implements ISupportInitialize.BeginInit
@@ -405,10 +385,7 @@ Namespace Telerik.WinControls.UI
 
 	Public Enum StripViewButtons
 		None = 0
-		Scroll = 1
-		Close = 2
-		ItemList = 4
-		All = 255
+		All = -1
 	End Enum
 
 	Public Class RadPageViewElement
@@ -490,7 +467,6 @@ Namespace Telerik.WinControls.UI
 		Private _chosen As Boolean
 		Public Property ThemeName As String
 		Public Property DefaultPage As RadPageViewPage
-		Public Event SelectedPageChanged As EventHandler
 		Public Sub New()
 			Pages = New RadPageViewPageCollection(Me)
 			ViewElement = New RadPageViewStripElement With {.Parent = _root}
@@ -514,10 +490,6 @@ Namespace Telerik.WinControls.UI
 		Protected Overrides Sub OnCreateControl()
 			MyBase.OnCreateControl()
 			If Not _chosen AndAlso DefaultPage IsNot Nothing AndAlso TabPages.Contains(DefaultPage) Then SelectedTab = DefaultPage
-		End Sub
-		Protected Overrides Sub OnSelectedIndexChanged(e As EventArgs)
-			MyBase.OnSelectedIndexChanged(e)
-			RaiseEvent SelectedPageChanged(Me, e)
 		End Sub
 		Public Sub BeginInit() Implements ISupportInitialize.BeginInit
 			SuspendLayout()

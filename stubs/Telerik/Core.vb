@@ -30,8 +30,6 @@ Namespace Telerik.WinControls
 	End Enum
 	Public Enum RadGridViewBeginEditMode
 		BeginEditOnKeystroke
-		BeginEditOnKeystrokeOrF2
-		BeginEditOnF2
 		BeginEditProgrammatically
 	End Enum
 	Public Enum GradientStyles
@@ -41,7 +39,6 @@ Namespace Telerik.WinControls
 	<Flags> Public Enum ValueResetFlags
 		None = 0
 		Local = 1
-		All = 255
 	End Enum
 
 	''' <summary>Key of a styled element value, used with RadElement.ResetValue.</summary>
@@ -562,14 +559,12 @@ Namespace Telerik.WinControls.UI
 				Return DialogForm
 			End Get
 		End Property
-		Public Property FileNames As String() = {}
 		Protected Overrides Function CreateDialog() As CommonDialog
 			Return New OpenFileDialog()
 		End Function
 		Protected Overrides Sub ReadBack(d As CommonDialog)
 			With DirectCast(d, OpenFileDialog)
 				FileName = .FileName
-				FileNames = .FileNames
 				FilterIndex = .FilterIndex
 			End With
 		End Sub

@@ -10,27 +10,12 @@ Namespace Telerik.WinControls.Data
 		None
 		IsEqualTo
 		IsNotEqualTo
-		IsLessThan
-		IsLessThanOrEqualTo
-		IsGreaterThan
-		IsGreaterThanOrEqualTo
 		Contains
-		NotContains
-		StartsWith
-		EndsWith
-		IsNull
-		IsNotNull
 	End Enum
 
 	Public Class SortDescriptor
 		Public Property PropertyName As String
 		Public Property Direction As ListSortDirection = ListSortDirection.Ascending
-		Public Sub New()
-		End Sub
-		Public Sub New(propertyName As String, direction As ListSortDirection)
-			Me.PropertyName = propertyName
-			Me.Direction = direction
-		End Sub
 	End Class
 
 	''' <summary>Keeps the rows whose value in PropertyName passes Operator with Value.</summary>
@@ -39,13 +24,6 @@ Namespace Telerik.WinControls.Data
 		Public Property [Operator] As FilterOperator = FilterOperator.IsEqualTo
 		Public Property Value As Object
 		Public Property IsFilterEditor As Boolean
-		Public Sub New()
-		End Sub
-		Public Sub New(propertyName As String, op As FilterOperator, value As Object)
-			Me.PropertyName = propertyName
-			[Operator] = op
-			Me.Value = value
-		End Sub
 		''' <summary>Compares two cell values as numbers when both are numbers, else as text (empty first).</summary>
 		Public Shared Function CompareValues(v1 As Object, v2 As Object) As Integer
 			Dim a As String = If(v1 Is Nothing OrElse IsDBNull(v1), "", v1.ToString())
@@ -54,23 +32,11 @@ Namespace Telerik.WinControls.Data
 			Return If(Double.TryParse(a, x) AndAlso Double.TryParse(b, y), x.CompareTo(y), String.Compare(a, b, StringComparison.OrdinalIgnoreCase))
 		End Function
 		Public Function Matches(cellValue As Object) As Boolean
-			If IsDBNull(cellValue) Then cellValue = Nothing
-			Dim a As String = If(cellValue Is Nothing, "", cellValue.ToString())
-			Dim b As String = If(Value Is Nothing OrElse IsDBNull(Value), "", Value.ToString())
 			Dim c As Integer = CompareValues(cellValue, Value)
 			Select Case [Operator]
 				Case FilterOperator.IsEqualTo : Return c = 0
 				Case FilterOperator.IsNotEqualTo : Return c <> 0
-				Case FilterOperator.IsLessThan : Return c < 0
-				Case FilterOperator.IsLessThanOrEqualTo : Return c <= 0
-				Case FilterOperator.IsGreaterThan : Return c > 0
-				Case FilterOperator.IsGreaterThanOrEqualTo : Return c >= 0
-				Case FilterOperator.Contains : Return a.IndexOf(b, StringComparison.OrdinalIgnoreCase) >= 0
-				Case FilterOperator.NotContains : Return a.IndexOf(b, StringComparison.OrdinalIgnoreCase) < 0
-				Case FilterOperator.StartsWith : Return a.StartsWith(b, StringComparison.OrdinalIgnoreCase)
-				Case FilterOperator.EndsWith : Return a.EndsWith(b, StringComparison.OrdinalIgnoreCase)
-				Case FilterOperator.IsNull : Return cellValue Is Nothing
-				Case FilterOperator.IsNotNull : Return cellValue IsNot Nothing
+				Case FilterOperator.Contains : Return If(cellValue, "").ToString().IndexOf(If(Value, "").ToString(), StringComparison.OrdinalIgnoreCase) >= 0
 			End Select
 			Return True
 		End Function
@@ -139,11 +105,6 @@ Namespace Telerik.WinControls.UI
 			ColumnInfo = column
 			RowInfo = row
 		End Sub
-		Public ReadOnly Property Value As Object
-			Get
-				Return If(RowInfo Is Nothing OrElse ColumnInfo Is Nothing, Nothing, RowInfo.Cells(ColumnInfo.Name)?.Value)
-			End Get
-		End Property
 	End Class
 	Public Class GridHeaderCellElement
 		Inherits GridCellElement
@@ -177,16 +138,6 @@ Namespace Telerik.WinControls.UI
 			Me.Column = column
 			Me.Value = value
 		End Sub
-		Public ReadOnly Property RowIndex As Integer
-			Get
-				Return If(Row Is Nothing, -1, Row.Index)
-			End Get
-		End Property
-		Public ReadOnly Property ColumnIndex As Integer
-			Get
-				Return If(Column Is Nothing, -1, Column.Index)
-			End Get
-		End Property
 	End Class
 	Public Delegate Sub GridViewCellEventHandler(sender As Object, e As GridViewCellEventArgs)
 	Public Delegate Sub ToolTipTextNeededEventHandler(sender As Object, e As ToolTipTextNeededEventArgs)
@@ -199,7 +150,6 @@ Namespace Telerik.WinControls.UI
 		Public Property AllowGroup As Boolean = True
 		Public Property AllowHide As Boolean = True
 		Public Property AllowReorder As Boolean = True
-		Public Property AllowSort As Boolean = True
 		Public Property EnableExpressionEditor As Boolean
 		Public Property VisibleInColumnChooser As Boolean = True
 		Public Property StretchVertically As Boolean
@@ -303,11 +253,6 @@ Namespace Telerik.WinControls.UI
 		Public Sub New()
 			MyBase.New(New DataGridViewTextBoxCell())
 		End Sub
-		Public Sub New(name As String)
-			Me.New()
-			Me.Name = name
-			FieldName = name
-		End Sub
 		Protected Sub New(cell As DataGridViewCell)
 			MyBase.New(cell)
 		End Sub
@@ -322,14 +267,6 @@ Namespace Telerik.WinControls.UI
 		Public Sub New()
 			ValueType = GetType(Date)
 		End Sub
-		Public Property FormatString As String
-			Get
-				Return DefaultCellStyle.Format
-			End Get
-			Set(value As String)
-				DefaultCellStyle.Format = value
-			End Set
-		End Property
 	End Class
 
 	Public Class GridViewCheckBoxColumn
@@ -396,21 +333,9 @@ Namespace Telerik.WinControls.UI
 				Return TryCast(c, GridViewDataColumn)
 			End Get
 		End Property
-		Public Sub Add(column As GridViewColumn)
-			Base.Add(column)
-		End Sub
 		Public Sub AddRange(ParamArray columns As GridViewColumn())
 			Base.AddRange(columns)
 		End Sub
-		Public Sub Remove(column As GridViewColumn)
-			Base.Remove(column)
-		End Sub
-		Public Sub Clear()
-			Base.Clear()
-		End Sub
-		Public Function Contains(name As String) As Boolean
-			Return Base.Contains(name)
-		End Function
 		Public Function GetEnumerator() As IEnumerator(Of GridViewDataColumn) Implements IEnumerable(Of GridViewDataColumn).GetEnumerator
 			Return Base.OfType(Of GridViewDataColumn)().ToList().GetEnumerator()
 		End Function
@@ -465,22 +390,6 @@ Namespace Telerik.WinControls.UI
 				Return New GridViewCellInfoCollection(Me)
 			End Get
 		End Property
-		Public Property IsVisible As Boolean
-			Get
-				Return Visible
-			End Get
-			Set(value As Boolean)
-				Visible = value
-			End Set
-		End Property
-		Public Property IsCurrent As Boolean
-			Get
-				Return DataGridView IsNot Nothing AndAlso DataGridView.CurrentRow Is Me
-			End Get
-			Set(value As Boolean)
-				If value AndAlso Grid IsNot Nothing Then Grid.CurrentRow = Me
-			End Set
-		End Property
 	End Class
 
 	Public Class GridViewDataRowInfo
@@ -497,11 +406,6 @@ Namespace Telerik.WinControls.UI
 		Friend Sub New(grid As RadGridView)
 			Me.Grid = grid
 		End Sub
-		Public ReadOnly Property Rows As DataGridViewRowCollection
-			Get
-				Return Grid.Rows
-			End Get
-		End Property
 	End Class
 
 	Public Class TableViewDefinition
@@ -535,11 +439,6 @@ Namespace Telerik.WinControls.UI
 		Public ReadOnly Property SortDescriptors As RadCollection(Of SortDescriptor)
 			Get
 				Return _grid.SortDescriptors
-			End Get
-		End Property
-		Public ReadOnly Property FilterDescriptors As RadCollection(Of FilterDescriptor)
-			Get
-				Return _grid.FilterDescriptors
 			End Get
 		End Property
 		Public Property AllowAddNewRow As Boolean
@@ -874,6 +773,7 @@ Namespace Telerik.WinControls.UI
 
 		''' <summary>Applies the sort, the filter and the current page to all rows.</summary>
 		Public Sub RefreshView()
+			_sortQueued = False
 			If _updates > 0 Then
 				_dirty = True
 				Return
@@ -928,7 +828,6 @@ Namespace Telerik.WinControls.UI
 			row.Visible = visible
 		End Sub
 		Private Sub ApplySort()
-			_sortQueued = False
 			Dim d = SortDescriptors.FirstOrDefault()
 			Dim col As DataGridViewColumn = If(d Is Nothing, SortedColumn, Columns(d.PropertyName))
 			If col Is Nothing OrElse Rows.Count < 2 OrElse IsCurrentCellInEditMode Then Return
@@ -948,6 +847,19 @@ Namespace Telerik.WinControls.UI
 				Return _cmp(x, y)
 			End Function
 		End Class
+
+		''' <summary>A sort made by clicking a column header becomes the grid's sort descriptor.</summary>
+		Protected Overrides Sub OnSorted(e As EventArgs)
+			MyBase.OnSorted(e)
+			If SortedColumn Is Nothing Then Return
+			Dim dir As ListSortDirection = If(SortOrder = SortOrder.Descending, ListSortDirection.Descending, ListSortDirection.Ascending)
+			Dim d = SortDescriptors.FirstOrDefault()
+			If d IsNot Nothing AndAlso d.PropertyName = SortedColumn.Name AndAlso d.Direction = dir Then Return
+			BeginUpdate()
+			SortDescriptors.Clear()
+			SortDescriptors.Add(New SortDescriptor With {.PropertyName = SortedColumn.Name, .Direction = dir})
+			EndUpdate()
+		End Sub
 
 		Protected Overrides Sub OnRowsAdded(e As DataGridViewRowsAddedEventArgs)
 			MyBase.OnRowsAdded(e)
@@ -1055,8 +967,6 @@ Namespace Telerik.WinControls.UI.Export
 	''' <summary>Writes the grid's visible columns and rows to a CSV file.</summary>
 	Public Class ExportToCSV
 		Private ReadOnly _grid As RadGridView
-		Public Property FileExtension As String = "csv"
-		Public Property ExportVisualSettings As Boolean
 		Public Sub New(grid As RadGridView)
 			_grid = grid
 		End Sub

@@ -13,7 +13,6 @@ Namespace Telerik.WinControls.UI
 	Public Enum ScrollState
 		AutoHide
 		AlwaysHide
-		AlwaysShow
 	End Enum
 
 	''' <summary>An entry of a drop-down or list; the list shows its Text.</summary>
@@ -21,8 +20,6 @@ Namespace Telerik.WinControls.UI
 		Public Property Text As String = ""
 		Public Property Value As Object
 		Public Property Tag As Object
-		Public Property Name As String
-		Public Property Image As Image
 		Public Property Enabled As Boolean = True
 		Public Property DataBoundItem As Object
 		Friend Owner As Object
@@ -60,9 +57,7 @@ Namespace Telerik.WinControls.UI
 
 	Public Class ListViewDataItem
 		Public Property Text As String = ""
-		Public Property Value As Object
 		Public Property Tag As Object
-		Public Property Enabled As Boolean = True
 		Public Sub New()
 		End Sub
 		Public Sub New(text As String)
@@ -229,7 +224,6 @@ Namespace Telerik.WinControls.UI
 		Public Property DropDownMinSize As Size
 		Public Property DropDownAnimationEnabled As Boolean
 		Public Property ShowItemToolTips As Boolean
-		Public Property NullText As String
 		Public Shadows Event SelectedIndexChanged As PositionChangedEventHandler
 		Public Event VisualListItemFormatting As VisualListItemFormattingEventHandler
 		Public Sub New()
@@ -334,7 +328,7 @@ Namespace Telerik.WinControls.UI
 			Items = New RadListDataItemCollection(MyBase.Items, Me)
 		End Sub
 		Public Shadows ReadOnly Property Items As RadListDataItemCollection
-		Public ReadOnly Property CheckedItems As IList(Of RadCheckedListDataItem)
+		Private ReadOnly Property CheckedItems As IList(Of RadCheckedListDataItem)
 			Get
 				Return Items.OfType(Of RadCheckedListDataItem).Where(Function(i) i.Checked).ToList()
 			End Get
@@ -387,7 +381,6 @@ Namespace Telerik.WinControls.UI
 		Implements ISupportInitialize
 		Public Property ThemeName As String
 		Public Shadows Event SelectedIndexChanged As PositionChangedEventHandler
-		Public Event SelectedItemChanged As EventHandler
 		Public Sub New()
 			Items = New RadListDataItemCollection(MyBase.Items, Me)
 		End Sub
@@ -429,7 +422,6 @@ Namespace Telerik.WinControls.UI
 		Protected Overrides Sub OnSelectedIndexChanged(e As EventArgs)
 			MyBase.OnSelectedIndexChanged(e)
 			RaiseEvent SelectedIndexChanged(Me, New Data.PositionChangedEventArgs(SelectedIndex))
-			RaiseEvent SelectedItemChanged(Me, e)
 		End Sub
 		Public Sub BeginInit() Implements ISupportInitialize.BeginInit
 			BeginUpdate()

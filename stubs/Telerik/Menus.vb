@@ -61,8 +61,6 @@ Namespace Telerik.WinControls.UI
 		Protected Overrides Function CreateItem() As ToolStripItem
 			Return New ToolStripComboBox()
 		End Function
-		Protected Overrides Sub HookClick(item As ToolStripItem)
-		End Sub
 		Public ReadOnly Property ComboBoxElement As RadDropDownListElement
 		Public ReadOnly Property Items As RadListDataItemCollection
 			Get
@@ -79,7 +77,6 @@ Namespace Telerik.WinControls.UI
 		Inherits Component
 		Private _source As Object
 		Public Event DropDownOpening As CancelEventHandler
-		Public Event DropDownClosed As EventHandler
 		Public Sub New()
 			DropDown = New ContextMenuStrip()
 			Items = New RadItemOwnerCollection(Nothing, DropDown.Items)
@@ -87,7 +84,6 @@ Namespace Telerik.WinControls.UI
 											 RaiseEvent DropDownOpening(If(_source, Me), e)
 											 _source = Nothing
 										 End Sub
-			AddHandler DropDown.Closed, Sub(s, e) RaiseEvent DropDownClosed(Me, EventArgs.Empty)
 		End Sub
 		Public Sub New(container As IContainer)
 			Me.New()
@@ -95,14 +91,10 @@ Namespace Telerik.WinControls.UI
 		End Sub
 		Public ReadOnly Property DropDown As ContextMenuStrip
 		Public ReadOnly Property Items As RadItemOwnerCollection
-		Public Property ThemeName As String
 		Public Sub Show(control As Control, location As Point)
 			Dim label = TryCast(control, RadLabel)
 			_source = If(label IsNot Nothing, CObj(label.LabelElement), control)
 			DropDown.Show(control, location)
-		End Sub
-		Public Sub Show(screenLocation As Point)
-			DropDown.Show(screenLocation)
 		End Sub
 		Protected Overrides Sub Dispose(disposing As Boolean)
 			If disposing Then DropDown.Dispose()
@@ -121,7 +113,7 @@ Namespace Telerik.WinControls.UI
 			_menus(control) = menu
 			AddHandler control.MouseUp, AddressOf OnMouseUp
 		End Sub
-		Public Function GetRadContextMenu(control As Control) As RadContextMenu
+		Private Function GetRadContextMenu(control As Control) As RadContextMenu
 			Dim m As RadContextMenu = Nothing
 			_menus.TryGetValue(control, m)
 			Return m
@@ -284,15 +276,9 @@ Namespace Telerik.WinControls.UI
 
 	Public Class CommandBarTextBox
 		Inherits RadCommandBarBaseItem
-		Public Event TextChanged As EventHandler
-		Public Sub New()
-			AddHandler ToolStripItem.TextChanged, Sub(s, e) RaiseEvent TextChanged(Me, e)
-		End Sub
 		Protected Overrides Function CreateItem() As ToolStripItem
 			Return New ToolStripTextBox()
 		End Function
-		Protected Overrides Sub HookClick(item As ToolStripItem)
-		End Sub
 	End Class
 
 	''' <summary>A button that stays pressed while its ToggleState is On.</summary>
@@ -311,14 +297,6 @@ Namespace Telerik.WinControls.UI
 			End Get
 			Set(value As ToggleState)
 				DirectCast(ToolStripItem, ToolStripButton).Checked = (value = ToggleState.On)
-			End Set
-		End Property
-		Public Property IsChecked As Boolean
-			Get
-				Return ToggleState = ToggleState.On
-			End Get
-			Set(value As Boolean)
-				ToggleState = If(value, ToggleState.On, ToggleState.Off)
 			End Set
 		End Property
 	End Class
@@ -364,14 +342,7 @@ Namespace Telerik.WinControls.UI
 		Protected Overrides Function CreateItem() As ToolStripItem
 			Return New ToolStripComboBox()
 		End Function
-		Protected Overrides Sub HookClick(item As ToolStripItem)
-		End Sub
 		Public ReadOnly Property ListElement As RadDropDownListElement
-		Public ReadOnly Property DropDownListElement As RadDropDownListElement
-			Get
-				Return ListElement
-			End Get
-		End Property
 		Public ReadOnly Property Items As RadListDataItemCollection
 			Get
 				Return ListElement.Items
@@ -414,14 +385,8 @@ Namespace Telerik.WinControls.UI
 	''' <summary>Tray icon; TrayContextMenu opens on right-click.</summary>
 	Public Class RadNotifyIcon
 		Inherits Component
-		Private ReadOnly _icon As New NotifyIcon()
+		Private ReadOnly _icon As New NotifyIcon() With {.Visible = True}
 		Private _menu As RadContextMenu
-		Public Event Click As EventHandler
-		Public Event DoubleClick As EventHandler
-		Public Sub New()
-			AddHandler _icon.Click, Sub(s, e) RaiseEvent Click(Me, e)
-			AddHandler _icon.DoubleClick, Sub(s, e) RaiseEvent DoubleClick(Me, e)
-		End Sub
 		Public Property TrayIcon As Icon
 			Get
 				Return _icon.Icon
@@ -482,7 +447,7 @@ Namespace Telerik.WinControls.UI
 			container?.Add(Me)
 		End Sub
 		Public ReadOnly Property ToastNotifications As New RadToastNotificationCollection
-		Public Property Duration As Integer = 6000
+		Private Const Duration As Integer = 6000
 
 		Public Sub ShowNotification(name As String)
 			Dim toast As RadToastNotification = ToastNotifications(name)
@@ -501,7 +466,7 @@ Namespace Telerik.WinControls.UI
 			f.Controls.Add(l)
 			Dim area As Rectangle = Screen.PrimaryScreen.WorkingArea
 			f.Location = New Point(area.Right - f.Width - 8, area.Bottom - f.Height - 8)
-			Dim t As New Timer With {.Interval = Math.Max(1000, Duration)}
+			Dim t As New Timer With {.Interval = Duration}
 			AddHandler t.Tick, Sub()
 								   t.Dispose()
 								   f.Close()
@@ -515,13 +480,6 @@ Namespace Telerik.WinControls.UI
 	Public Class RadToastNotification
 		Public Property Name As String = ""
 		Public Property Xml As String = ""
-		Public Property Tag As Object
-		Public Sub New()
-		End Sub
-		Public Sub New(name As String, xml As String)
-			Me.Name = name
-			Me.Xml = xml
-		End Sub
 		''' <summary>The text elements of the toast XML (or the raw text when it is not XML).</summary>
 		Friend Function GetLines() As List(Of String)
 			Try
