@@ -69,13 +69,14 @@ Public Class FrmEventEditor
         End If
 
         Dim sql As String
+        ' Conditionals and script lines are CRLF-separated, whatever line ends the text box gives.
         Dim params As New Dictionary(Of String, Object) From {
             {"enabled", If(chkEnabled.Checked, 1, 0)},
             {"name", txtName.Text},
             {"type", cmbType.Text},
             {"description", txtDescription.Text},
-            {"parameters", txtConditionals.Text},
-            {"script", txtScript.Text},
+            {"parameters", txtConditionals.Text.Replace(vbCrLf, vbLf).Replace(vbLf, vbCrLf)},
+            {"script", txtScript.Text.Replace(vbCrLf, vbLf).Replace(vbLf, vbCrLf)},
             {"event_order", CInt(Val(txtOrder.Text))}
             }
         With frmMain.ratDB

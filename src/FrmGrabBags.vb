@@ -150,6 +150,7 @@ Public Class FrmGrabBags
         ' Values follow the designer's column order. An itemId of 0 makes SaveItem insert the row;
         ' the new item starts enabled with quality and quantity of 1 to 1 and a 10 percent chance.
         gridBagContents.Rows.Add(0, CurrentBagId, True, itemCode, itemName, 1, 1, 1, 1, 10)
+        gridBagContents.CurrentRow = gridBagContents.Rows(gridBagContents.Rows.Count - 1)
         SaveCurrentBagItem()
     End Sub
     Private Sub gridItems_DoubleClick(sender As Object, e As EventArgs) Handles gridItems.DoubleClick
@@ -208,7 +209,7 @@ Public Class FrmGrabBags
         bagItem.QualityMax = gridBagContents.CurrentRow.Cells("itemQualityMax").Value
         bagItem.QuantityMin = gridBagContents.CurrentRow.Cells("itemQuantityMin").Value
         bagItem.QuantityMax = gridBagContents.CurrentRow.Cells("itemQuantityMax").Value
-        bagItem.Chance = gridBagContents.CurrentRow.Cells("ItemPerChance").Value
+        bagItem.Chance = gridBagContents.CurrentRow.Cells("itemPerChance").Value
         bagItem.Enabled = gridBagContents.CurrentRow.Cells("itemEnabled").Value
 
         SaveItem(bagItem)

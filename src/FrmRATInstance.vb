@@ -15,6 +15,14 @@ Public Class FrmRATInstance
         txtGameServerPath.Text = Server.Config.ServerPath
         txtDestinationGameServerFolder.Text = "D:\devtest"
         txtNewDBPath.Text = dataFolder & "\7d2d_rat4_" & timestamp & ".db"
+        ' The clean DB the program ships is made from the schema when the data folder has none yet.
+        Dim cleanDB As String = (dataFolder & "\7d2d_rat4_clean.db").Replace("\"c, Path.DirectorySeparatorChar)
+        If Not File.Exists(cleanDB) Then
+            Using conn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & cleanDB & ";Version=3;"), cmd As New Mono.Data.Sqlite.SqliteCommand(File.ReadAllText(Application.StartupPath & "\support_files\schema.sql"), conn)
+                conn.Open()
+                cmd.ExecuteNonQuery()
+            End Using
+        End If
     End Sub
 
     Private Sub RadButton1_Click(sender As Object, e As EventArgs) Handles btnCreateInstance.Click
@@ -132,7 +140,7 @@ Public Class FrmRATInstance
             ' desktop is opened and overwritten by Save.
             Dim shortcut As Object = shell.CreateShortcut(Environment.GetFolderPath(Environment.SpecialFolder.Desktop) & "\" & txtDesktopShortcutName.Text & ".lnk")
             shortcut.TargetPath = """" & Application.ExecutablePath & """"
-            shortcut.Arguments = """ -db=""" & newDBPath & """"c
+            shortcut.Arguments = "-db=""" & newDBPath & """"c
             shortcut.WorkingDirectory = Application.StartupPath
             shortcut.WindowStyle = 1 ' Normal window
             shortcut.Save()

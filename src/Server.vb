@@ -494,7 +494,7 @@ Module Server
         If My.Settings.UseCustomServerStartup = True Then
             ' The custom batch file gets no log file or config file arguments, and the server
             ' config is not written for it.
-            psInfo.FileName = CustomStartFile
+            psInfo.FileName = CustomStartFile.Replace("\"c, Path.DirectorySeparatorChar)
         Else
             ' check that logs folder exists before starts
             If Not Directory.Exists(Config.ServerPath & "\logs") Then
@@ -514,7 +514,7 @@ Module Server
             Dim configfile As String = "-configfile=" & Config.ServerConfigFilename
 
 
-            psInfo.FileName = Config.ServerPath & "\" & Config.ServerExecutableName
+            psInfo.FileName = Path.Combine(Config.ServerPath, Config.ServerExecutableName)
             ' The config file is written before the process starts, so the server reads the
             ' freshly written file.
             If Config.WriteServerConfigOnStart = True Then serverConfigFile.WriteServerConfigFile(Nothing, Nothing, Nothing)
@@ -706,9 +706,9 @@ Module Server
             Else
                 Dim aProcess As Process
                 ' GetProcessById throws when no process has the id; the Catch turns that into not
-                ' running.
+                ' running. Under Mono it still returns a child that has exited, hence HasExited.
                 aProcess = Process.GetProcessById(Config.Current.ProcessId)
-                serverIsRunning = If(IsNothing(aProcess), 0, 1)
+                serverIsRunning = Not IsNothing(aProcess) AndAlso Not aProcess.HasExited
             End If
         Catch
             serverIsRunning = False
@@ -720,7 +720,7 @@ Module Server
 
             serverExecutableName = serverExecutableName.Replace(".exe", "")
             For Each psRtn In processes
-                If psRtn.ProcessName = serverExecutableName Then
+                If RunsExecutable(psRtn, serverExecutableName) Then
                     serverIsRunning = True
                     Config.Current.ProcessId = psRtn.Id
                     Exit For
@@ -744,6 +744,21 @@ Module Server
         Return serverIsRunning
 
 
+    End Function
+
+    ''' <summary>
+    ''' Whether the process runs the executable (name without ".exe"). Under Mono a managed server's
+    ''' process is named after the runtime; its command line names the .exe it runs. A process that
+    ''' ends while the list is read runs nothing.
+    ''' </summary>
+    Private Function RunsExecutable(aProcess As Process, executableName As String) As Boolean
+        Try
+            If aProcess.ProcessName = executableName Then Return True
+            Dim cmdLine As String = "/proc/" & aProcess.Id & "/cmdline"
+            Return File.Exists(cmdLine) AndAlso File.ReadAllText(cmdLine).Split(ChrW(0)).Any(Function(a) a.EndsWith(executableName & ".exe", StringComparison.OrdinalIgnoreCase))
+        Catch ex As InvalidOperationException
+            Return False
+        End Try
     End Function
 
     ''' <summary>
@@ -808,7 +823,7 @@ Module Server
 
         Dim InstallComplete As Boolean = False
 
-        If Not SteamCMDPath.EndsWith("\") Then SteamCMDPath = SteamCMDPath & "\"
+        If Not SteamCMDPath.EndsWith(Path.DirectorySeparatorChar) Then SteamCMDPath = SteamCMDPath & Path.DirectorySeparatorChar
 
         Dim aProcess As Process = New Process
 
@@ -905,7 +920,7 @@ Module Server
 
         Dim result = False
 
-        If Not steamCMDPath.EndsWith("\") Then steamCMDPath = steamCMDPath & "\"
+        If Not steamCMDPath.EndsWith(Path.DirectorySeparatorChar) Then steamCMDPath = steamCMDPath & Path.DirectorySeparatorChar
 
         Dim psInfo As New ProcessStartInfo(steamCMDPath & "SteamCMD.exe")
 

@@ -17,7 +17,7 @@ Partial Public Class frmMain
     End Function
 
     Friend Async Sub AppendTelnetOutput(outputText As String) Handles telCon.OnTelnetMessageReceived
-        If txtRawTelnet.InvokeRequired Then
+        If InvokeRequired Then ' the form's: a control on a tab not yet shown answers False under Mono
             Try
                 ' Reruns this handler on the UI thread, since the telnet event can fire on another
                 ' thread.

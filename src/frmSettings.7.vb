@@ -8,7 +8,6 @@ Partial Public Class frmSettings
 
 	Private Sub menuReloadSettings_Click(sender As Object, e As EventArgs) Handles menuReloadSettings.Click
 		Server.GetServerInfo()
-		My.Settings.Reload()
 		DisplaySettings()
 	End Sub
 

@@ -61,9 +61,9 @@ Partial Class frmSettings
         Me.swRemoteAutoReconnect = New RadToggleSwitch With {.Name = "swRemoteAutoReconnect", .Location = New Point(220, 200), .Size = New Size(60, 22)}
         Me.RadLabel10 = New RadLabel With {.Name = "RadLabel10", .Location = New Point(10, 230), .Size = New Size(200, 20), .Text = "Connect on startup"}
         Me.swRemoteAutoConnectOnStartup = New RadToggleSwitch With {.Name = "swRemoteAutoConnectOnStartup", .Location = New Point(220, 228), .Size = New Size(60, 22)}
-        Me.RadLabel11 = New RadLabel With {.Name = "RadLabel11", .Location = New Point(10, 258), .Size = New Size(200, 20), .Text = "Override server settings (use these settings, not the game's)"}
+        Me.RadLabel11 = New RadLabel With {.Name = "RadLabel11", .Location = New Point(10, 258), .Size = New Size(200, 20), .Text = "Override server settings"}
         Me.swRemoteOverride = New RadToggleSwitch With {.Name = "swRemoteOverride", .Location = New Point(220, 256), .Size = New Size(60, 22)}
-        Me.RadLabel12 = New RadLabel With {.Name = "RadLabel12", .Location = New Point(10, 286), .Size = New Size(200, 20), .Text = "Commands sent on connect (one per line)"}
+        Me.RadLabel12 = New RadLabel With {.Name = "RadLabel12", .Location = New Point(10, 286), .Size = New Size(200, 20), .Text = "Commands sent on connect"}
         Me.txtRemoteOnConnectionCommands = New RadTextBox With {.Name = "txtRemoteOnConnectionCommands", .Location = New Point(220, 284), .Size = New Size(380, 80), .Multiline = True, .AcceptsReturn = True, .ScrollBars = ScrollBars.Vertical}
         'settingsLocalServerTab
         Me.settingsLocalServerTab = New RadPageViewPage With {.Name = "settingsLocalServerTab", .Text = "Local Server", .AutoScroll = True}
@@ -153,9 +153,9 @@ Partial Class frmSettings
         Me.RadLabel46 = New RadLabel With {.Name = "RadLabel46", .Location = New Point(10, 90), .Size = New Size(200, 20), .Text = "Telnet password"}
         Me.txtTelnetPassword = New RadTextBox With {.Name = "txtTelnetPassword", .Location = New Point(220, 88), .Size = New Size(220, 22), .UseSystemPasswordChar = True}
         Me.btnShowTelnetPassword = New RadButton With {.Name = "btnShowTelnetPassword", .Location = New Point(446, 88), .Size = New Size(70, 22), .Text = "Show"}
-        Me.RadLabel47 = New RadLabel With {.Name = "RadLabel47", .Location = New Point(10, 118), .Size = New Size(200, 20), .Text = "Failed login limit (attempts)"}
+        Me.RadLabel47 = New RadLabel With {.Name = "RadLabel47", .Location = New Point(10, 118), .Size = New Size(200, 20), .Text = "Failed login limit"}
         Me.nudTelnetMaxConnectionAttempts = New RadSpinEditor With {.Name = "nudTelnetMaxConnectionAttempts", .Location = New Point(220, 116), .Size = New Size(100, 22), .Minimum = 0, .Maximum = 1000000}
-        Me.RadLabel48 = New RadLabel With {.Name = "RadLabel48", .Location = New Point(10, 146), .Size = New Size(200, 20), .Text = "Block failed logins for (seconds)"}
+        Me.RadLabel48 = New RadLabel With {.Name = "RadLabel48", .Location = New Point(10, 146), .Size = New Size(200, 20), .Text = "Block failed logins for"}
         Me.nudTelnetBlockFailedConnectionsFor = New RadSpinEditor With {.Name = "nudTelnetBlockFailedConnectionsFor", .Location = New Point(220, 144), .Size = New Size(100, 22), .Minimum = 0, .Maximum = 1000000}
         Me.RadLabel49 = New RadLabel With {.Name = "RadLabel49", .Location = New Point(10, 174), .Size = New Size(200, 20), .Text = "Terminal window"}
         Me.swTelnetShowTerminalWindow = New RadToggleSwitch With {.Name = "swTelnetShowTerminalWindow", .Location = New Point(220, 172), .Size = New Size(60, 22)}
@@ -200,15 +200,15 @@ Partial Class frmSettings
         Me.cmbServerDifficulty.Items.AddRange(New RadListDataItem() {New RadListDataItem("Scavenger"), New RadListDataItem("Adventurer"), New RadListDataItem("Nomad"), New RadListDataItem("Warrior"), New RadListDataItem("Survivalist"), New RadListDataItem("Insane")})
         Me.RadLabel65 = New RadLabel With {.Name = "RadLabel65", .Location = New Point(10, 90), .Size = New Size(200, 20), .Text = "Day length (real minutes)"}
         Me.nudServerDayLength = New RadSpinEditor With {.Name = "nudServerDayLength", .Location = New Point(220, 88), .Size = New Size(100, 22), .Minimum = 0, .Maximum = 1000000}
-        Me.RadLabel66 = New RadLabel With {.Name = "RadLabel66", .Location = New Point(10, 118), .Size = New Size(200, 20), .Text = "Daylight length (game hours)"}
+        Me.RadLabel66 = New RadLabel With {.Name = "RadLabel66", .Location = New Point(10, 118), .Size = New Size(200, 20), .Text = "Daylight length"}
         Me.nudServerDaylightLength = New RadSpinEditor With {.Name = "nudServerDaylightLength", .Location = New Point(220, 116), .Size = New Size(100, 22), .Minimum = 0, .Maximum = 1000000}
         Me.RadLabel67 = New RadLabel With {.Name = "RadLabel67", .Location = New Point(10, 146), .Size = New Size(200, 20), .Text = "Max view distance"}
         Me.nudServerMaxAllowedViewDistance = New RadSpinEditor With {.Name = "nudServerMaxAllowedViewDistance", .Location = New Point(220, 144), .Size = New Size(100, 22), .Minimum = 0, .Maximum = 1000000}
-        Me.RadLabel68 = New RadLabel With {.Name = "RadLabel68", .Location = New Point(10, 174), .Size = New Size(200, 20), .Text = "Max world transfer speed (KiB/s)"}
+        Me.RadLabel68 = New RadLabel With {.Name = "RadLabel68", .Location = New Point(10, 174), .Size = New Size(200, 20), .Text = "Max world transfer speed"}
         Me.nudServerMaxWorldTranferSpeed = New RadSpinEditor With {.Name = "nudServerMaxWorldTranferSpeed", .Location = New Point(220, 172), .Size = New Size(100, 22), .Minimum = 0, .Maximum = 1000000}
         Me.RadLabel69 = New RadLabel With {.Name = "RadLabel69", .Location = New Point(10, 202), .Size = New Size(200, 20), .Text = "Safe zone level"}
         Me.nudServerPlayerSafeZoneLevel = New RadSpinEditor With {.Name = "nudServerPlayerSafeZoneLevel", .Location = New Point(220, 200), .Size = New Size(100, 22), .Minimum = 0, .Maximum = 1000000}
-        Me.RadLabel70 = New RadLabel With {.Name = "RadLabel70", .Location = New Point(10, 230), .Size = New Size(200, 20), .Text = "Safe zone hours (game hours)"}
+        Me.RadLabel70 = New RadLabel With {.Name = "RadLabel70", .Location = New Point(10, 230), .Size = New Size(200, 20), .Text = "Safe zone hours"}
         Me.nudServerPlayerSafeZoneHours = New RadSpinEditor With {.Name = "nudServerPlayerSafeZoneHours", .Location = New Point(220, 228), .Size = New Size(100, 22), .Minimum = 0, .Maximum = 1000000}
         Me.RadLabel71 = New RadLabel With {.Name = "RadLabel71", .Location = New Point(10, 258), .Size = New Size(200, 20), .Text = "Build / create mode"}
         Me.swServerCreateMode = New RadToggleSwitch With {.Name = "swServerCreateMode", .Location = New Point(220, 256), .Size = New Size(60, 22)}
@@ -249,9 +249,9 @@ Partial Class frmSettings
         Me.nudServerBedrollExpiryTime = New RadSpinEditor With {.Name = "nudServerBedrollExpiryTime", .Location = New Point(220, 256), .Size = New Size(100, 22), .Minimum = 0, .Maximum = 1000000}
         Me.RadLabel87 = New RadLabel With {.Name = "RadLabel87", .Location = New Point(10, 286), .Size = New Size(200, 20), .Text = "Bedroll dead zone (blocks)"}
         Me.nudServerBedrollDeadZoneSize = New RadSpinEditor With {.Name = "nudServerBedrollDeadZoneSize", .Location = New Point(220, 284), .Size = New Size(100, 22), .Minimum = 0, .Maximum = 1000000}
-        Me.RadLabel88 = New RadLabel With {.Name = "RadLabel88", .Location = New Point(10, 314), .Size = New Size(200, 20), .Text = "Party shared XP range (blocks)"}
+        Me.RadLabel88 = New RadLabel With {.Name = "RadLabel88", .Location = New Point(10, 314), .Size = New Size(200, 20), .Text = "Party shared XP range"}
         Me.nudServerPartyXPRange = New RadSpinEditor With {.Name = "nudServerPartyXPRange", .Location = New Point(220, 312), .Size = New Size(100, 22), .Minimum = 0, .Maximum = 1000000}
-        Me.RadLabel89 = New RadLabel With {.Name = "RadLabel89", .Location = New Point(10, 342), .Size = New Size(200, 20), .Text = "Max uncovered map chunks (per player)"}
+        Me.RadLabel89 = New RadLabel With {.Name = "RadLabel89", .Location = New Point(10, 342), .Size = New Size(200, 20), .Text = "Max uncovered map chunks"}
         Me.nudServerMaxUncoveredPlayerMapChunks = New RadSpinEditor With {.Name = "nudServerMaxUncoveredPlayerMapChunks", .Location = New Point(220, 340), .Size = New Size(100, 22), .Minimum = 0, .Maximum = 1000000}
         'RadPageViewPage8
         Me.RadPageViewPage8 = New RadPageViewPage With {.Name = "RadPageViewPage8", .Text = "Advanced", .AutoScroll = True}
@@ -273,13 +273,13 @@ Partial Class frmSettings
         Me.RadLabel95 = New RadLabel With {.Name = "RadLabel95", .Location = New Point(10, 146), .Size = New Size(200, 20), .Text = "Feral sense"}
         Me.cmbFeralSense = New RadDropDownList With {.Name = "cmbFeralSense", .Location = New Point(220, 144), .Size = New Size(220, 22), .DropDownStyle = Telerik.WinControls.RadDropDownStyle.DropDownList}
         Me.cmbFeralSense.Items.AddRange(New RadListDataItem() {New RadListDataItem("Off"), New RadListDataItem("Day"), New RadListDataItem("Night"), New RadListDataItem("All")})
-        Me.RadLabel96 = New RadLabel With {.Name = "RadLabel96", .Location = New Point(10, 174), .Size = New Size(200, 20), .Text = "Blood moon enemies (per player)"}
+        Me.RadLabel96 = New RadLabel With {.Name = "RadLabel96", .Location = New Point(10, 174), .Size = New Size(200, 20), .Text = "Blood moon enemies"}
         Me.nudServerBloodmoonMaxEnemyCount = New RadSpinEditor With {.Name = "nudServerBloodmoonMaxEnemyCount", .Location = New Point(220, 172), .Size = New Size(100, 22), .Minimum = 0, .Maximum = 1000000}
         Me.RadLabel97 = New RadLabel With {.Name = "RadLabel97", .Location = New Point(10, 202), .Size = New Size(200, 20), .Text = "Blood moon frequency (days)"}
         Me.nudServerBloodmoonFrequency = New RadSpinEditor With {.Name = "nudServerBloodmoonFrequency", .Location = New Point(220, 200), .Size = New Size(100, 22), .Minimum = 0, .Maximum = 1000000}
         Me.RadLabel98 = New RadLabel With {.Name = "RadLabel98", .Location = New Point(10, 230), .Size = New Size(200, 20), .Text = "Blood moon deviation (days)"}
         Me.nudServerBloodmoonDeviation = New RadSpinEditor With {.Name = "nudServerBloodmoonDeviation", .Location = New Point(220, 228), .Size = New Size(100, 22), .Minimum = 0, .Maximum = 1000000}
-        Me.RadLabel99 = New RadLabel With {.Name = "RadLabel99", .Location = New Point(10, 258), .Size = New Size(200, 20), .Text = "Blood moon warning (game hour)"}
+        Me.RadLabel99 = New RadLabel With {.Name = "RadLabel99", .Location = New Point(10, 258), .Size = New Size(200, 20), .Text = "Blood moon warning"}
         Me.nudServerBloodmoonWarning = New RadSpinEditor With {.Name = "nudServerBloodmoonWarning", .Location = New Point(220, 256), .Size = New Size(100, 22), .Minimum = 0, .Maximum = 1000000}
         Me.RadLabel100 = New RadLabel With {.Name = "RadLabel100", .Location = New Point(10, 286), .Size = New Size(200, 20), .Text = "Command execution log"}
         Me.cmbServerCommandExecutionLogDisplay = New RadDropDownList With {.Name = "cmbServerCommandExecutionLogDisplay", .Location = New Point(220, 284), .Size = New Size(220, 22), .DropDownStyle = Telerik.WinControls.RadDropDownStyle.DropDownList}
@@ -309,7 +309,7 @@ Partial Class frmSettings
         Me.nudServerBlockDamagePlayer = New RadSpinEditor With {.Name = "nudServerBlockDamagePlayer", .Location = New Point(220, 32), .Size = New Size(100, 22), .Minimum = 0, .Maximum = 1000000}
         Me.RadLabel111 = New RadLabel With {.Name = "RadLabel111", .Location = New Point(10, 62), .Size = New Size(200, 20), .Text = "Block damage (AI) (%)"}
         Me.nudServerBlockDamageAI = New RadSpinEditor With {.Name = "nudServerBlockDamageAI", .Location = New Point(220, 60), .Size = New Size(100, 22), .Minimum = 0, .Maximum = 1000000}
-        Me.RadLabel112 = New RadLabel With {.Name = "RadLabel112", .Location = New Point(10, 90), .Size = New Size(200, 20), .Text = "Block damage (AI, blood moon) (%)"}
+        Me.RadLabel112 = New RadLabel With {.Name = "RadLabel112", .Location = New Point(10, 90), .Size = New Size(200, 20), .Text = "Block damage (AI, BM) (%)"}
         Me.nudServerBlockDamageAIBloodmoon = New RadSpinEditor With {.Name = "nudServerBlockDamageAIBloodmoon", .Location = New Point(220, 88), .Size = New Size(100, 22), .Minimum = 0, .Maximum = 1000000}
         Me.RadLabel113 = New RadLabel With {.Name = "RadLabel113", .Location = New Point(10, 118), .Size = New Size(200, 20), .Text = "XP multiplier (%)"}
         Me.nudServerPlayerXPMultiplier = New RadSpinEditor With {.Name = "nudServerPlayerXPMultiplier", .Location = New Point(220, 116), .Size = New Size(100, 22), .Minimum = 0, .Maximum = 1000000}
@@ -341,9 +341,9 @@ Partial Class frmSettings
         'RadPanel13
         Me.RadPanel13 = New RadPanel With {.Name = "RadPanel13", .Location = New Point(8, 1096), .Size = New Size(720, 92)}
         Me.RadLabel125 = New RadLabel With {.Name = "RadLabel125", .Location = New Point(8, 6), .Size = New Size(400, 20), .Text = "Save Data", .Font = New Font(Me.Font, FontStyle.Bold)}
-        Me.RadLabel126 = New RadLabel With {.Name = "RadLabel126", .Location = New Point(10, 34), .Size = New Size(200, 20), .Text = "Max chunk age (days, -1 off)"}
+        Me.RadLabel126 = New RadLabel With {.Name = "RadLabel126", .Location = New Point(10, 34), .Size = New Size(200, 20), .Text = "Max chunk age"}
         Me.swServerMaxChunkAge = New RadSpinEditor With {.Name = "swServerMaxChunkAge", .Location = New Point(220, 32), .Size = New Size(100, 22), .Minimum = -1, .Maximum = 1000000}
-        Me.RadLabel127 = New RadLabel With {.Name = "RadLabel127", .Location = New Point(10, 62), .Size = New Size(200, 20), .Text = "Save data limit (MB, -1 off)"}
+        Me.RadLabel127 = New RadLabel With {.Name = "RadLabel127", .Location = New Point(10, 62), .Size = New Size(200, 20), .Text = "Save data limit"}
         Me.swServerSaveDataLimit = New RadSpinEditor With {.Name = "swServerSaveDataLimit", .Location = New Point(220, 60), .Size = New Size(100, 22), .Minimum = -1, .Maximum = 1000000}
         'pvInstallUpdateServer
         Me.pvInstallUpdateServer = New RadPageViewPage With {.Name = "pvInstallUpdateServer", .Text = "Install / Update", .AutoScroll = True}
@@ -358,7 +358,7 @@ Partial Class frmSettings
         Me.RadLabel131 = New RadLabel With {.Name = "RadLabel131", .Location = New Point(10, 90), .Size = New Size(200, 20), .Text = "Game version"}
         Me.cmbSteamCMDGameVersion = New RadDropDownList With {.Name = "cmbSteamCMDGameVersion", .Location = New Point(220, 88), .Size = New Size(220, 22)}
         Me.cmbSteamCMDGameVersion.Items.AddRange(New RadListDataItem() {New RadListDataItem("Release"), New RadListDataItem("Latest Experimental")})
-        Me.RadLabel132 = New RadLabel With {.Name = "RadLabel132", .Location = New Point(10, 118), .Size = New Size(200, 20), .Text = "Custom branch (overrides the version)"}
+        Me.RadLabel132 = New RadLabel With {.Name = "RadLabel132", .Location = New Point(10, 118), .Size = New Size(200, 20), .Text = "Custom branch"}
         Me.txtSteamCMDCustomGameVersion = New RadTextBox With {.Name = "txtSteamCMDCustomGameVersion", .Location = New Point(220, 116), .Size = New Size(220, 22)}
         'RadPanel5
         Me.RadPanel5 = New RadPanel With {.Name = "RadPanel5", .Location = New Point(8, 166), .Size = New Size(720, 120)}
@@ -421,7 +421,7 @@ Partial Class frmSettings
         Me.RadLabel155 = New RadLabel With {.Name = "RadLabel155", .Location = New Point(10, 34), .Size = New Size(200, 20), .Text = "SteamCMD folder"}
         Me.txtCreateServerSteamCMDPath = New RadTextBox With {.Name = "txtCreateServerSteamCMDPath", .Location = New Point(220, 32), .Size = New Size(220, 22)}
         Me.btnCreateServerSetSteamCMDPath = New RadButton With {.Name = "btnCreateServerSetSteamCMDPath", .Location = New Point(446, 32), .Size = New Size(30, 22), .Text = "..."}
-        Me.RadLabel156 = New RadLabel With {.Name = "RadLabel156", .Location = New Point(10, 62), .Size = New Size(200, 20), .Text = "SteamCMD (if you do not have it yet)"}
+        Me.RadLabel156 = New RadLabel With {.Name = "RadLabel156", .Location = New Point(10, 62), .Size = New Size(200, 20), .Text = "SteamCMD"}
         Me.btnCreateServerInstallSteamCMD = New RadButton With {.Name = "btnCreateServerInstallSteamCMD", .Location = New Point(220, 60), .Size = New Size(138, 22), .Text = "Install SteamCMD"}
         'RadPanel23
         Me.RadPanel23 = New RadPanel With {.Name = "RadPanel23", .Location = New Point(8, 110), .Size = New Size(720, 260)}
@@ -430,7 +430,7 @@ Partial Class frmSettings
         Me.txtCSServerPath = New RadTextBox With {.Name = "txtCSServerPath", .Location = New Point(220, 32), .Size = New Size(220, 22)}
         Me.btnCSServerPath = New RadButton With {.Name = "btnCSServerPath", .Location = New Point(446, 32), .Size = New Size(30, 22), .Text = "..."}
         Me.RadLabel159 = New RadLabel With {.Name = "RadLabel159", .Location = New Point(10, 62), .Size = New Size(200, 20), .Text = "Game version"}
-        Me.rdoCSStableVersion = New RadRadioButton With {.Name = "rdoCSStableVersion", .Location = New Point(220, 60), .Size = New Size(150, 22), .Text = "Stable (Release)", .Tag = "Release"}
+        Me.rdoCSStableVersion = New RadRadioButton With {.Name = "rdoCSStableVersion", .Location = New Point(220, 60), .Size = New Size(150, 22), .Text = "Stable (Release)", .Tag = "Release", .Checked = True}
         Me.rdoCSExperimentalVersion = New RadRadioButton With {.Name = "rdoCSExperimentalVersion", .Location = New Point(376, 60), .Size = New Size(150, 22), .Text = "Latest Experimental", .Tag = "Latest Experimental"}
         Me.RadLabel160 = New RadLabel With {.Name = "RadLabel160", .Location = New Point(10, 90), .Size = New Size(200, 20), .Text = "Visibility"}
         Me.cmbCSServerVisibility = New RadDropDownList With {.Name = "cmbCSServerVisibility", .Location = New Point(220, 88), .Size = New Size(220, 22), .DropDownStyle = Telerik.WinControls.RadDropDownStyle.DropDownList}
@@ -455,7 +455,7 @@ Partial Class frmSettings
         Me.txtCSWorldGenSeed = New RadTextBox With {.Name = "txtCSWorldGenSeed", .Location = New Point(220, 60), .Size = New Size(220, 22)}
         Me.RadLabel169 = New RadLabel With {.Name = "RadLabel169", .Location = New Point(10, 90), .Size = New Size(200, 20), .Text = "World size"}
         Me.spnCSWorldGenSize = New RadSpinEditor With {.Name = "spnCSWorldGenSize", .Location = New Point(220, 88), .Size = New Size(100, 22), .Minimum = 0, .Maximum = 1000000}
-        Me.RadLabel170 = New RadLabel With {.Name = "RadLabel170", .Location = New Point(10, 118), .Size = New Size(200, 20), .Text = "Create (downloads the server, then starts it)"}
+        Me.RadLabel170 = New RadLabel With {.Name = "RadLabel170", .Location = New Point(10, 118), .Size = New Size(200, 20), .Text = "Create"}
         Me.btnCSCreateServer = New RadButton With {.Name = "btnCSCreateServer", .Location = New Point(220, 116), .Size = New Size(114, 22), .Text = "Create Server"}
         'settingsDiscordTab
         Me.settingsDiscordTab = New RadPageViewPage With {.Name = "settingsDiscordTab", .Text = "Discord", .AutoScroll = True}

@@ -435,17 +435,15 @@ Module modBackups
             Return feedback
         End If
 
-        Dim targetPath As String
+        ' The folders the backup reads: the user data folder's when one is set, else the defaults.
+        Dim targetPath As String = If(Config.UserDataFolder <> "", Config.UserDataFolder, Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\7DaysToDie")
         If isSaveGame Then
-            ' The set name is World_Game_Stamp.zip; the save folder is the one GetSavedGamesFolder uses.
-            Dim gameInfo As String() = filePath.Split("_")
-            If Config.UserDataFolder <> "" Then
-                targetPath = Config.UserDataFolder & "\Saves\" & gameInfo(0) & "\" & gameInfo(1)
-            Else
-                targetPath = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\7DaysToDie\Saves\" & gameInfo(0) & "\" & gameInfo(1)
-            End If
+            ' The set name is World_Game_Stamp.zip: the world ends at the first "_", the stamp
+            ' begins after the last one.
+            Dim gameInfo As String() = filePath.Substring(0, filePath.LastIndexOf("_")).Split({"_"c}, 2)
+            targetPath &= "\Saves\" & gameInfo(0) & "\" & gameInfo(1)
         Else
-            targetPath = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\7DaysToDie\GeneratedWorlds\" & Config.GameWorld
+            targetPath &= "\GeneratedWorlds\" & Config.GameWorld
         End If
 
         Await Task.Run(

@@ -62,7 +62,7 @@ Friend Module modItems
 
 
         ' Throws if the server path has no data\config\items.xml.
-        xmlDoc.Load(Server.Config.ServerPath & "\data\config\items.xml")
+        xmlDoc.Load(Server.Config.ServerPath & "\Data\Config\items.xml")
 
         xmlNodes = xmlDoc.GetElementsByTagName("item")
 

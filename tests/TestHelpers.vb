@@ -17,6 +17,10 @@ Friend Module TestHelpers
 									  AgreementSeen = True
 									  f.btnAgree.PerformClick()
 								  Next
+								  ' A new DB has no server yet: the user declines to create one now.
+								  For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Text = "Create Server").ToList
+									  f.DialogResult = DialogResult.No
+								  Next
 							  End Sub
 		user.Start()
 		main.Show()

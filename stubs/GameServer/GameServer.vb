@@ -254,7 +254,7 @@ Module GameServer
 	End Function
 
 	Function GameTime(minutes As Double) As JObject
-		Return New JObject From {{"days", Int(minutes / 1440) + 1}, {"hours", Int(minutes Mod 1440 / 60)}, {"minutes", Int(minutes Mod 60)}}
+		Return New JObject From {{"days", CInt(Int(minutes / 1440)) + 1}, {"hours", CInt(Int((minutes Mod 1440) / 60))}, {"minutes", CInt(Int(minutes Mod 60))}}
 	End Function
 
 	Function GameTimeText() As String
@@ -402,6 +402,7 @@ Module GameServer
 			Case Else
 				out.Add($"*** ERROR: unknown command '{a(0)}'")
 		End Select
+		out.ForEach(AddressOf Console.WriteLine)
 	End Sub
 
 	''' <summary>World input, the stand-in's own protocol.</summary>
@@ -500,7 +501,7 @@ Module GameServer
 								{"score", x.Score}, {"deaths", x.Deaths}, {"kills", New JObject From {{"zombies", x.ZombieKills}, {"players", x.PlayerKills}}},
 								{"banned", New JObject From {{"banActive", Ban(x) IsNot Nothing}, {"reason", If(Ban(x) Is Nothing, Nothing, Ban(x).Item2)}, {"until", If(Ban(x) Is Nothing, Nothing, Ban(x).Item1.ToString("s"))}}}}))}})
 						Case "/api/bloodmoon"
-							Dim m = GameMinutes(), freq = Val(Pref("BloodMoonFrequency", "7")), day = Int(m / 1440) + 1, hour = Int(m Mod 1440 / 60)
+							Dim m = GameMinutes(), freq = Val(Pref("BloodMoonFrequency", "7")), day = Int(m / 1440) + 1, hour = Int((m Mod 1440) / 60)
 							' The blood moon runs from 22:00 on each day divisible by the frequency to 04:00 the next day.
 							Dim moonDay = If(day > 1 AndAlso (day - 1) Mod freq = 0 AndAlso hour < 4, day - 1, Math.Ceiling(day / freq) * freq)
 							body = Wrap(New JObject From {{"gameTime", GameTime(m)}, {"bloodmoonActive", m >= (moonDay - 1) * 1440 + 22 * 60},

@@ -865,7 +865,7 @@ Namespace Telerik.WinControls.UI
 			MyBase.OnRowsAdded(e)
 			If _updates > 0 Then
 				_dirty = True
-			ElseIf _paging OrElse SortDescriptors.Count > 0 OrElse SortedColumn IsNot Nothing Then
+			ElseIf _paging OrElse SortDescriptors.Count > 0 OrElse SortedColumn IsNot Nothing OrElse FilterDescriptors.Count > 0 Then
 				If IsHandleCreated Then
 					If Not _sortQueued Then
 						_sortQueued = True

@@ -1,0 +1,120 @@
+Imports System.IO
+Imports System.Reflection
+
+''' <summary>The settings window: its layout, save and reload, and the server config file it imports and exports.</summary>
+Public Class SettingsTests
+	Implements IDisposable
+
+	Private ReadOnly Saved As Server._config
+
+	Public Sub New()
+		StartProgram()
+		Saved = Server.GetServerInfo()
+		Server.GetServerInfo() ' the test changes this copy; Saved puts the stored settings back
+	End Sub
+
+	Public Sub Dispose() Implements IDisposable.Dispose
+		Server.Save(Saved)
+	End Sub
+
+	Private Shared Function Opened() As frmSettings
+		Dim f As New frmSettings
+		f.Show()
+		WaitFor(Function() f.Visible, 10)
+		Return f
+	End Function
+
+	<Fact>
+	Public Sub EveryDeclaredControlIsOnTheWindowAndEachListShowsTheIndexTheConfigHolds()
+		Dim f = Opened()
+		Try
+			For Each field In GetType(frmSettings).GetFields(BindingFlags.NonPublic Or BindingFlags.Instance).Where(Function(x) GetType(Control).IsAssignableFrom(x.FieldType))
+				Dim c = TryCast(field.GetValue(f), Control)
+				Assert.True(c IsNot Nothing AndAlso c.FindForm() Is f, field.Name)
+			Next
+			With Server.Config
+				Dim shown = {f.cmbServerVisibility, f.cmbCSServerVisibility, f.cmbServerDifficulty, f.cmbZombieSpeedNormal, f.cmbZombieSpeedNight,
+					f.cmbZombieSpeedFeral, f.cmbZombieSpeedBloodmoon, f.cmbFeralSense, f.cmbServerPKMode, f.cmbServerEnemyDifficulty, f.cmbServerDropOnDeath,
+					f.cmbServerDropOnQuit, f.cmbServerClaimDecayMode, f.cmbServerCommandExecutionLogDisplay, f.cmbBackupCompressionType}.Select(Function(c) c.SelectedIndex)
+				Dim stored = {.ServerVisibility, .ServerVisibility, .GameDifficulty, .ZombieSpeedNormal, .ZombieSpeedNight, .ZombieSpeedFeral, .ZombieSpeedBloodmoon,
+					.FeralSense, CInt(.PkMode), .EnemyDifficulty, .DropOnDeath, .DropOnQuit, .LandClaimDecayMode, .HideCommandExecutionLog, .Backup.CompressionType}
+				Assert.Equal(stored, shown)
+				Assert.Equal(.SteamCmdGameVersion, f.cmbSteamCMDGameVersion.Text)
+			End With
+			Assert.True(f.rdoCSStableVersion.IsChecked)
+		Finally
+			f.Close()
+		End Try
+	End Sub
+
+	<Fact>
+	Public Sub SaveKeepsEveryPageAndReloadShowsTheSavedValuesAgain()
+		Dim f = Opened()
+		Dim minimizeOnClose As Boolean = My.Settings.MinimizeOnClose
+		Try
+			f.txtDisplayName.Text = "Shown Name"
+			f.txtServerName.Text = "Saved Name"
+			f.cmbServerDifficulty.SelectedIndex = 5
+			f.swLocalServerKeepAlive.Value = True
+			f.txtSteamCMDCustomGameVersion.Text = "mybranch"
+			f.nudBackupKeepMax.Value = 7
+			f.txtDiscordBotName.Text = "TestBot"
+			f.chkRATMinimizeOnClose.Checked = Not minimizeOnClose
+			Assert.Contains("Save Settings", LocalServerTests.Answering(DialogResult.OK, Sub() f.menuSettingsSave.PerformClick()))
+			Assert.Equal("Shown Name|Saved Name|5|1|mybranch|7", Scalar("SELECT display_name || '|' || server_name || '|' || game_difficulty || '|' || keep_alive || '|' || steam_cmd_custom_game_version || '|' || backup_keep_last_backups FROM servers"))
+			Assert.Equal("TestBot", Scalar("SELECT bot_name FROM discord_settings"))
+			f.txtServerName.Text = "Not Saved"
+			f.cmbServerDifficulty.SelectedIndex = 0
+			f.txtDiscordBotName.Text = "Other"
+			f.chkRATMinimizeOnClose.Checked = minimizeOnClose
+			f.menuReloadSettings.PerformClick()
+			Assert.Equal("Saved Name", f.txtServerName.Text)
+			Assert.Equal(5, f.cmbServerDifficulty.SelectedIndex)
+			Assert.Equal("TestBot", f.txtDiscordBotName.Text)
+			Assert.Equal(Not minimizeOnClose, f.chkRATMinimizeOnClose.Checked)
+		Finally
+			f.Close()
+			My.Settings.MinimizeOnClose = minimizeOnClose
+			My.Settings.Save()
+		End Try
+	End Sub
+
+	<Fact>
+	Public Sub ServerConfigIsWrittenIntoACopyOfTheServersFileAndReadBack()
+		Dim work As String = Path.Combine(Path.GetTempPath(), "rat_cfg_" & Guid.NewGuid.ToString("N"))
+		Directory.CreateDirectory(work)
+		Dim template As String = Path.Combine(LocalServerTests.SteamCmdBuild, "depot", "serverconfig.xml")
+		Dim exported As String = Path.Combine(work, "serverconfig.xml")
+		Dim cfg = Server.GetServerInfo()
+		cfg.ServerName = "Exported"
+		cfg.GameDifficulty = 4
+		cfg.UserDataFolder = Path.Combine(work, "userdata")
+		serverConfigFile.WriteServerConfigFile(cfg, template, exported)
+		Server.GetServerInfo()
+		Dim back = serverConfigFile.ReadServerConfigFile(exported)
+		Assert.Equal({"Exported", "4", cfg.UserDataFolder}, {back.ServerName, CStr(back.GameDifficulty), back.UserDataFolder})
+		Assert.Null(serverConfigFile.ReadServerConfigFile(Path.Combine(work, "missing.xml")))
+		serverConfigFile.WriteServerConfigFile(cfg, Path.Combine(work, "missing.xml"), Path.Combine(work, "none.xml"))
+		Assert.False(File.Exists(Path.Combine(work, "none.xml")))
+	End Sub
+
+	<Fact>
+	Public Sub GameWorldsAndGamesAreListedFromTheSavesAndTheNewestIsTheCreatedGame()
+		Dim work As String = Path.Combine(Path.GetTempPath(), "rat_saves_" & Guid.NewGuid.ToString("N"))
+		Directory.CreateDirectory(Path.Combine(work, "Saves", "Navezgane", "OldGame"))
+		Threading.Thread.Sleep(20)
+		Directory.CreateDirectory(Path.Combine(work, "Saves", "East Nuzo", "NewGame"))
+		Server.Config.UserDataFolder = work
+		Dim f = Opened()
+		Try
+			f.cmbGameWorldName.Text = "Navezgane"
+			f.btnRefreshGameWorlds.PerformClick()
+			Assert.Equal({"East Nuzo", "Navezgane"}, f.cmbGameWorldName.Items.Select(Function(i) i.Text).OrderBy(Function(t) t))
+			Assert.Equal({"OldGame"}, f.cmbServerGameName.Items.Select(Function(i) i.Text))
+			Assert.Equal("East Nuzo,NewGame", f.CSGetGameName())
+		Finally
+			f.Close()
+		End Try
+	End Sub
+
+End Class
