@@ -538,9 +538,13 @@ Module GameServer
 			body = New JObject From {{"error", ex.Message}}
 		End Try
 		Dim bytes = Text.Encoding.UTF8.GetBytes(If(status = 404, "{""error"":""Not found""}", body.ToString))
-		c.Response.StatusCode = status
-		c.Response.ContentType = "application/json"
-		c.Response.OutputStream.Write(bytes, 0, bytes.Length)
-		c.Response.Close()
+		Try
+			c.Response.StatusCode = status
+			c.Response.ContentType = "application/json"
+			c.Response.OutputStream.Write(bytes, 0, bytes.Length)
+			c.Response.Close()
+		Catch ex As Exception
+			' The client went away.
+		End Try
 	End Sub
 End Module

@@ -1,0 +1,272 @@
+Imports System.IO
+Imports System.Net
+Imports System.Net.Sockets
+
+''' <summary>
+''' The program against the game server stand-in, which the tests start on free ports: connect,
+''' console, chat, players, player actions, game time, web token, imports, and the error paths.
+''' </summary>
+Public Class GameServerTests
+	Implements IDisposable, IClassFixture(Of StandInStop)
+	Private Shared GS As Process
+	Private Shared ReadOnly GSOutput As New Text.StringBuilder
+	Private Shared TelnetPort, WebPort As Integer
+	Private Shared Fresh As Boolean
+
+	Private Shared Function FreePort() As Integer
+		Dim l As New TcpListener(IPAddress.Loopback, 0)
+		l.Start()
+		FreePort = CType(l.LocalEndpoint, IPEndPoint).Port
+		l.Stop()
+	End Function
+
+	''' <summary>Starts the stand-in when it is not running (its world is then new).</summary>
+	Private Shared Sub StartStandIn()
+		If GS IsNot Nothing AndAlso Not GS.HasExited Then Return
+		If TelnetPort = 0 Then TelnetPort = FreePort() : WebPort = FreePort()
+		GSOutput.Clear()
+		Fresh = True
+		GS = New Process With {.StartInfo = New ProcessStartInfo(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "GameServer.exe"),
+			$"-telnetport={TelnetPort} -webport={WebPort} -password=secret") With {.UseShellExecute = False, .RedirectStandardInput = True, .RedirectStandardOutput = True}}
+		AddHandler GS.OutputDataReceived, Sub(s, e)
+											  SyncLock GSOutput
+												  GSOutput.AppendLine(e.Data)
+											  End SyncLock
+										  End Sub
+		GS.Start()
+		GS.BeginOutputReadLine()
+		WaitFor(Function() Said("stand-in started"), 20)
+	End Sub
+
+	Friend Shared Sub StopStandIn()
+		If GS IsNot Nothing AndAlso Not GS.HasExited Then GS.Kill() : GS.WaitForExit()
+	End Sub
+
+	Private Shared Function Said(text As String) As Boolean
+		SyncLock GSOutput
+			Return GSOutput.ToString.Contains(text)
+		End SyncLock
+	End Function
+
+	Private Shared Sub Await(t As Task)
+		WaitFor(Function() t.IsCompleted, 30)
+	End Sub
+
+	''' <summary>The program connected to the stand-in from its toolbar, with a web token made over telnet.</summary>
+	Private Shared Function Connect() As frmMain
+		Dim main = StartProgram()
+		' The program's awaits go back to its UI thread, as they do in the program; xunit swaps the context per test.
+		Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext)
+		StartStandIn()
+		Server.Config.RemoteHost = "127.0.0.1"
+		Server.Config.RemotePort = TelnetPort
+		Server.Config.RemotePassword = "secret"
+		Server.Config.WDPort = WebPort
+		If Not main.telCon.IsConnected Then
+			main.cbServerConnection.PerformClick()
+			WaitFor(Function() main.telCon.IsConnected, 20)
+		End If
+		If Fresh Then
+			timers.WebTokenReset(Nothing, Nothing)
+			WaitFor(Function() Said("Web API token with name="), 10)
+			Fresh = False
+		End If
+		Return main
+	End Function
+
+	''' <summary>A player joins in the stand-in, and the player list is read as the list timer does.</summary>
+	Private Shared Function Join(main As frmMain, name As String) As Telerik.WinControls.UI.GridViewRowInfo
+		GS.StandardInput.WriteLine("join " & name)
+		WaitFor(Function() Said($"Player {name} joined the game"), 10)
+		Await(Players.GetWDPlayers())
+		Dim row = main.gridPlayers.Rows.Cast(Of Telerik.WinControls.UI.GridViewRowInfo).First(Function(r) CStr(r.Cells("playerName").Value) = name)
+		main.gridPlayers.CurrentRow = row
+		Return row
+	End Function
+
+	''' <summary>Each test leaves the program disconnected, so that no link is open when the run ends.</summary>
+	Public Sub Dispose() Implements IDisposable.Dispose
+		Dim main = My.MyProject.Forms.frmMain
+		If main.telCon.IsConnected Then main.cbServerConnection.PerformClick()
+		WaitFor(Function() Not main.telCon.IsConnected, 10)
+	End Sub
+
+	<Fact>
+	Public Sub ToolbarConnectsFillsTheConsoleAndDisconnects()
+		Dim main = Connect()
+		GS.StandardInput.WriteLine("join Ann")
+		WaitFor(Function() main.txtRawTelnet.Text.Contains("Player Ann joined the game"), 10)
+		main.txtConsoleCommand.Text = "getgamepref ServerMaxPlayerCount"
+		main.btnConsoleCommandSend.PerformClick()
+		WaitFor(Function() main.txtRawTelnet.Text.Contains("GamePref.ServerMaxPlayerCount = 8"), 10)
+
+		main.cbServerConnection.PerformClick()
+		WaitFor(Function() Not main.telCon.IsConnected, 10)
+		Assert.True(Server.ManualDisconnect)
+	End Sub
+
+	<Fact>
+	Public Sub WrongPasswordFailsAndALostLinkIsRestoredByTheStatusCheck()
+		Dim main = Connect()
+		main.cbServerConnection.PerformClick()
+		Server.Config.RemotePassword = "wrong"
+		Dim user As New Timer With {.Interval = 200, .Enabled = True}
+		AddHandler user.Tick, Sub()
+								  For Each box In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType.Assembly IsNot GetType(frmMain).Assembly).ToList
+									  box.Close()
+								  Next
+							  End Sub
+		Dim login = Server.Connect(main.telCon)
+		Await(login)
+		user.Stop()
+		Assert.False(login.Result)
+		Assert.Contains("Telnet login to 127.0.0.1:" & TelnetPort & " failed: Password incorrect", main.txtRATLog.Text)
+		Assert.False(main.telCon.IsConnected)
+
+		main = Connect()
+		GS.Kill()
+		WaitFor(Function() Not main.telCon.IsConnected, 10)
+		StartStandIn()
+		Server.ManualDisconnect = False
+		Server.Config.RemoteAutoConnect = True
+		Await(StatusChecks.TelnetConnection(main.telCon))
+		Assert.True(main.telCon.IsConnected)
+	End Sub
+
+	<Fact>
+	Public Sub ChatGoesBothWays()
+		Dim main = Connect()
+		Join(main, "Cid")
+		Dim c As Control = main.btnGameChatSend
+		While c.Parent IsNot Nothing
+			If TypeOf c.Parent Is TabControl Then CType(c.Parent, TabControl).SelectedTab = CType(c, TabPage)
+			c = c.Parent
+		End While
+		main.txtGameChatInput.Text = "hello players"
+		main.btnGameChatSend.PerformClick()
+		WaitFor(Function() Said("'Server': hello players"), 10)
+		GS.StandardInput.WriteLine("chat Cid hi there")
+		WaitFor(Function() main.txtGameChat.Text.Contains("Cid: hi there"), 10)
+	End Sub
+
+	<Fact>
+	Public Sub PlayersGridIsFilledFromTheWebApiAndKeptInTheDB()
+		Dim main = Connect()
+		GS.StandardInput.WriteLine("join Dee")
+		GS.StandardInput.WriteLine("level Dee 7")
+		WaitFor(Function() Said("made level 7"), 10)
+		Dim row = Join(main, "Dee")
+		Assert.Equal("7", CStr(row.Cells("level").Value))
+		Assert.Equal("Online", Scalar("SELECT status FROM players WHERE player_name='Dee'"))
+
+		GS.StandardInput.WriteLine("leave Dee")
+		WaitFor(Function() Said("Player 'Dee' left the game"), 10)
+		Await(Players.GetWDPlayers())
+		Assert.Equal("Offline", Scalar("SELECT status FROM players WHERE player_name='Dee'"))
+	End Sub
+
+	<Fact>
+	Public Sub ImportsFillBuffsEntitiesItemsAndConsoleCommands()
+		Dim main = Connect()
+		Buffs.importBuffs()
+		modEntities.importEntities()
+		WaitFor(Function() Scalar("SELECT COUNT(*) FROM buffs") = "5" AndAlso Scalar("SELECT COUNT(*) FROM entities") = "8", 20)
+
+		Server.Config.ServerPath = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../stubs/GameServer/install"))
+		modItems.importItems()
+		Assert.Equal("1", Scalar("SELECT COUNT(*) FROM items WHERE item_name='gunHandgunT1Pistol'"))
+
+		File.WriteAllText(GetRATDataFolder() & "\console_commands.json", "[{""say message"": ""Sends a chat message""}]")
+		modConsoleCommands.importConsoleCommands()
+		Assert.Equal("Sends a chat message", Scalar("SELECT description FROM rat_console_commands WHERE commands='say'"))
+	End Sub
+
+	<Fact>
+	Public Sub PlayerActionsAndTheBanDialogAreCarriedOutByTheStandIn()
+		Dim main = Connect()
+		Buffs.importBuffs()
+		modEntities.importEntities()
+		WaitFor(Function() Scalar("SELECT COUNT(*) FROM buffs") = "5" AndAlso Scalar("SELECT COUNT(*) FROM entities") = "8", 20)
+		Buffs.DisplayBuffs(main)
+		modEntities.DisplayEntities(main)
+		Join(main, "Eve")
+
+		main.ctxPlayerListKillPlayer.PerformClick()
+		WaitFor(Function() Said("Player 'Eve' died"), 10)
+		main.cbPlayersBuffList.SelectedIndex = 0
+		main.cbPlayersMenuBuffAdd.PerformClick()
+		WaitFor(Function() Said("given to player Eve"), 10)
+		main.cbPlayersMenuBuffRemove.PerformClick()
+		WaitFor(Function() Said("removed from player Eve"), 10)
+		main.cbPlayersEntityList.SelectedIndex = 0
+		main.cbPlayersMenuSpawnEntity.PerformClick()
+		main.cbPlayersMenuSpawnScouts.PerformClick()
+		WaitFor(Function() Said("Spawned zombieScreamer near Eve"), 10)
+		main.cbPlayerKillAllZombies.PerformClick()
+		WaitFor(Function() Said("Killed 2 entities."), 10)
+
+		Dim ban = My.MyProject.Forms.FrmAddBan
+		ban.Show()
+		ban.txtReason.Text = "griefing"
+		ban.btnBan.PerformClick()
+		WaitFor(Function() Said("banned by 'SERVER' for 1 days, reason: ""griefing""") AndAlso Said("Player kicked: " & main.GetSelectedPlayer.Info.CrossID), 10)
+		ban.Close()
+	End Sub
+
+	<Fact>
+	Public Sub GameTimeIsShownAndSetWithTheGameTimeDialog()
+		Dim main = Connect()
+		Dim readTime = Sub()
+						   Dim t = WD.GetTimeAndBloodmoon()
+						   Await(t)
+						   timers.SetGameTime(t.Result)
+					   End Sub
+		readTime()
+		Dim dialog = My.MyProject.Forms.FrmGameTime
+		dialog.Show()
+		dialog.nudDay.Value = 3
+		dialog.nudHour.Value = 2
+		dialog.rdoPM.IsChecked = True
+		dialog.nudMinute.Value = 30
+		dialog.btnSetTime.PerformClick()
+		WaitFor(Function() Said("Set time to Day 3, 14:30"), 10)
+		readTime()
+		Assert.Contains("Day 3, 14:3", main.lblGameTime.Text)
+	End Sub
+
+	<Fact>
+	Public Sub ParserMapsEachLogLineToItsEventType()
+		StartProgram()
+		For Each c In {({"2026-01-01T10:00:00 1.0 INF Player connected, entityid=171, name=Bob, steamid=Steam_1, crossid=EOS_1, ip=203.0.113.1", "Player Connected"}),
+				({"INF RequestToEnterGame: Bob/Steam_1", "Player Connecting"}),
+				({"INF Server: Player Bob joined the game", "Player New Connected"}),
+				({"INF Player disconnected: EntityID=171, PltfmId='Steam_1', CrossId='EOS_1', OwnerID='Steam_1', PlayerName='Bob'", "Player Disconnected"}),
+				({"INF PlayerSpawnedInWorld (reason: JoinMultiplayer, position: 1, 2, 3): EntityID=171, PltfmId='Steam_1', CrossId='EOS_1', OwnerID='Steam_1', PlayerName='Bob'", "Player Spawn Join"}),
+				({"INF PlayerSpawnedInWorld (reason: Died, position: 1, 2, 3): EntityID=171", "Player Spawn Died"}),
+				({"INF PlayerSpawnedInWorld (reason: Teleport, position: 1, 2, 3): EntityID=171", "Player Spawn Teleport"}),
+				({"INF GMSG: Player 'Bob' died", "Player Died"}),
+				({"INF GMSG: Player 'Ann' killed by 'Bob'", "Player Killed Player"}),
+				({"INF GMSG: Player 'EOS_1' banned by 'SERVER' for 1 days, reason: ""x"" from client '-1'", "Player Banned"}),
+				({"INF Player 'EOS_1' unbanned by 'SERVER' from client '-1'", "Player Unbanned"}),
+				({"INF [Admin] Player kicked: EOS_1 ('Bob') kicked by 'SERVER', reason: ""x"" from client '-1'", "Player Kicked"}),
+				({"INF GMSG: Player 'Bob' denied command 'x' from client 'EOS_1'", "Player Denied Command"}),
+				({"INF Spawned supply crate at (19431, 47, 22892)", "Airdrop Spawned"}),
+				({"INF [CPM] playerLeveled: Bob (EOS_1) made level 5 (was 4)", "Player Leveled"}),
+				({"INF [CPM] entityKilled: Bob (EOS_1) killed zombie zombieBoe with meleeToolStoneAxe", "Player Killed Zombie"}),
+				({"INF [CPM] entityKilled: Bob (EOS_1) killed animal animalStag with meleeToolStoneAxe", "Player Killed Animal"}),
+				({"INF (RATB)Global:Player:Bob: hi", "Player Public Chat"})}
+			Dim parse = GS_Parser.ParseMessage(c(0))
+			WaitFor(Function() parse.IsCompleted, 10)
+			Assert.Contains(c(1), CType(parse.Result("TYPES"), List(Of String)))
+		Next
+	End Sub
+
+End Class
+
+''' <summary>Stops the stand-in when the tests of GameServerTests are done.</summary>
+Public Class StandInStop
+	Implements IDisposable
+	Public Sub Dispose() Implements IDisposable.Dispose
+		GameServerTests.StopStandIn()
+	End Sub
+End Class

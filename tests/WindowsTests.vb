@@ -1,0 +1,410 @@
+Imports System.IO
+Imports System.Net
+Imports System.Net.Sockets
+Imports Telerik.WinControls.UI
+
+''' <summary>The editor windows opened from the main window, and the rules they rest on.</summary>
+Public Class WindowsTests
+
+	Private Shared GS As Process
+	Private Shared ReadOnly GSOut As New Text.StringBuilder
+	Private Shared GSPorts As Integer()
+
+	Private Shared Function Said(text As String) As Boolean
+		SyncLock GSOut
+			Return GSOut.ToString.Contains(text)
+		End SyncLock
+	End Function
+
+	Private Shared Function FreePort() As Integer
+		Dim l As New TcpListener(IPAddress.Loopback, 0)
+		l.Start()
+		FreePort = CType(l.LocalEndpoint, IPEndPoint).Port
+		l.Stop()
+	End Function
+
+	''' <summary>
+	''' The program connected to this class's game-server stand-in (run with the Allocs mod, which
+	''' serves inventories) with Bob online and selected in the players grid.
+	''' </summary>
+	Private Shared Function Connected() As frmMain
+		Dim main = StartProgram()
+		If GS Is Nothing OrElse GS.HasExited Then
+			Dim dir = Path.Combine(Path.GetTempPath, "standin_" & Guid.NewGuid.ToString("N"))
+			Directory.CreateDirectory(Path.Combine(dir, "Mods", "Allocs_CommandExtensions"))
+			GSPorts = {FreePort(), FreePort()}
+			GS = New Process With {.StartInfo = New ProcessStartInfo(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "GameServer.exe"),
+				$"-telnetport={GSPorts(0)} -webport={GSPorts(1)} -password=secret") With {.UseShellExecute = False, .RedirectStandardInput = True, .RedirectStandardOutput = True, .WorkingDirectory = dir}}
+			AddHandler GS.OutputDataReceived, Sub(sender, e)
+												  SyncLock GSOut
+													  GSOut.AppendLine(e.Data)
+												  End SyncLock
+											  End Sub
+			AddHandler AppDomain.CurrentDomain.ProcessExit, Sub()
+																File.WriteAllText("/tmp/w8_gsout.txt", GSOut.ToString)
+																If Not GS.HasExited Then GS.Kill()
+															End Sub
+			GS.Start()
+			GS.BeginOutputReadLine()
+			WaitFor(Function() Said("stand-in started"), 20)
+			GS.StandardInput.WriteLine("join Bob")
+		End If
+		Server.Config.RemoteHost = "127.0.0.1"
+		Server.Config.RemotePort = GSPorts(0)
+		Server.Config.RemotePassword = "secret"
+		Server.Config.WDPort = GSPorts(1)
+		' allocs read the host and port once, at the program's start (as after a restart).
+		For Each setting In {("Host", "127.0.0.1"), ("Port", GSPorts(1).ToString)}
+			GetType(Server).Assembly.GetType("RAT4.allocs").GetProperty(setting.Item1, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).SetValue(Nothing, setting.Item2)
+		Next
+		If main.telCon.IsConnected AndAlso main.telCon.Port <> GSPorts(0).ToString Then main.cbServerConnection.PerformClick()
+		If Not main.telCon.IsConnected Then
+			main.cbServerConnection.PerformClick()
+			WaitFor(Function() main.telCon.IsConnected, 20)
+			timers.WebTokenReset(Nothing, Nothing)
+			WaitFor(Function() Said("Executing command 'webtokens add"), 10)
+		End If
+		Dim list = Players.GetWDPlayers()
+		WaitFor(Function() list.IsCompleted AndAlso main.gridPlayers.Rows.Count > 0, 20)
+		main.gridPlayers.CurrentRow = main.gridPlayers.Rows.Cast(Of GridViewRowInfo).First(Function(r) CStr(r.Cells("playerName").Value) = "Bob")
+		Return main
+	End Function
+
+	''' <summary>Runs action while a user answers every message box with result; returns their captions.</summary>
+	Private Shared Function Answering(result As DialogResult, action As Action) As List(Of String)
+		Dim seen As New List(Of String)
+		Dim user As New Timer With {.Interval = 50}
+		AddHandler user.Tick, Sub()
+								  For Each box In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType.Name = "MessageBoxForm").ToList
+									  seen.Add(box.Text)
+									  box.DialogResult = result
+								  Next
+							  End Sub
+		user.Start()
+		Try
+			action()
+		Finally
+			user.Stop()
+		End Try
+		Return seen
+	End Function
+
+	''' <summary>Edits a grid cell as a user does: begin edit, type, end edit.</summary>
+	Private Shared Sub EditCell(grid As RadGridView, row As DataGridViewRow, column As String, value As Object)
+		grid.CurrentCell = row.Cells(grid.Columns(column).Index)
+		grid.BeginEdit(True)
+		If grid.EditingControl IsNot Nothing Then
+			grid.EditingControl.Text = value.ToString
+		Else
+			DirectCast(grid.CurrentCell, IDataGridViewEditingCell).EditingCellFormattedValue = value
+			grid.NotifyCurrentCellDirty(True)
+		End If
+		grid.EndEdit()
+	End Sub
+
+	''' <summary>Raises a protected On... method, as the user's click or double click does.</summary>
+	Private Shared Sub UserDoes(c As Control, onMethod As String)
+		GetType(Control).GetMethod(onMethod, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
+	End Sub
+
+	Private Shared Function Opened(Of T As Form)(f As T) As T
+		f.Show()
+		WaitFor(Function() f.Visible, 10)
+		Return f
+	End Function
+
+	<Fact>
+	Public Sub GroupEditorOpensAndEditsGroupsAttributesAndTheSetGroupMenu()
+		Dim main = StartProgram()
+		Dim f = Opened(New FrmGroupEditor)
+		Assert.Equal("DEFAULT", f.txtGroupTag.Text)
+
+		f.btnGroupNew.PerformClick()
+		f.txtGroupName.Text = "VIP" : f.txtGroupTag.Text = "VIP"
+		Assert.Contains("Save Player Group", Answering(DialogResult.OK, Sub() f.btnGroupSave.PerformClick()))
+		f.lstGroups.SelectedItem = f.lstGroups.Items.Cast(Of ListViewDataItem).First(Function(i) i.Text = "VIP")
+		Assert.Equal("VIP", f.txtGroupTag.Text)
+
+		' A known attribute is saved when its field is left.
+		f.pvAttribs.SelectedPage = f.pvTeleports
+		f.spnTeleMaxDestinations.Focus()
+		f.spnTeleMaxDestinations.Value = 5
+		f.txtGroupDesc.Focus()
+		WaitFor(Function() GetGroupAttr("VIP", "tele_max_destinations") = "5", 5)
+
+		' A custom attribute is added, saved again with a new value, then deleted.
+		f.pvAttribs.SelectedPage = f.pvCustom
+		f.btnAttrNew.PerformClick()
+		f.txtAttrName.Text = "Greeting" : f.txtAttrKey.Text = "greeting" : f.txtAttrValue.Text = "hi"
+		Answering(DialogResult.OK, Sub() f.btnSaveCustomAttr.PerformClick())
+		Assert.Equal("Greeting", f.lstAttrs.SelectedItem.Text)
+		f.txtAttrValue.Text = "hello"
+		Answering(DialogResult.OK, Sub() f.btnSaveCustomAttr.PerformClick())
+		Assert.Equal("hello", GetGroupAttr("VIP", "greeting"))
+		Assert.Equal("1", Scalar("SELECT COUNT(*) FROM group_attrs a JOIN groups g ON g.group_id = a.group_id WHERE g.group_tag = 'VIP' AND attr_key = 'greeting'"))
+		Answering(DialogResult.Yes, Sub() f.btnAttrDelete.PerformClick())
+		Assert.Equal(0, f.lstAttrs.Items.Count)
+
+		main.ctxPlayerListSetGroup.PerformClick()
+		Assert.Contains("VIP", main.ctxPlayerListSetGroup.Items.Select(Function(i) i.Text))
+		f.Close()
+
+		' Deleted: the group and its attributes go, and the menu no longer offers it.
+		f = Opened(New FrmGroupEditor)
+		f.lstGroups.SelectedItem = f.lstGroups.Items.Cast(Of ListViewDataItem).First(Function(i) i.Text = "VIP")
+		Answering(DialogResult.Yes, Sub() f.btnGroupDelete.PerformClick())
+		f.Close()
+		Assert.Equal("0", Scalar("SELECT COUNT(*) FROM groups WHERE group_tag = 'VIP'"))
+		main.ctxPlayerListSetGroup.PerformClick()
+		Assert.DoesNotContain("VIP", main.ctxPlayerListSetGroup.Items.Select(Function(i) i.Text))
+	End Sub
+
+	<Fact>
+	Public Sub GroupAttributesFallBackToTheDefaultGroup()
+		StartProgram()
+		Dim g = SaveGroup(New _Groups With {.GName = "Fallback", .GTag = "FALLBACK"}, True)
+		SaveAttr(New _GroupAttrs With {.AKey = "tele_wait_time", .AValue = "99"}, True, CInt(g.GId))
+		Assert.Equal("99", GetGroupAttr("FALLBACK", "tele_wait_time"))
+		Assert.Equal(GetGroupAttr("DEFAULT", "tele_max_destinations"), GetGroupAttr("fallback", "tele_max_destinations"))
+		Assert.Equal("", GetGroupAttr("FALLBACK", "no_such_key"))
+		DeleteGroup(g)
+	End Sub
+
+	<Fact>
+	Public Sub AboutShowsTheVersionAndNetworkInfoTheLocalIP()
+		StartProgram()
+		Dim about = Opened(New FrmAbout)
+		Assert.Contains(Application.ProductVersion, about.lblVersion.Text)
+		about.Close()
+		Dim net = Opened(New FrmNetworkInfo)
+		WaitFor(Function() net.txtInfo.Text.Contains("Local IP: " & Utils.GetMyLocalIP()) AndAlso Not net.txtInfo.Text.Contains("Looking up"), 20)
+		net.Close()
+	End Sub
+
+	<Fact>
+	Public Sub GrabBagsAddEditAndDeleteBagsAndTheirItems()
+		StartProgram()
+		frmMain.ratDB.SqlCommand("INSERT INTO items (item_name, item_category, item_description, item_custom_icon) VALUES ('drinkJarBoiledWater', 'Food', '', ''), ('gunPistol', 'Weapon', '', '')", Nothing)
+		Dim f = Opened(New FrmGrabBags)
+		Dim before = f.gridBags.Rows.Count
+		f.btnBagNew.PerformClick()
+		Dim bag = f.gridBags.Rows.Cast(Of DataGridViewRow).Last(Function(r) r.Cells(f.gridBags.Columns("bagName").Index).Value = "New Bag")
+		f.gridBags.CurrentRow = bag
+		' Enabled first: a lone disabled bag is refused.
+		EditCell(f.gridBags, bag, "bagEnabled", True)
+		EditCell(f.gridBags, bag, "bagName", "Starter")
+		Dim id = Scalar("SELECT id FROM gb_bags WHERE bag_name = 'Starter' AND enabled = 1")
+
+		UserDoes(f.gridBags, "OnClick")
+		For Each item In f.gridItems.Rows.Cast(Of DataGridViewRow).Where(Function(r) {"drinkJarBoiledWater", "gunPistol"}.Contains(CStr(r.Cells(0).Value)))
+			f.gridItems.CurrentRow = item
+			UserDoes(f.gridItems, "OnDoubleClick")
+		Next
+		Assert.Equal("2", Scalar($"SELECT COUNT(*) FROM gb_bag_items WHERE bag_id = {id} AND enabled = 1"))
+		Dim water = f.gridBagContents.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells(f.gridBagContents.Columns("itemCode").Index).Value = "drinkJarBoiledWater")
+		f.gridBagContents.CurrentRow = water
+		EditCell(f.gridBagContents, water, "itemQuantityMax", 3)
+		Assert.Equal("3", Scalar($"SELECT quantity_max FROM gb_bag_items WHERE bag_id = {id} AND item_code = 'drinkJarBoiledWater'"))
+
+		Answering(DialogResult.OK, Sub() f.btnItemDelete.PerformClick())
+		Assert.Equal("1", Scalar($"SELECT COUNT(*) FROM gb_bag_items WHERE bag_id = {id}"))
+		f.gridBags.CurrentRow = f.gridBags.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells(f.gridBags.Columns("bagId").Index).Value.ToString = id)
+		Answering(DialogResult.Yes, Sub() f.btnBagDelete.PerformClick())
+		Assert.Equal(before, f.gridBags.Rows.Count)
+		Assert.Equal("0", Scalar($"SELECT COUNT(*) FROM gb_bag_items WHERE bag_id = {id}"))
+		f.Close()
+	End Sub
+
+	<Fact>
+	Public Sub GrabBagItemsFollowTheirChanceAndTheDuplicateRule()
+		StartProgram()
+		Dim id = frmMain.ratDB.SqlCommand("INSERT INTO gb_bags (bag_name, bag_chance, enabled, is_excluded, group_name) VALUES ('Rules', 100, 1, 0, '')", Nothing)
+		frmMain.ratDB.SqlCommand($"INSERT INTO gb_bag_items (bag_id, item_code, item_name, quality_min, quality_max, quantity_min, quantity_max, per_chance, enabled) VALUES ({id}, 'a', 'A', 1, 1, 2, 2, 100, 1), ({id}, 'b', 'B', 1, 1, 1, 1, 100, 1), ({id}, 'never', 'N', 1, 1, 1, 1, 0, 1), ({id}, 'off', 'O', 1, 1, 1, 1, 100, 0)", Nothing)
+		Dim picks = modGrabBags.GetBagItems(id, 2, False)
+		Assert.Equal({"a", "b"}, picks.Select(Function(i) i.ItemCode).OrderBy(Function(c) c).ToArray)
+		Dim many = modGrabBags.GetBagItems(id, 30, True)
+		Assert.Equal(30, many.Count)
+		Assert.True(many.All(Function(i) i.ItemCode = "a" OrElse i.ItemCode = "b"))
+		Assert.Equal("2", many.First(Function(i) i.ItemCode = "a").Quantity)
+		frmMain.ratDB.SqlCommand($"DELETE FROM gb_bags WHERE id = {id}; DELETE FROM gb_bag_items WHERE bag_id = {id}", Nothing)
+	End Sub
+
+	<Fact>
+	Public Sub InventoryTrackingSearchesByRadiusCleansTheViewAndExportsCsv()
+		StartProgram()
+		frmMain.ratDB.SqlCommand("INSERT INTO players (player_name, cross_id) VALUES ('Near', 'EOS_near'), ('Far', 'EOS_far')", Nothing)
+		Dim ts = Utils.TimeToUnix(Now.AddMinutes(-5))
+		For Each p In {("EOS_near", "100 64 200"), ("EOS_far", "1000 64 1000")}
+			Dim pl As New Players._player
+			pl.Info.CrossID = p.Item1 : pl.Info.Position = p.Item2
+			For Each item In {"gunPistol", "drinkJarBoiledWater"}
+				WritePlayerInventoryItem(pl, New Players._invItem With {.Name = item, .Count = 1, .Location = "bag"}, ts)
+			Next
+		Next
+
+		Dim f = Opened(New FrmInventoryTracking)
+		f.txtPosition.Text = "110 60 195"
+		f.spnBlockRadius.Value = 50
+		f.chkDisplayCleanView.Checked = True
+		f.btnStartSearch.PerformClick()
+		Dim names = f.gridInvItems.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(f.gridInvItems.Columns("player_name").Index).Value.ToString).ToList
+		Assert.Equal({"Near", ""}, names)
+		Assert.Equal({"Near"}, f.lstNearbyPlayers.Items.Select(Function(i) i.Text))
+
+		Answering(DialogResult.No, Sub() f.btnExportToCSV.PerformClick())
+		Dim csv = File.ReadAllLines(GetRATDataFolder() & "\player_inventory_history.csv")
+		Assert.Equal(3, csv.Length)
+		Assert.Contains("EOS_near", csv(1))
+		f.Close()
+	End Sub
+
+	<Fact>
+	Public Sub ServerVotingSavesTheKeyAndReportsTheUnreachableSite()
+		StartProgram()
+		Dim f = Opened(New FrmServerVoting)
+		f.txtServerVoteAPIKey.Focus()
+		f.txtServerVoteAPIKey.Text = "my-key"
+		f.btnRefreshVotes.Focus()
+		Dim boxes = Answering(DialogResult.OK, Sub() f.btnRefreshVotes.PerformClick())
+		Assert.Equal({"7daystodie-servers.com Error"}, boxes)
+		f.Close()
+		Assert.Equal("my-key", Scalar("SELECT api_key FROM server_voting"))
+		Answering(DialogResult.OK, Sub() Opened(New FrmServerVoting).Close())
+	End Sub
+
+	<Fact>
+	Public Sub MainWindowTrayThemesCloseAndNotify()
+		Dim main = StartProgram()
+		main.menuMainThemeRat4Dark.PerformClick()
+		Assert.Equal("RAT4_dark", My.Settings.DefaultTheme)
+		main.menuMainThemeRat4Light.PerformClick()
+		Assert.Equal("rat4_light", Telerik.WinControls.ThemeResolutionService.ApplicationThemeName)
+
+		' Closing only minimises (this display has no window manager, so it stays shown), and
+		' the close from the tray menu asks first.
+		My.Settings.MinimizeOnClose = True
+		My.Settings.PromptOnRatClose = False
+		main.Close()
+		Assert.True(main.Visible)
+		My.Settings.MinimizeOnClose = False
+		My.Settings.PromptOnRatClose = True
+		Assert.Equal({"Shutdown RAT?"}, Answering(DialogResult.No, Sub() main.mnuNiCloseRAT.PerformClick()))
+		Assert.True(main.Visible)
+
+		script.ProcessEventScript(New cev._event With {.Name = "notify", .Script = ".NOTIFY:RAT Says:Hello there"})
+		WaitFor(Function() Application.OpenForms.Cast(Of Form).Any(Function(t) t.Text = "RAT Says"), 5)
+	End Sub
+
+	<Fact>
+	Public Sub ScheduledEventsAreMadeInTheEditDialogAndKeptInTheScheduleFile()
+		StartProgram()
+		Dim f = Opened(New FrmScheduledEvents)
+		Assert.Equal({"Local Server Restart", "Remote Server Restart", "Perform Commands"}, f.calScheduledEvents.Resources.Select(Function(r) r.Name))
+		Dim user As New Timer With {.Interval = 100}
+		AddHandler user.Tick, Sub()
+								  For Each d In Application.OpenForms.OfType(Of Telerik.WinControls.UI.Scheduler.Dialogs.EditAppointmentDialog).ToList
+									  user.Stop()
+									  d.Controls("checkedCmbResource").Text = "Perform Commands"
+									  d.Controls("textBoxDescription").Text = "say hello"
+									  DirectCast(d.Controls("btnOK"), Button).PerformClick()
+								  Next
+							  End Sub
+		user.Start()
+		f.calScheduledEvents.Controls.OfType(Of ToolStrip).Single.Items(0).PerformClick()
+		f.Close()
+		Assert.True(File.Exists($"{GetRATDataFolder()}\{Server.Config.DisplayName}_schedule.dat"))
+
+		f = Opened(New FrmScheduledEvents)
+		Dim apt = f.calScheduledEvents.Appointments.Single
+		Assert.Equal("New RAT Scheduled Event", apt.Summary)
+		Assert.Equal("say hello", apt.Description)
+		Assert.Equal("Perform Commands", f.calScheduledEvents.Resources.GetById(apt.ResourceId).Name)
+		apt.ResourceId = Nothing
+		f.Close()
+	End Sub
+
+	<Fact>
+	Public Sub TheScheduleRoundTripsThroughTheICalendarFile()
+		StartProgram()
+		Dim saved As New RadScheduler
+		saved.Resources.Add(New Resource("Local Server Restart", "Local Server Restart"))
+		Dim apt As New Appointment(New DateTime(2030, 1, 2, 3, 4, 0), TimeSpan.FromMinutes(5), "Nightly; restart, 1", "RESTART=TRUE" & vbCrLf & "MINUTES=5") With {
+			.StatusId = 3, .BackgroundId = 112, .RecurrenceRule = "FREQ=DAILY;INTERVAL=1", .ResourceId = New EventId("Local Server Restart")}
+		saved.Appointments.Add(apt)
+		scheduled_events.Export(saved, "roundtrip_schedule.dat")
+		Dim loaded = scheduled_events.Import(New RadScheduler, "roundtrip_schedule.dat")
+		Dim back = loaded.Appointments.Single
+		Assert.Equal({apt.StartDateTime, apt.EndDateTime}, {back.StartDateTime, back.EndDateTime})
+		Assert.Equal({apt.Summary, apt.Description, apt.RecurrenceRule}, {back.Summary, back.Description, back.RecurrenceRule})
+		Assert.Equal({3, 112}, {back.StatusId, back.BackgroundId})
+		Assert.Equal("Local Server Restart", loaded.Resources.GetById(back.ResourceId).Name)
+	End Sub
+
+	<Fact>
+	Public Sub TheScheduleRunnerSendsTheCommandsOfAnEventDueNow()
+		Dim main = Connected()
+		Dim due As New Appointment(Now, TimeSpan.FromMinutes(1), "Hello", "say hello from the schedule") With {.ResourceId = New EventId("Perform Commands")}
+		main.SEvents.Appointments.Add(due)
+		Try
+			scheduled_events.CheckForEvent()
+			WaitFor(Function() Said("'Server': hello from the schedule"), 10)
+		Finally
+			main.SEvents.Appointments.Remove(due)
+		End Try
+	End Sub
+
+	<Fact>
+	Public Sub PlayerInventoryShowsBagBeltAndEquipmentFromTheServer()
+		Connected()
+		Dim f = Opened(New FrmPlayerInventory)
+		f.ddlPlayerName.SelectedIndex = f.ddlPlayerName.FindStringExact("Bob")
+		WaitFor(Function() f.gridInventory2.Rows.Count = 1 AndAlso f.gridInventory.Rows.Count = 4, 10)
+		Assert.Equal("12", f.gridInventory2.Rows(0).Cells(3).Value.ToString)
+		Assert.Contains("shirt", f.gridInventory.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(4).Value)))
+		f.Close()
+	End Sub
+
+	<Fact>
+	Public Sub ItemSpawnerSendsTheChosenItemsThroughTheSpawnTemplates()
+		Connected()
+		frmMain.ratDB.SqlCommand("INSERT INTO items (item_name, item_category, item_description, item_custom_icon) VALUES ('gunRifle', 'Weapon', '', '')", Nothing)
+		Dim f = Opened(New FrmItemSpawner)
+		f.ddlPlayerName.SelectedIndex = f.ddlPlayerName.FindStringExact("Bob")
+		Dim rifle = f.gridItems.Rows.Cast(Of GridViewRowInfo).First(Function(r) CStr(r.Cells("ItemKey").Value) = "gunRifle")
+		rifle.Cells("count").Value = 2 : rifle.Cells("quality").Value = 4
+		f.btnSpawnItems.PerformClick()
+		Assert.Equal(1, f.gridItems.Rows.Cast(Of DataGridViewRow).Count(Function(r) r.Visible))
+		f.btnSpawnItems.PerformClick()
+		Dim bob = Players.GetPlayer("Bob")
+		WaitFor(Function() Said($"give {bob.Info.CrossID} gunRifle 2 4") AndAlso Said("Items delivered to Bob."), 10)
+		f.Close()
+	End Sub
+
+	<Fact>
+	Public Sub GetGrabBagGivesTheBagsItemsToThePlayer()
+		Connected()
+		Dim id = frmMain.ratDB.SqlCommand("INSERT INTO gb_bags (bag_name, bag_chance, enabled, is_excluded, group_name) VALUES ('Welcome', 100, 1, 0, '')", Nothing)
+		frmMain.ratDB.SqlCommand($"INSERT INTO gb_bag_items (bag_id, item_code, item_name, quality_min, quality_max, quantity_min, quantity_max, per_chance, enabled) VALUES ({id}, 'foodCanChili', 'Chili', 1, 1, 3, 3, 100, 1), ({id}, 'drinkJarBeer', 'Beer', 1, 1, 3, 3, 100, 1)", Nothing)
+		script.ProcessEventScript(New cev._event With {.Name = "bag", .Script = ".GETGRABBAG:Bob:Welcome:1"})
+		Dim bob = Players.GetPlayer("Bob")
+		WaitFor(Function() Said($"give {bob.Info.CrossID} foodCanChili 3") OrElse Said($"give {bob.Info.CrossID} drinkJarBeer 3"), 10)
+	End Sub
+
+	<Fact>
+	Public Sub InventoryCheckRecordsInventoriesAndRaisesBannedItemFound()
+		Dim main = Connected()
+		UpdateAttr("DEFAULT", "inventory_tracker_enabled", "true")
+		UpdateAttr("DEFAULT", "banned_items_enabled", "true")
+		UpdateAttr("DEFAULT", "banned_items_list", "foodCanChili")
+		Try
+			timers.RATInternalTimers("INVENTORYCHECK").Interval = 100
+			timers.RATInternalTimers("INVENTORYCHECK").Enabled = True
+			WaitFor(Function() Scalar("SELECT COUNT(*) FROM inv_history WHERE item_name = 'armorClothJacket' AND item_location = 'equipment'") <> "0", 10)
+			WaitFor(Function() cev.GetEventVar("banned_item_name") = "foodCanChili", 10)
+		Finally
+			timers.RATInternalTimers("INVENTORYCHECK").Enabled = False
+			UpdateAttr("DEFAULT", "banned_items_enabled", "false")
+		End Try
+	End Sub
+
+End Class
