@@ -51,6 +51,9 @@ Module GS_Parser
 			ElseIf line.Contains(" kicked by ") Then
 				types.Add("Player Kicked")
 			ElseIf line.Contains("Player connected, ") Then
+				' The player list is read first: its handler looks the player up, and the list
+				' timer only runs while someone is online.
+				Await Players.GetWDPlayers()
 				types.Add("Player Connected")
 			ElseIf line.Contains("Player disconnected") Then
 				types.Add("Player Disconnected")

@@ -74,14 +74,16 @@ Public Class GameServerTests
 		Return main
 	End Function
 
-	''' <summary>A player joins in the stand-in, and the player list is read as the list timer does.</summary>
+	Private Shared Function Row(main As frmMain, name As String) As Telerik.WinControls.UI.GridViewRowInfo
+		Return main.gridPlayers.Rows.Cast(Of Telerik.WinControls.UI.GridViewRowInfo).FirstOrDefault(Function(r) CStr(r.Cells("playerName").Value) = name)
+	End Function
+
+	''' <summary>A player joins in the stand-in, and the program's grid shows and selects them.</summary>
 	Private Shared Function Join(main As frmMain, name As String) As Telerik.WinControls.UI.GridViewRowInfo
 		GS.StandardInput.WriteLine("join " & name)
-		WaitFor(Function() Said($"Player {name} joined the game"), 10)
-		Await(Players.GetWDPlayers())
-		Dim row = main.gridPlayers.Rows.Cast(Of Telerik.WinControls.UI.GridViewRowInfo).First(Function(r) CStr(r.Cells("playerName").Value) = name)
-		main.gridPlayers.CurrentRow = row
-		Return row
+		WaitFor(Function() Row(main, name) IsNot Nothing, 15)
+		main.gridPlayers.CurrentRow = Row(main, name)
+		Return main.gridPlayers.CurrentRow
 	End Function
 
 	''' <summary>Each test leaves the program disconnected, so that no link is open when the run ends.</summary>
@@ -152,17 +154,90 @@ Public Class GameServerTests
 	<Fact>
 	Public Sub PlayersGridIsFilledFromTheWebApiAndKeptInTheDB()
 		Dim main = Connect()
-		GS.StandardInput.WriteLine("join Dee")
-		GS.StandardInput.WriteLine("level Dee 7")
-		WaitFor(Function() Said("made level 7"), 10)
-		Dim row = Join(main, "Dee")
-		Assert.Equal("7", CStr(row.Cells("level").Value))
+		Join(main, "Dee")
 		Assert.Equal("Online", Scalar("SELECT status FROM players WHERE player_name='Dee'"))
 
+		' The player-list timer, made quicker, follows Dee's level and leaving.
+		Dim listTimer = timers.RATInternalTimers("RATPLAYERLIST")
+		listTimer.Interval = 500
+		GS.StandardInput.WriteLine("level Dee 7")
+		WaitFor(Function() CStr(Row(main, "Dee").Cells("level").Value) = "7", 15)
 		GS.StandardInput.WriteLine("leave Dee")
-		WaitFor(Function() Said("Player 'Dee' left the game"), 10)
-		Await(Players.GetWDPlayers())
-		Assert.Equal("Offline", Scalar("SELECT status FROM players WHERE player_name='Dee'"))
+		WaitFor(Function() Scalar("SELECT status FROM players WHERE player_name='Dee'") = "Offline", 15)
+		listTimer.Interval = 30000
+	End Sub
+
+	<Fact>
+	Public Sub PlayerListShowsOnlineOfflineOrAllPagesAndKeepsItsLayout()
+		Dim main = Connect()
+		Dim listTimer = timers.RATInternalTimers("RATPLAYERLIST")
+		listTimer.Interval = 500
+		Join(main, "Fay")
+		Join(main, "Gus")
+		GS.StandardInput.WriteLine("leave Gus")
+		WaitFor(Function() Scalar("SELECT status FROM players WHERE player_name='Gus'") = "Offline", 15)
+		listTimer.Interval = 30000
+		Dim shown = Function() String.Join(",", main.gridPlayers.Rows.Cast(Of DataGridViewRow).Where(Function(r) r.Visible).Select(Function(r) CStr(r.Cells("status").Value)).Distinct.OrderBy(Function(x) x))
+		main.cbDropDownPlayerFilter.SelectedIndex = 1
+		Assert.Equal("Offline", shown())
+		main.cbDropDownPlayerFilter.SelectedIndex = 2
+		Assert.Equal("Offline,Online", shown())
+		main.cbDropDownPlayerFilter.SelectedIndex = 0
+		Assert.Equal("Online", shown())
+
+		main.cbPlayerListPagingEnabled.ToggleState = Telerik.WinControls.Enumerations.ToggleState.On
+		Assert.True(main.gridPlayers.EnablePaging AndAlso My.Settings.PlayerListPagingEnabled)
+		main.cbPlayerListPagingEnabled.ToggleState = Telerik.WinControls.Enumerations.ToggleState.Off
+		Dim layout = GetRATDataFolder() & "\players_layout.xml"
+		LocalServerTests.Answering(DialogResult.OK, AddressOf main.cbarPlayerListLayoutSave.PerformClick)
+		Assert.True(File.Exists(layout))
+		LocalServerTests.Answering(DialogResult.OK, AddressOf main.cbPlayerListResetLayout.PerformClick)
+		Assert.False(File.Exists(layout))
+	End Sub
+
+	<Fact>
+	Public Sub KickFromThePlayerMenuAsksTheReasonAndTheStandInRemovesThePlayer()
+		Dim main = Connect()
+		Join(main, "Ike")
+		Dim user As New Timer With {.Interval = 100, .Enabled = True}
+		AddHandler user.Tick, Sub()
+								  For Each box In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Text = "Kick Player").ToList
+									  box.Controls.OfType(Of TextBox).First.Text = "afk"
+									  box.AcceptButton.PerformClick()
+								  Next
+							  End Sub
+		main.ctxPlayerListKickPlayer.PerformClick()
+		user.Stop()
+		WaitFor(Function() Said("('Ike') kicked by 'SERVER', reason: ""afk"""), 10)
+	End Sub
+
+	<Fact>
+	Public Sub PingCheckStatsAndPositionLogsFollowThePlayerList()
+		Dim main = Connect()
+		Dim attrs = {"ping_enabled", "ping_max_value", "ping_max_failures", "rat_player_positions_csv_enabled"}
+		Dim before = attrs.Select(Function(a) modGroups.GetGroupAttr("DEFAULT", a)).ToList
+		For i = 0 To 3
+			modGroups.UpdateAttr("DEFAULT", attrs(i), {"true", "100", "0", "true"}(i))
+		Next
+		SetEvents({"Player Failed Ping Check", "", "say slow {player_name}"})
+		Try
+			GS.StandardInput.WriteLine("join Hal 400")
+			WaitFor(Function() Said("slow Hal"), 15)
+			WaitFor(Function() Directory.GetFiles(GetRATDataFolder() & "\logs", "*_playerpositions_*.csv").Any(Function(f) File.ReadAllText(f).Contains(",Hal,")), 10)
+
+			GS.StandardInput.WriteLine("level Hal 30")
+			WaitFor(Function() Said("made level 30"), 10)
+			Await(Players.GetWDPlayers())
+			Dim statsTimer = timers.RATInternalTimers("RATPLAYERSTATS")
+			statsTimer.Interval = 500
+			WaitFor(Function() gVars.GetGlobalVar("top_level_1_name") = "Hal", 15)
+			statsTimer.Interval = 60000
+		Finally
+			SetEvents()
+			For i = 0 To 3
+				modGroups.UpdateAttr("DEFAULT", attrs(i), before(i))
+			Next
+		End Try
 	End Sub
 
 	<Fact>
