@@ -449,8 +449,9 @@ Module Server
     Friend Sub Send(textCommand As String, Optional showLocal As Boolean = False, Optional telCon As telnet = Nothing)
 
         ' Falls back to the main form's connection. With no connection at all, the command is
-        ' dropped without notice.
-        If IsNothing(telCon) Then telCon = frmMain.telCon
+        ' dropped without notice. The open main form is used, because on a worker thread (the
+        ' inventory check) the default instance would be a new, unconnected form.
+        If IsNothing(telCon) Then telCon = Application.OpenForms.OfType(Of frmMain).FirstOrDefault()?.telCon
 
         If Not IsNothing(telCon) Then
             ' Every command is sent with CRLF appended.

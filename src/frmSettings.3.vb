@@ -75,6 +75,9 @@ Partial Public Class frmSettings
         txtServerPassword.Text = txtCSServerPassword.Text
         txtTelnetPort.Text = txtCSTelnetPort.Text
         txtTelnetPassword.Text = txtCSTelnetPassword.Text
+        ' The connection uses the remote port and password, which these two fields were shown from.
+        txtRemotePort.Text = txtCSTelnetPort.Text
+        txtRemotePassword.Text = txtCSTelnetPassword.Text
         cmbGameWorldName.Text = "RWG"
         cmbServerGameName.Text = txtCSSaveGameName.Text
         txtServerWorldGenSeed.Text = txtCSWorldGenSeed.Text

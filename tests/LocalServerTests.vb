@@ -130,6 +130,38 @@ Public Class LocalServerTests
 	End Sub
 
 	<Fact>
+	Public Sub CreateServerWizardInstallsStartsAndConnectsTheServerAndShowsItsWorldAndGame()
+		Steam = Path.Combine(Work, "steamcmd")
+		Utils.CopyDirectory(SteamCmdBuild, Steam)
+		Dim f As New frmSettings ' as frmMain opens it when the user answers Yes to create a server
+		f.pvSettingsTopNav.SelectedPage = f.settingsLocalServerTab
+		f.pvSettingsLeftNav.SelectedPage = f.pvCreateServer
+		f.Show()
+		Try
+			f.txtCreateServerSteamCMDPath.Text = Steam
+			f.txtCSServerPath.Text = Path.Combine(Work, "server")
+			f.txtCSServerPort.Text = FreePort()
+			f.txtCSTelnetPort.Text = FreePort()
+			f.txtCSTelnetPassword.Text = "wizard"
+			f.txtCSSaveGameName.Text = "WizardGame"
+			f.txtCSWorldGenSeed.Text = "WizardSeed"
+			f.txtWDPort.Text = FreePort()
+			f.txtServerUserDataFolder.Text = Path.Combine(Work, "userdata")
+			Dim boxes = Answering(DialogResult.OK, Sub()
+													   f.btnCSCreateServer.PerformClick()
+													   WaitFor(Function() Main.telCon.IsConnected, 60)
+												   End Sub)
+			Assert.Contains("Completed Server Setup", boxes)
+			Assert.True(File.Exists(Path.Combine(Work, "server", "7DaysToDieServer.exe")))
+			Assert.True(Server.IsRunning())
+			Assert.Equal({"WizardSeed", "WizardGame"}, {f.cmbGameWorldName.Text, f.cmbServerGameName.Text})
+			Assert.Equal({"WizardSeed", "WizardGame"}, {Server.Config.GameWorld, Server.Config.GameName})
+		Finally
+			f.Close()
+		End Try
+	End Sub
+
+	<Fact>
 	Public Sub ToolbarStartWritesServerConfigShowsRunningAndStopShutsDownOverTelnet()
 		Dim srv = NewServer()
 		Server.Config.ServerName = "Started By RAT"
@@ -144,6 +176,23 @@ Public Class LocalServerTests
 		WaitFor(Function() Not Server.IsRunning(), 20)
 		Assert.Equal("STOPPED", Server.Config.Current.Status)
 		Assert.Contains("Shutting down the server", ServerLog(srv))
+	End Sub
+
+	<Fact>
+	Public Sub TheCustomStartFileStartsTheServerWhenChosen()
+		Dim srv = NewServer()
+		' The program takes the file's path from the server path at its start; on Linux the file is a script.
+		Server.CustomStartFile = Path.Combine(srv, "rat_server_start.bat")
+		Assert.True(Server.WriteCustomStartFile($"#!/bin/sh{vbLf}exec mono 7DaysToDieServer.exe -telnetport={Server.Config.TelnetPort} -webport={Server.Config.WDPort} -password=pw -logfile logs/custom.txt{vbLf}"))
+		Process.Start("chmod", "+x " & Server.CustomStartFile).WaitForExit()
+		My.Settings.UseCustomServerStartup = True
+		Try
+			Assert.True(Server.StartServer())
+			Connect()
+			Assert.True(File.Exists(Path.Combine(srv, "logs", "custom.txt")))
+		Finally
+			My.Settings.UseCustomServerStartup = False
+		End Try
 	End Sub
 
 	<Fact>

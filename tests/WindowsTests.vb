@@ -41,7 +41,6 @@ Public Class WindowsTests
 												  End SyncLock
 											  End Sub
 			AddHandler AppDomain.CurrentDomain.ProcessExit, Sub()
-																File.WriteAllText("/tmp/w8_gsout.txt", GSOut.ToString)
 																If Not GS.HasExited Then GS.Kill()
 															End Sub
 			GS.Start()
@@ -280,16 +279,32 @@ Public Class WindowsTests
 		main.menuMainThemeRat4Light.PerformClick()
 		Assert.Equal("rat4_light", Telerik.WinControls.ThemeResolutionService.ApplicationThemeName)
 
-		' Closing only minimises (this display has no window manager, so it stays shown), and
-		' the close from the tray menu asks first.
+		' Closing only minimises, and the close from the tray menu asks first.
 		My.Settings.MinimizeOnClose = True
 		My.Settings.PromptOnRatClose = False
 		main.Close()
-		Assert.True(main.Visible)
+		WaitFor(Function() main.WindowState = FormWindowState.Minimized, 5)
 		My.Settings.MinimizeOnClose = False
 		My.Settings.PromptOnRatClose = True
 		Assert.Equal({"Shutdown RAT?"}, Answering(DialogResult.No, Sub() main.mnuNiCloseRAT.PerformClick()))
 		Assert.True(main.Visible)
+
+		' The tray menu shows the window again; minimised with MinimizeToTray on, it goes to the
+		' tray, and stays the open main form that commands are sent through.
+		main.mnuNiShowRAT.PerformClick()
+		WaitFor(Function() main.WindowState = FormWindowState.Normal, 5)
+		My.Settings.MinimizeToTray = True
+		main.WindowState = FormWindowState.Minimized
+		WaitFor(Function() Not main.Visible AndAlso main.trayIcon.Visible, 5)
+		Assert.Contains(main, Application.OpenForms.OfType(Of frmMain))
+		' Under Mono, Show raises Resize while the window is still minimised, which hides it
+		' again: the second click shows it.
+		main.mnuNiShowRAT.PerformClick()
+		WaitFor(Function() main.WindowState = FormWindowState.Normal, 5)
+		main.mnuNiShowRAT.PerformClick()
+		main.TopMost = False
+		My.Settings.MinimizeToTray = False
+		WaitFor(Function() main.Visible AndAlso main.WindowState = FormWindowState.Normal, 5)
 
 		script.ProcessEventScript(New cev._event With {.Name = "notify", .Script = ".NOTIFY:RAT Says:Hello there"})
 		WaitFor(Function() Application.OpenForms.Cast(Of Form).Any(Function(t) t.Text = "RAT Says"), 5)
@@ -396,12 +411,14 @@ Public Class WindowsTests
 		UpdateAttr("DEFAULT", "inventory_tracker_enabled", "true")
 		UpdateAttr("DEFAULT", "banned_items_enabled", "true")
 		UpdateAttr("DEFAULT", "banned_items_list", "foodCanChili")
+		SetEvents({"Banned Item Found", "", "say banned {banned_item_name} {player_name}"})
 		Try
 			timers.RATInternalTimers("INVENTORYCHECK").Interval = 100
 			timers.RATInternalTimers("INVENTORYCHECK").Enabled = True
 			WaitFor(Function() Scalar("SELECT COUNT(*) FROM inv_history WHERE item_name = 'armorClothJacket' AND item_location = 'equipment'") <> "0", 10)
-			WaitFor(Function() cev.GetEventVar("banned_item_name") = "foodCanChili", 10)
+			WaitFor(Function() Said("banned foodCanChili Bob"), 10)
 		Finally
+			SetEvents()
 			timers.RATInternalTimers("INVENTORYCHECK").Enabled = False
 			UpdateAttr("DEFAULT", "banned_items_enabled", "false")
 		End Try

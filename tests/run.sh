@@ -5,6 +5,7 @@
 # read event variables that the program's running events also write. The runner is
 # copied beside the tests, so that the program's Application.StartupPath holds its support_files
 # and themes. Arguments (xunit filters) run one group of just those tests.
+# A window manager (openbox) runs on the display, so that a window can be minimised.
 # The result is read from the runner's summary: under Mono a WinForms finalizer can still fail
 # after it has printed it.
 set -euo pipefail
@@ -17,7 +18,7 @@ run() {
   local log
   log="$(mktemp)"
   XDG_CONFIG_HOME="$(mktemp -d)" XDG_DATA_HOME="$(mktemp -d)" timeout 600 xvfb-run -a -s "-screen 0 1280x1024x24" \
-    mono "$out/xunit.console.exe" "$out/App.Tests.dll" -noappdomain -parallel none "$@" 2>&1 | tee "$log" || true
+    sh -c 'openbox >/dev/null 2>&1 & exec mono "$@"' - "$out/xunit.console.exe" "$out/App.Tests.dll" -noappdomain -parallel none "$@" 2>&1 | tee "$log" || true
   grep -q "Errors: 0, Failed: 0," "$log"
 }
 # A group that fails or hangs is run once more, and its second run decides: a run of the window

@@ -55,6 +55,9 @@ Module GameServer
 				For Each n As XmlElement In doc.SelectNodes("/ServerSettings/property")
 					Prefs(n.GetAttribute("name")) = n.GetAttribute("value")
 				Next
+				' The save folder, as the game makes it on start; an RWG world is named after its seed.
+				Dim world = Pref("GameWorld", "Navezgane"), userData = Pref("UserDataFolder", Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "7DaysToDie"))
+				Directory.CreateDirectory(Path.Combine(userData, "Saves", If(world = "RWG", Pref("WorldGenSeed", world), world), Pref("GameName", "MyGame")))
 			ElseIf a.StartsWith("-telnetport=") Then : telnetPort = v
 			ElseIf a.StartsWith("-webport=") Then : webPort = v
 			ElseIf a.StartsWith("-password=") Then : password = v
