@@ -1162,7 +1162,7 @@ Module Server
         ' Moves a trailing comma past the closing brace. For example, "a":"1",} becomes "a":"1"},.
         jsonData = jsonData.Replace(",}", "},")
         ' Adds the comma that must separate a closed object from the next quoted key.
-        jsonData = jsonData.Replace("}" & Chr(34), "}" & Chr(34) & ",")
+        jsonData = jsonData.Replace("}" & Chr(34), "}," & Chr(34))
         ' Drops the comma the first replacement leaves between two closing braces.
         jsonData = jsonData.Replace("},}", "}}")
 

@@ -78,6 +78,9 @@ Module SteamCMD
 		Console.WriteLine(vbTab & "}")
 		Console.WriteLine(vbTab & Q("depots"))
 		Console.WriteLine(vbTab & "{")
+		' A depot with its manifest, nested two deep before the branches, as in the real answer.
+		Console.WriteLine(vbTab & vbTab & Q("294422") & vbCrLf & vbTab & vbTab & "{" & vbCrLf & vbTab & vbTab & vbTab & Q("manifests") & vbCrLf & vbTab & vbTab & vbTab & "{")
+		Console.WriteLine(vbTab & vbTab & vbTab & vbTab & Q("public") & vbTab & vbTab & Q(changeNumber.ToString) & vbCrLf & vbTab & vbTab & vbTab & "}" & vbCrLf & vbTab & vbTab & "}")
 		Console.WriteLine(vbTab & vbTab & Q("branches"))
 		Console.WriteLine(vbTab & vbTab & "{")
 		For Each b In Branches()
