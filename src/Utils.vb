@@ -93,7 +93,7 @@ Module Utils
     End Function
 
     Friend Function SetDebugMode(ByVal newValue As Boolean)
-        UpdateAttr("DEFAULT", "rat_debug", newValue)
+        UpdateAttr("DEFAULT", "rat_debug", newValue.ToString.ToLower)
         GetDebugMode()
     End Function
 

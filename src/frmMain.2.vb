@@ -424,6 +424,11 @@ Partial Public Class frmMain
 
     End Sub
 
+    Private Sub mnuiMainHelpToggleDebugMode_Click(sender As Object, e As EventArgs) Handles mnuiMainHelpToggleDebugMode.Click
+        SetDebugMode(Not isDebugMode)
+        cbarStripDebug.Visibility = If(isDebugMode, ElementVisibility.Visible, ElementVisibility.Collapsed)
+    End Sub
+
     Private Sub menuMainHelpAbout_Click(sender As Object, e As EventArgs) Handles menuMainHelpAbout.Click
         FrmAbout.ShowDialog()
     End Sub

@@ -87,9 +87,23 @@ Namespace RAT4
                 ' The link was closed here or by the server.
             End Try
             If reader Is lineReader Then
-                RATLog("Telnet connection closed")
                 disconnect()
+                Log("Telnet connection closed")
             End If
+        End Sub
+
+        ''' <summary>
+        ''' RATLog writes to the main window, so from the reader's or another worker thread the line
+        ''' is handed to the window's own thread (there, the default instance would be a new form).
+        ''' </summary>
+        Private Shared Sub Log(text As String)
+            Try
+                Dim main As frmMain = Application.OpenForms.OfType(Of frmMain).FirstOrDefault()
+                If main Is Nothing Then Return
+                If main.InvokeRequired Then main.BeginInvoke(Sub() RATLog(text)) Else RATLog(text)
+            Catch ex As InvalidOperationException
+                ' The window is closing.
+            End Try
         End Sub
 
         ''' <summary>Sends text as it is; nothing happens while disconnected.</summary>
@@ -97,7 +111,7 @@ Namespace RAT4
             Try
                 If IsConnected Then writer.Write(text)
             Catch ex As Exception
-                RATLog("Telnet send failed: " & ex.Message)
+                Log("Telnet send failed: " & ex.Message)
                 disconnect()
             End Try
         End Sub

@@ -13,13 +13,6 @@ Public Class GameServerTests
 	Private Shared TelnetPort, WebPort As Integer
 	Private Shared Fresh As Boolean
 
-	Private Shared Function FreePort() As Integer
-		Dim l As New TcpListener(IPAddress.Loopback, 0)
-		l.Start()
-		FreePort = CType(l.LocalEndpoint, IPEndPoint).Port
-		l.Stop()
-	End Function
-
 	''' <summary>Starts the stand-in when it is not running (its world is then new).</summary>
 	Private Shared Sub StartStandIn()
 		If GS IsNot Nothing AndAlso Not GS.HasExited Then Return
@@ -189,9 +182,9 @@ Public Class GameServerTests
 		Assert.True(main.gridPlayers.EnablePaging AndAlso My.Settings.PlayerListPagingEnabled)
 		main.cbPlayerListPagingEnabled.ToggleState = Telerik.WinControls.Enumerations.ToggleState.Off
 		Dim layout = GetRATDataFolder() & "\players_layout.xml"
-		LocalServerTests.Answering(DialogResult.OK, AddressOf main.cbarPlayerListLayoutSave.PerformClick)
+		Answering(DialogResult.OK, AddressOf main.cbarPlayerListLayoutSave.PerformClick)
 		Assert.True(File.Exists(layout))
-		LocalServerTests.Answering(DialogResult.OK, AddressOf main.cbPlayerListResetLayout.PerformClick)
+		Answering(DialogResult.OK, AddressOf main.cbPlayerListResetLayout.PerformClick)
 		Assert.False(File.Exists(layout))
 	End Sub
 

@@ -40,32 +40,6 @@ Public Class LocalServerTests
 		WaitFor(Function() t Is Nothing OrElse t.IsCompleted, 30)
 	End Sub
 
-	Friend Shared Function FreePort() As Integer
-		Dim l As New TcpListener(IPAddress.Loopback, 0)
-		l.Start()
-		FreePort = CType(l.LocalEndpoint, IPEndPoint).Port
-		l.Stop()
-	End Function
-
-	''' <summary>Runs action while a user answers every message box with result; returns their captions.</summary>
-	Friend Shared Function Answering(result As DialogResult, action As Action) As List(Of String)
-		Dim seen As New List(Of String)
-		Dim user As New Timer With {.Interval = 50}
-		AddHandler user.Tick, Sub()
-								  For Each box In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType.Name = "MessageBoxForm").ToList
-									  seen.Add(box.Text)
-									  box.DialogResult = result
-								  Next
-							  End Sub
-		user.Start()
-		Try
-			action()
-		Finally
-			user.Stop()
-		End Try
-		Return seen
-	End Function
-
 	''' <summary>
 	''' A server installed through a copy of the SteamCMD stand-in (its branches.txt is the test's to
 	''' edit), set up as the local server on free ports.

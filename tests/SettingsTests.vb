@@ -60,7 +60,7 @@ Public Class SettingsTests
 			f.nudBackupKeepMax.Value = 7
 			f.txtDiscordBotName.Text = "TestBot"
 			f.chkRATMinimizeOnClose.Checked = Not minimizeOnClose
-			Assert.Contains("Save Settings", LocalServerTests.Answering(DialogResult.OK, Sub() f.menuSettingsSave.PerformClick()))
+			Assert.Contains("Save Settings", Answering(DialogResult.OK, Sub() f.menuSettingsSave.PerformClick()))
 			Assert.Equal("Shown Name|Saved Name|5|1|mybranch|7", Scalar("SELECT display_name || '|' || server_name || '|' || game_difficulty || '|' || keep_alive || '|' || steam_cmd_custom_game_version || '|' || backup_keep_last_backups FROM servers"))
 			Assert.Equal("TestBot", Scalar("SELECT bot_name FROM discord_settings"))
 			f.txtServerName.Text = "Not Saved"

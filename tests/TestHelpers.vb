@@ -45,4 +45,30 @@ Friend Module TestHelpers
 		Return r(0).ToString
 	End Function
 
+	Friend Function FreePort() As Integer
+		Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+		l.Start()
+		FreePort = CType(l.LocalEndpoint, Net.IPEndPoint).Port
+		l.Stop()
+	End Function
+
+	''' <summary>Runs action while a user answers every message box with result; returns their captions.</summary>
+	Friend Function Answering(result As DialogResult, action As Action) As List(Of String)
+		Dim seen As New List(Of String)
+		Dim user As New Timer With {.Interval = 50}
+		AddHandler user.Tick, Sub()
+								  For Each box In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType.Name = "MessageBoxForm").ToList
+									  seen.Add(box.Text)
+									  box.DialogResult = result
+								  Next
+							  End Sub
+		user.Start()
+		Try
+			action()
+		Finally
+			user.Stop()
+		End Try
+		Return seen
+	End Function
+
 End Module

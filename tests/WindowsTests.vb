@@ -16,13 +16,6 @@ Public Class WindowsTests
 		End SyncLock
 	End Function
 
-	Private Shared Function FreePort() As Integer
-		Dim l As New TcpListener(IPAddress.Loopback, 0)
-		l.Start()
-		FreePort = CType(l.LocalEndpoint, IPEndPoint).Port
-		l.Stop()
-	End Function
-
 	''' <summary>
 	''' The program connected to this class's game-server stand-in (run with the Allocs mod, which
 	''' serves inventories) with Bob online and selected in the players grid.
@@ -67,25 +60,6 @@ Public Class WindowsTests
 		WaitFor(Function() list.IsCompleted AndAlso main.gridPlayers.Rows.Count > 0, 20)
 		main.gridPlayers.CurrentRow = main.gridPlayers.Rows.Cast(Of GridViewRowInfo).First(Function(r) CStr(r.Cells("playerName").Value) = "Bob")
 		Return main
-	End Function
-
-	''' <summary>Runs action while a user answers every message box with result; returns their captions.</summary>
-	Private Shared Function Answering(result As DialogResult, action As Action) As List(Of String)
-		Dim seen As New List(Of String)
-		Dim user As New Timer With {.Interval = 50}
-		AddHandler user.Tick, Sub()
-								  For Each box In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType.Name = "MessageBoxForm").ToList
-									  seen.Add(box.Text)
-									  box.DialogResult = result
-								  Next
-							  End Sub
-		user.Start()
-		Try
-			action()
-		Finally
-			user.Stop()
-		End Try
-		Return seen
 	End Function
 
 	''' <summary>Edits a grid cell as a user does: begin edit, type, end edit.</summary>
@@ -308,6 +282,16 @@ Public Class WindowsTests
 
 		script.ProcessEventScript(New cev._event With {.Name = "notify", .Script = ".NOTIFY:RAT Says:Hello there"})
 		WaitFor(Function() Application.OpenForms.Cast(Of Form).Any(Function(t) t.Text = "RAT Says"), 5)
+	End Sub
+
+	<Fact>
+	Public Sub DebugModeIsToggledFromTheHelpMenu()
+		Dim main = StartProgram()
+		main.mnuiMainHelpToggleDebugMode.PerformClick()
+		Assert.Equal("true", GetGroupAttr("DEFAULT", "rat_debug"))
+		Assert.Equal(Telerik.WinControls.ElementVisibility.Visible, main.cbarStripDebug.Visibility)
+		main.mnuiMainHelpToggleDebugMode.PerformClick()
+		Assert.False(Utils.isDebugMode)
 	End Sub
 
 	<Fact>
