@@ -114,6 +114,8 @@ Namespace RAT4
 			GetDebugMode()
 
 			cooldown.Import()
+			' LoadToken makes the web token when there is none, so a first start is told first.
+			Dim firstServer As Boolean = GetGroupAttr("DEFAULT", "WebTokenAdminUser") = "" Or GetGroupAttr("DEFAULT", "WebTokenAdminToken") = ""
 			WD.LoadToken()
 			allocs.LoadToken()
 
@@ -210,7 +212,7 @@ Namespace RAT4
 			Dim WTAdmin As String = GetGroupAttr("DEFAULT", "WebTokenAdminUser")
 			Dim WTAdminT As String = GetGroupAttr("DEFAULT", "WebTokenAdminToken")
 			' A missing web token user or token is treated as a first-time setup.
-			If (WTAdmin = "" Or WTAdminT = "") Then
+			If firstServer Or (WTAdmin = "" Or WTAdminT = "") Then
 				If RadMessageBox.Show(Me, "It appears this might be the first time you've setup a server, would you like to create a new server now?", "Create Server", MessageBoxButtons.YesNo, RadMessageIcon.Question) = DialogResult.Yes Then
 					Dim _SettingsForm As New frmSettings
 					_SettingsForm.pvSettingsTopNav.SelectedPage = _SettingsForm.settingsLocalServerTab

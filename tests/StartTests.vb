@@ -4,10 +4,11 @@ Imports System.IO
 Public Class StartTests
 
 	<Fact>
-	Public Sub StartShowsTheAgreementThenOpensTheMainWindowAndCreatesTheDB()
+	Public Sub StartShowsTheAgreementOffersToCreateAServerThenOpensTheMainWindowAndCreatesTheDB()
 		Dim main = StartProgram()
 
 		Assert.True(AgreementSeen)
+		Assert.True(CreateServerOffered)
 		Assert.True(main.Visible)
 		Assert.True(File.Exists(GetRATDataFolder() & "\7d2d_rat4.db"))
 		Assert.Equal("1", Scalar("SELECT rat_version FROM rat"))

@@ -3,6 +3,8 @@ Friend Module TestHelpers
 
 	''' <summary>True when the licence dialog was shown, and agreed, at the start.</summary>
 	Friend AgreementSeen As Boolean
+	''' <summary>True when the program offered to create a server at the start.</summary>
+	Friend CreateServerOffered As Boolean
 
 	''' <summary>
 	''' Starts the program as a user does: its main form's default instance is shown, and the user
@@ -19,6 +21,7 @@ Friend Module TestHelpers
 								  Next
 								  ' A new DB has no server yet: the user declines to create one now.
 								  For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Text = "Create Server").ToList
+									  CreateServerOffered = True
 									  f.DialogResult = DialogResult.No
 								  Next
 							  End Sub
