@@ -79,6 +79,14 @@ Public Class GameServerTests
 		Return main.gridPlayers.CurrentRow
 	End Function
 
+	''' <summary>Selects the tabs that hold the control, as a user does before clicking it.</summary>
+	Private Shared Sub ShowTabOf(c As Control)
+		While c.Parent IsNot Nothing
+			If TypeOf c.Parent Is TabControl Then CType(c.Parent, TabControl).SelectedTab = CType(c, TabPage)
+			c = c.Parent
+		End While
+	End Sub
+
 	''' <summary>Each test leaves the program disconnected, so that no link is open when the run ends.</summary>
 	Public Sub Dispose() Implements IDisposable.Dispose
 		Dim main = My.MyProject.Forms.frmMain
@@ -91,9 +99,14 @@ Public Class GameServerTests
 		Dim main = Connect()
 		GS.StandardInput.WriteLine("join Ann")
 		WaitFor(Function() main.txtRawTelnet.Text.Contains("Player Ann joined the game"), 10)
-		main.txtConsoleCommand.Text = "getgamepref ServerMaxPlayerCount"
+		' The command chosen in the list goes before the typed text.
+		main.cmbConsoleCommands.Text = "getgamepref"
+		main.txtConsoleCommand.Text = "ServerMaxPlayerCount"
 		main.btnConsoleCommandSend.PerformClick()
 		WaitFor(Function() main.txtRawTelnet.Text.Contains("GamePref.ServerMaxPlayerCount = 8"), 10)
+		ShowTabOf(main.btnConsoleClear)
+		main.btnConsoleClear.PerformClick()
+		Assert.Equal("", main.txtRawTelnet.Text)
 
 		main.cbServerConnection.PerformClick()
 		WaitFor(Function() Not main.telCon.IsConnected, 10)
@@ -132,11 +145,7 @@ Public Class GameServerTests
 	Public Sub ChatGoesBothWays()
 		Dim main = Connect()
 		Join(main, "Cid")
-		Dim c As Control = main.btnGameChatSend
-		While c.Parent IsNot Nothing
-			If TypeOf c.Parent Is TabControl Then CType(c.Parent, TabControl).SelectedTab = CType(c, TabPage)
-			c = c.Parent
-		End While
+		ShowTabOf(main.btnGameChatSend)
 		main.txtGameChatInput.Text = "hello players"
 		main.btnGameChatSend.PerformClick()
 		WaitFor(Function() Said("'Server': hello players"), 10)
