@@ -291,6 +291,33 @@ Public Class GameServerTests
 	End Sub
 
 	<Fact>
+	Public Sub PlayerMenuTeleportsUnbansSetsTheAdminLevelAndDeletesRatData()
+		Dim main = Connect()
+		Join(main, "Jan")
+		Join(main, "Kim")
+		' The teleport list leaves out the player who was selected when it was built.
+		Dim target = main.ctxPlayerListTeleportToPlayer.Items.Cast(Of Telerik.WinControls.UI.RadMenuItem).First(Function(i) i.Text = "Jan" OrElse i.Text = "Kim")
+		Dim mover = If(target.Text = "Jan", "Kim", "Jan")
+		main.gridPlayers.CurrentRow = Row(main, mover)
+		target.PerformClick()
+		WaitFor(Function() Said($"Teleported {mover} to"), 10)
+
+		Dim jan = Players.GetPlayer("Jan")
+		EditCell(main.gridPlayers, Row(main, "Jan"), "adminLevel", "100")
+		WaitFor(Function() Said($"{jan.Info.CrossID} added to the admin list with permission level 100"), 10)
+		Assert.Equal("100", Scalar("SELECT admin_level FROM players WHERE player_name = 'Jan'"))
+
+		Server.Send($"ban add {jan.Info.CrossID} 1 day test")
+		main.gridPlayers.CurrentRow = Row(main, "Jan")
+		Answering(DialogResult.Yes, AddressOf main.ctxPlayerListUnBan.PerformClick)
+		WaitFor(Function() Said($"Player '{jan.Info.CrossID}' unbanned by 'SERVER'"), 10)
+
+		main.gridPlayers.CurrentRow = Row(main, "Kim")
+		Answering(DialogResult.Yes, AddressOf main.ctxPlayerListDeletePlayerData.PerformClick)
+		Assert.Equal("0", Scalar("SELECT COUNT(*) FROM players WHERE player_name = 'Kim'"))
+	End Sub
+
+	<Fact>
 	Public Sub GameTimeIsShownAndSetWithTheGameTimeDialog()
 		Dim main = Connect()
 		Dim readTime = Sub()

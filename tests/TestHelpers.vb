@@ -74,4 +74,17 @@ Friend Module TestHelpers
 		Return seen
 	End Function
 
+	''' <summary>Edits a grid cell as a user does: begin edit, type, end edit.</summary>
+	Friend Sub EditCell(grid As Telerik.WinControls.UI.RadGridView, row As DataGridViewRow, column As String, value As Object)
+		grid.CurrentCell = row.Cells(grid.Columns(column).Index)
+		grid.BeginEdit(True)
+		If grid.EditingControl IsNot Nothing Then
+			grid.EditingControl.Text = value.ToString
+		Else
+			DirectCast(grid.CurrentCell, IDataGridViewEditingCell).EditingCellFormattedValue = value
+			grid.NotifyCurrentCellDirty(True)
+		End If
+		grid.EndEdit()
+	End Sub
+
 End Module

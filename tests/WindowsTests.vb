@@ -62,19 +62,6 @@ Public Class WindowsTests
 		Return main
 	End Function
 
-	''' <summary>Edits a grid cell as a user does: begin edit, type, end edit.</summary>
-	Private Shared Sub EditCell(grid As RadGridView, row As DataGridViewRow, column As String, value As Object)
-		grid.CurrentCell = row.Cells(grid.Columns(column).Index)
-		grid.BeginEdit(True)
-		If grid.EditingControl IsNot Nothing Then
-			grid.EditingControl.Text = value.ToString
-		Else
-			DirectCast(grid.CurrentCell, IDataGridViewEditingCell).EditingCellFormattedValue = value
-			grid.NotifyCurrentCellDirty(True)
-		End If
-		grid.EndEdit()
-	End Sub
-
 	''' <summary>Raises a protected On... method, as the user's click or double click does.</summary>
 	Private Shared Sub UserDoes(c As Control, onMethod As String)
 		GetType(Control).GetMethod(onMethod, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
