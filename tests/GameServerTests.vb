@@ -318,6 +318,24 @@ Public Class GameServerTests
 	End Sub
 
 	<Fact>
+	Public Sub WebTokenIsMadeAgainFromTheStatusBarAndClearedFromTheToolsMenu()
+		Dim main = Connect()
+		Dim token = Function() GetGroupAttr("DEFAULT", "WebTokenAdminToken")
+		Dim first = token()
+		Assert.Equal({"Reset WebAPI Token"}, Answering(DialogResult.Yes, AddressOf main.lblSBWebAPI.PerformClick))
+		Assert.NotEqual(first, token())
+		WaitFor(Function() Said("webtokens add RAT_WEBAPI_USER_7D2DRAT " & token()), 10)
+
+		Dim second = token()
+		Answering(DialogResult.OK, AddressOf main.menuToolsClearWebtoken.PerformClick)
+		Assert.NotEqual(second, token())
+		WaitFor(Function() Said("webtokens add RAT_WEBAPI_USER_7D2DRAT " & token()), 10)
+		Dim time = WD.GetTimeAndBloodmoon()
+		Await(time)
+		Assert.Contains("gameTime", time.Result)
+	End Sub
+
+	<Fact>
 	Public Sub GameTimeIsShownAndSetWithTheGameTimeDialog()
 		Dim main = Connect()
 		Dim readTime = Sub()

@@ -272,6 +272,23 @@ Public Class WindowsTests
 	End Sub
 
 	<Fact>
+	Public Sub ToolsMenuResetsFlagsAndWindowsAndCleansTheDBOnlyWhenDisconnected()
+		Dim main = Connected()
+		frmMain.ratDB.SqlCommand("INSERT INTO countries (code) VALUES ('NZ')", Nothing)
+		Answering(DialogResult.OK, AddressOf main.mnuToolsResetPlayerFlags.PerformClick)
+		Assert.Equal("0", Scalar("SELECT COUNT(*) FROM countries"))
+		My.Settings.windowLocationEvents = "10, 10"
+		main.menuToolsResetWindows.PerformClick()
+		Assert.Equal("", My.Settings.windowLocationEvents)
+
+		Assert.Equal({"Database Cleanup"}, Answering(DialogResult.OK, AddressOf main.menuToolsCleanDatabase.PerformClick))
+		main.cbServerConnection.PerformClick()
+		WaitFor(Function() Not main.telCon.IsConnected, 10)
+		main.menuToolsCleanDatabase.PerformClick()
+		Assert.EndsWith("Database cleaned" & vbNewLine, main.txtRATLog.Text)
+	End Sub
+
+	<Fact>
 	Public Sub DebugModeIsToggledFromTheHelpMenu()
 		Dim main = StartProgram()
 		main.mnuiMainHelpToggleDebugMode.PerformClick()
