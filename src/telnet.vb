@@ -24,8 +24,18 @@ Namespace RAT4
             End Get
         End Property
 
-        ''' <summary>Connects and logs in; True once the server accepts the password.</summary>
-        Friend Async Function connect() As Task(Of Boolean)
+        Private loggingIn As Task(Of Boolean)
+
+        ''' <summary>
+        ''' Connects and logs in; True once the server accepts the password. A call while a login
+        ''' is under way (the status check's and the user's) shares it, so neither closes the other's.
+        ''' </summary>
+        Friend Function connect() As Task(Of Boolean)
+            If loggingIn Is Nothing OrElse loggingIn.IsCompleted Then loggingIn = LogOn()
+            Return loggingIn
+        End Function
+
+        Private Async Function LogOn() As Task(Of Boolean)
             If IsConnected Then Return True
             disconnect()
             Try

@@ -108,6 +108,18 @@ Public Class GameServerTests
 		main.btnConsoleClear.PerformClick()
 		Assert.Equal("", main.txtRawTelnet.Text)
 
+		' Lines holding an entry of the ignore list (read at the start) are not shown, and scroll
+		' lock holds the caret where it was.
+		File.WriteAllText(GetRATDataFolder() & "\logIgnoreList.txt", "noisy line")
+		ConsoleIgnoreList = ReadConsoleIgnoreList()
+		main.tbConsoleScrollLock.ToggleState = Telerik.WinControls.Enumerations.ToggleState.On
+		GS.StandardInput.WriteLine("raw 2026-12-15T12:00:00 1.000 INF a noisy line")
+		GS.StandardInput.WriteLine("raw 2026-12-15T12:00:00 1.000 INF a quiet line")
+		WaitFor(Function() main.txtRawTelnet.Text.Contains("INF a quiet line"), 10)
+		Assert.DoesNotContain("noisy", main.txtRawTelnet.Text)
+		Assert.Equal(0, main.txtRawTelnet.SelectionStart)
+		main.tbConsoleScrollLock.ToggleState = Telerik.WinControls.Enumerations.ToggleState.Off
+
 		main.cbServerConnection.PerformClick()
 		WaitFor(Function() Not main.telCon.IsConnected, 10)
 		Assert.True(Server.ManualDisconnect)
