@@ -303,7 +303,7 @@ Public Class GameServerTests
 	End Sub
 
 	<Fact>
-	Public Sub PlayerMenuTeleportsUnbansSetsTheAdminLevelAndDeletesRatData()
+	Public Sub PlayerMenuTeleportsUnbansSetsTheAdminLevelCopiesACellAndDeletesRatData()
 		Dim main = Connect()
 		Join(main, "Jan")
 		Join(main, "Kim")
@@ -323,6 +323,12 @@ Public Class GameServerTests
 		main.gridPlayers.CurrentRow = Row(main, "Jan")
 		Answering(DialogResult.Yes, AddressOf main.ctxPlayerListUnBan.PerformClick)
 		WaitFor(Function() Said($"Player '{jan.Info.CrossID}' unbanned by 'SERVER'"), 10)
+
+		' Copy takes the cell the user last clicked.
+		Dim cell As New DataGridViewCellEventArgs(main.gridPlayers.Columns("ip").Index, Row(main, "Jan").Index)
+		GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(main.gridPlayers, {cell})
+		main.ctxPlayerListCopyText.PerformClick()
+		Assert.Equal(jan.Info.IP, Clipboard.GetText())
 
 		main.gridPlayers.CurrentRow = Row(main, "Kim")
 		Answering(DialogResult.Yes, AddressOf main.ctxPlayerListDeletePlayerData.PerformClick)
