@@ -8,37 +8,16 @@ Imports System.Net.Sockets
 ''' </summary>
 Public Class GameServerTests
 	Implements IDisposable, IClassFixture(Of StandInStop)
-	Private Shared GS As Process
-	Private Shared ReadOnly GSOutput As New Text.StringBuilder
-	Private Shared TelnetPort, WebPort As Integer
+	Friend Shared ReadOnly GS As New StandIn
 	Private Shared Fresh As Boolean
 
 	''' <summary>Starts the stand-in when it is not running (its world is then new).</summary>
 	Private Shared Sub StartStandIn()
-		If GS IsNot Nothing AndAlso Not GS.HasExited Then Return
-		If TelnetPort = 0 Then TelnetPort = FreePort() : WebPort = FreePort()
-		GSOutput.Clear()
-		Fresh = True
-		GS = New Process With {.StartInfo = New ProcessStartInfo(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "GameServer.exe"),
-			$"-telnetport={TelnetPort} -webport={WebPort} -password=secret") With {.UseShellExecute = False, .RedirectStandardInput = True, .RedirectStandardOutput = True}}
-		AddHandler GS.OutputDataReceived, Sub(s, e)
-											  SyncLock GSOutput
-												  GSOutput.AppendLine(e.Data)
-											  End SyncLock
-										  End Sub
-		GS.Start()
-		GS.BeginOutputReadLine()
-		WaitFor(Function() Said("stand-in started"), 20)
-	End Sub
-
-	Friend Shared Sub StopStandIn()
-		If GS IsNot Nothing AndAlso Not GS.HasExited Then GS.Kill() : GS.WaitForExit()
+		If GS.Start() Then Fresh = True
 	End Sub
 
 	Private Shared Function Said(text As String) As Boolean
-		SyncLock GSOutput
-			Return GSOutput.ToString.Contains(text)
-		End SyncLock
+		Return GS.Said(text)
 	End Function
 
 	Private Shared Sub Await(t As Task)
@@ -52,9 +31,9 @@ Public Class GameServerTests
 		Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext)
 		StartStandIn()
 		Server.Config.RemoteHost = "127.0.0.1"
-		Server.Config.RemotePort = TelnetPort
+		Server.Config.RemotePort = GS.TelnetPort
 		Server.Config.RemotePassword = "secret"
-		Server.Config.WDPort = WebPort
+		Server.Config.WDPort = GS.WebPort
 		If Not main.telCon.IsConnected Then
 			main.cbServerConnection.PerformClick()
 			WaitFor(Function() main.telCon.IsConnected, 20)
@@ -73,7 +52,7 @@ Public Class GameServerTests
 
 	''' <summary>A player joins in the stand-in, and the program's grid shows and selects them.</summary>
 	Private Shared Function Join(main As frmMain, name As String) As Telerik.WinControls.UI.GridViewRowInfo
-		GS.StandardInput.WriteLine("join " & name)
+		GS.Type("join " & name)
 		WaitFor(Function() Row(main, name) IsNot Nothing, 15)
 		main.gridPlayers.CurrentRow = Row(main, name)
 		Return main.gridPlayers.CurrentRow
@@ -97,7 +76,7 @@ Public Class GameServerTests
 	<Fact>
 	Public Sub ToolbarConnectsFillsTheConsoleAndDisconnects()
 		Dim main = Connect()
-		GS.StandardInput.WriteLine("join Ann")
+		GS.Type("join Ann")
 		WaitFor(Function() main.txtRawTelnet.Text.Contains("Player Ann joined the game"), 10)
 		' The command chosen in the list goes before the typed text.
 		main.cmbConsoleCommands.Text = "getgamepref"
@@ -113,8 +92,8 @@ Public Class GameServerTests
 		File.WriteAllText(GetRATDataFolder() & "\logIgnoreList.txt", "noisy line")
 		ConsoleIgnoreList = ReadConsoleIgnoreList()
 		main.tbConsoleScrollLock.ToggleState = Telerik.WinControls.Enumerations.ToggleState.On
-		GS.StandardInput.WriteLine("raw 2026-12-15T12:00:00 1.000 INF a noisy line")
-		GS.StandardInput.WriteLine("raw 2026-12-15T12:00:00 1.000 INF a quiet line")
+		GS.Type("raw 2026-12-15T12:00:00 1.000 INF a noisy line")
+		GS.Type("raw 2026-12-15T12:00:00 1.000 INF a quiet line")
 		WaitFor(Function() main.txtRawTelnet.Text.Contains("INF a quiet line"), 10)
 		Assert.DoesNotContain("noisy", main.txtRawTelnet.Text)
 		Assert.Equal(0, main.txtRawTelnet.SelectionStart)
@@ -140,11 +119,11 @@ Public Class GameServerTests
 		Await(login)
 		user.Stop()
 		Assert.False(login.Result)
-		Assert.Contains("Telnet login to 127.0.0.1:" & TelnetPort & " failed: Password incorrect", main.txtRATLog.Text)
+		Assert.Contains("Telnet login to 127.0.0.1:" & GS.TelnetPort & " failed: Password incorrect", main.txtRATLog.Text)
 		Assert.False(main.telCon.IsConnected)
 
 		main = Connect()
-		GS.Kill()
+		GS.Stop()
 		WaitFor(Function() Not main.telCon.IsConnected, 10)
 		StartStandIn()
 		Server.ManualDisconnect = False
@@ -161,7 +140,7 @@ Public Class GameServerTests
 		main.txtGameChatInput.Text = "hello players"
 		main.btnGameChatSend.PerformClick()
 		WaitFor(Function() Said("'Server': hello players"), 10)
-		GS.StandardInput.WriteLine("chat Cid hi there")
+		GS.Type("chat Cid hi there")
 		WaitFor(Function() main.txtGameChat.Text.Contains("Cid: hi there"), 10)
 	End Sub
 
@@ -174,9 +153,9 @@ Public Class GameServerTests
 		' The player-list timer, made quicker, follows Dee's level and leaving.
 		Dim listTimer = timers.RATInternalTimers("RATPLAYERLIST")
 		listTimer.Interval = 500
-		GS.StandardInput.WriteLine("level Dee 7")
+		GS.Type("level Dee 7")
 		WaitFor(Function() CStr(Row(main, "Dee").Cells("level").Value) = "7", 15)
-		GS.StandardInput.WriteLine("leave Dee")
+		GS.Type("leave Dee")
 		WaitFor(Function() Scalar("SELECT status FROM players WHERE player_name='Dee'") = "Offline", 15)
 		listTimer.Interval = 30000
 	End Sub
@@ -188,7 +167,7 @@ Public Class GameServerTests
 		listTimer.Interval = 500
 		Join(main, "Fay")
 		Join(main, "Gus")
-		GS.StandardInput.WriteLine("leave Gus")
+		GS.Type("leave Gus")
 		WaitFor(Function() Scalar("SELECT status FROM players WHERE player_name='Gus'") = "Offline", 15)
 		listTimer.Interval = 30000
 		Dim shown = Function() String.Join(",", main.gridPlayers.Rows.Cast(Of DataGridViewRow).Where(Function(r) r.Visible).Select(Function(r) CStr(r.Cells("status").Value)).Distinct.OrderBy(Function(x) x))
@@ -235,11 +214,11 @@ Public Class GameServerTests
 		Next
 		SetEvents({"Player Failed Ping Check", "", "say slow {player_name}"})
 		Try
-			GS.StandardInput.WriteLine("join Hal 400")
+			GS.Type("join Hal 400")
 			WaitFor(Function() Said("slow Hal"), 15)
 			WaitFor(Function() Directory.GetFiles(GetRATDataFolder() & "\logs", "*_playerpositions_*.csv").Any(Function(f) File.ReadAllText(f).Contains(",Hal,")), 10)
 
-			GS.StandardInput.WriteLine("level Hal 30")
+			GS.Type("level Hal 30")
 			WaitFor(Function() Said("made level 30"), 10)
 			Await(Players.GetWDPlayers())
 			Dim statsTimer = timers.RATInternalTimers("RATPLAYERSTATS")
@@ -407,6 +386,6 @@ End Class
 Public Class StandInStop
 	Implements IDisposable
 	Public Sub Dispose() Implements IDisposable.Dispose
-		GameServerTests.StopStandIn()
+		GameServerTests.GS.Stop()
 	End Sub
 End Class

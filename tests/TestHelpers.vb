@@ -88,3 +88,53 @@ Friend Module TestHelpers
 	End Sub
 
 End Module
+
+''' <summary>
+''' The game-server stand-in, started by a test class on free ports in a folder of its own (holding
+''' the Allocs mod when asked, which serves inventories), and what it printed.
+''' </summary>
+Friend Class StandIn
+	Friend ReadOnly TelnetPort As Integer = FreePort(), WebPort As Integer = FreePort()
+	Private Proc As Process
+	Private ReadOnly Printed As New Text.StringBuilder
+	Private ReadOnly Folder As String = IO.Path.Combine(IO.Path.GetTempPath, "standin_" & Guid.NewGuid.ToString("N"))
+
+	Friend Sub New(Optional withAllocs As Boolean = False)
+		IO.Directory.CreateDirectory(If(withAllocs, IO.Path.Combine(Folder, "Mods", "Allocs_CommandExtensions"), Folder))
+		AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() [Stop]()
+	End Sub
+
+	''' <summary>Starts it when it is not running (its world is then new); True when it was started.</summary>
+	Friend Function Start() As Boolean
+		If Proc IsNot Nothing AndAlso Not Proc.HasExited Then Return False
+		SyncLock Printed
+			Printed.Clear()
+		End SyncLock
+		Proc = New Process With {.StartInfo = New ProcessStartInfo(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "GameServer.exe"),
+			$"-telnetport={TelnetPort} -webport={WebPort} -password=secret") With {.UseShellExecute = False, .RedirectStandardInput = True, .RedirectStandardOutput = True, .WorkingDirectory = Folder}}
+		AddHandler Proc.OutputDataReceived, Sub(sender, e)
+												SyncLock Printed
+													Printed.AppendLine(e.Data)
+												End SyncLock
+											End Sub
+		Proc.Start()
+		Proc.BeginOutputReadLine()
+		WaitFor(Function() Said("stand-in started"), 20)
+		Return True
+	End Function
+
+	Friend Function Said(text As String) As Boolean
+		SyncLock Printed
+			Return Printed.ToString.Contains(text)
+		End SyncLock
+	End Function
+
+	''' <summary>World input, typed on its standard input.</summary>
+	Friend Sub Type(line As String)
+		Proc.StandardInput.WriteLine(line)
+	End Sub
+
+	Friend Sub [Stop]()
+		If Proc IsNot Nothing AndAlso Not Proc.HasExited Then Proc.Kill() : Proc.WaitForExit()
+	End Sub
+End Class

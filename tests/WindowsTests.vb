@@ -6,14 +6,10 @@ Imports Telerik.WinControls.UI
 ''' <summary>The editor windows opened from the main window, and the rules they rest on.</summary>
 Public Class WindowsTests
 
-	Private Shared GS As Process
-	Private Shared ReadOnly GSOut As New Text.StringBuilder
-	Private Shared GSPorts As Integer()
+	Private Shared ReadOnly GS As New StandIn(withAllocs:=True)
 
 	Private Shared Function Said(text As String) As Boolean
-		SyncLock GSOut
-			Return GSOut.ToString.Contains(text)
-		End SyncLock
+		Return GS.Said(text)
 	End Function
 
 	''' <summary>
@@ -22,34 +18,16 @@ Public Class WindowsTests
 	''' </summary>
 	Private Shared Function Connected() As frmMain
 		Dim main = StartProgram()
-		If GS Is Nothing OrElse GS.HasExited Then
-			Dim dir = Path.Combine(Path.GetTempPath, "standin_" & Guid.NewGuid.ToString("N"))
-			Directory.CreateDirectory(Path.Combine(dir, "Mods", "Allocs_CommandExtensions"))
-			GSPorts = {FreePort(), FreePort()}
-			GS = New Process With {.StartInfo = New ProcessStartInfo(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "GameServer.exe"),
-				$"-telnetport={GSPorts(0)} -webport={GSPorts(1)} -password=secret") With {.UseShellExecute = False, .RedirectStandardInput = True, .RedirectStandardOutput = True, .WorkingDirectory = dir}}
-			AddHandler GS.OutputDataReceived, Sub(sender, e)
-												  SyncLock GSOut
-													  GSOut.AppendLine(e.Data)
-												  End SyncLock
-											  End Sub
-			AddHandler AppDomain.CurrentDomain.ProcessExit, Sub()
-																If Not GS.HasExited Then GS.Kill()
-															End Sub
-			GS.Start()
-			GS.BeginOutputReadLine()
-			WaitFor(Function() Said("stand-in started"), 20)
-			GS.StandardInput.WriteLine("join Bob")
-		End If
+		If GS.Start() Then GS.Type("join Bob")
 		Server.Config.RemoteHost = "127.0.0.1"
-		Server.Config.RemotePort = GSPorts(0)
+		Server.Config.RemotePort = GS.TelnetPort
 		Server.Config.RemotePassword = "secret"
-		Server.Config.WDPort = GSPorts(1)
+		Server.Config.WDPort = GS.WebPort
 		' allocs read the host and port once, at the program's start (as after a restart).
-		For Each setting In {("Host", "127.0.0.1"), ("Port", GSPorts(1).ToString)}
+		For Each setting In {("Host", "127.0.0.1"), ("Port", GS.WebPort.ToString)}
 			GetType(Server).Assembly.GetType("RAT4.allocs").GetProperty(setting.Item1, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).SetValue(Nothing, setting.Item2)
 		Next
-		If main.telCon.IsConnected AndAlso main.telCon.Port <> GSPorts(0).ToString Then main.cbServerConnection.PerformClick()
+		If main.telCon.IsConnected AndAlso main.telCon.Port <> GS.TelnetPort.ToString Then main.cbServerConnection.PerformClick()
 		If Not main.telCon.IsConnected Then
 			main.cbServerConnection.PerformClick()
 			WaitFor(Function() main.telCon.IsConnected, 20)
