@@ -456,9 +456,8 @@ Module Players
 
               Dim savegamefolder As String = GetSavedGamesFolder()
               If savegamefolder <> "" Then
-                ' Windows accepts both / and \ and matches names case-insensitively, so this and
-                ' the "\Player" path name the same folder.
-                Dim pfile As String = savegamefolder & "/player/" & Player.Info.CrossID & ".ttp"
+                ' Windows accepts both / and \, so this and the "\Player" path name the same folder.
+                Dim pfile As String = savegamefolder & "/Player/" & Player.Info.CrossID & ".ttp"
                 ' Only the .ttp file decides whether anything is deleted. If it exists, all files
                 ' named CrossID.* and the folder named after the cross id are removed.
                 If System.IO.File.Exists(pfile) Then 'player file path
@@ -466,7 +465,7 @@ Module Players
                   For Each playerFile In diePlayer
                     IO.File.Delete(playerFile) 'delete files like player.map or player.ttp
                   Next
-                  pfile = savegamefolder + "/player/" + Player.Info.CrossID
+                  pfile = savegamefolder + "/Player/" + Player.Info.CrossID
                   ' If this folder is absent, Delete throws after the files are already gone, so
                   ' the success box is skipped and the error is logged.
                   IO.Directory.Delete(pfile, True) 'delete folder EOS_0000000000000000000000000000000000000000

@@ -42,8 +42,8 @@ Module cev
 	Friend EventVars As New ConcurrentDictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
 	''' <summary>Events waiting for a server answer, keyed by the GUID sent in the command's tag.</summary>
 	Friend EventQueue As New Dictionary(Of String, Dictionary(Of String, Object))
-	''' <summary>DAY, HOUR, MINUTE and FULL, filled by timers.SetGameTime.</summary>
-	Friend CurrentGameTime As New Dictionary(Of String, String)
+	''' <summary>DAY, HOUR, MINUTE and FULL, filled by timers.SetGameTime; empty until the first game time.</summary>
+	Friend CurrentGameTime As New Dictionary(Of String, String) From {{"DAY", ""}, {"HOUR", ""}, {"MINUTE", ""}, {"FULL", ""}}
 	''' <summary>
 	''' The player of the running event: the one passed to ProcessEvent, or the last one a handler
 	''' added with the plain prefix. ASScript uses it when the event itself has none.

@@ -317,19 +317,27 @@ Public Class GameServerTests
 	<Fact>
 	Public Sub WebTokenIsMadeAgainFromTheStatusBarAndClearedFromTheToolsMenu()
 		Dim main = Connect()
-		Dim token = Function() GetGroupAttr("DEFAULT", "WebTokenAdminToken")
-		Dim first = token()
-		Assert.Equal({"Reset WebAPI Token"}, Answering(DialogResult.Yes, AddressOf main.lblSBWebAPI.PerformClick))
-		Assert.NotEqual(first, token())
-		WaitFor(Function() Said("webtokens add RAT_WEBAPI_USER_7D2DRAT " & token()), 10)
+		' The timers that ask the web API wait meanwhile: a request between the old token's removal
+		' and the new one's arrival is refused, and a refusal pauses the web API for a minute.
+		Dim asking = {"RATGAMETIME", "RATPLAYERLIST"}.Select(Function(t) timers.RATInternalTimers(t)).Where(Function(t) t.Enabled).ToList
+		asking.ForEach(Sub(t) t.Stop())
+		Try
+			Dim token = Function() GetGroupAttr("DEFAULT", "WebTokenAdminToken")
+			Dim first = token()
+			Assert.Equal({"Reset WebAPI Token"}, Answering(DialogResult.Yes, AddressOf main.lblSBWebAPI.PerformClick))
+			Assert.NotEqual(first, token())
+			WaitFor(Function() Said("webtokens add RAT_WEBAPI_USER_7D2DRAT " & token()), 10)
 
-		Dim second = token()
-		Answering(DialogResult.OK, AddressOf main.menuToolsClearWebtoken.PerformClick)
-		Assert.NotEqual(second, token())
-		WaitFor(Function() Said("webtokens add RAT_WEBAPI_USER_7D2DRAT " & token()), 10)
-		Dim time = WD.GetTimeAndBloodmoon()
-		Await(time)
-		Assert.Contains("gameTime", time.Result)
+			Dim second = token()
+			Answering(DialogResult.OK, AddressOf main.menuToolsClearWebtoken.PerformClick)
+			Assert.NotEqual(second, token())
+			WaitFor(Function() Said("webtokens add RAT_WEBAPI_USER_7D2DRAT " & token()), 10)
+			Dim time = WD.GetTimeAndBloodmoon()
+			Await(time)
+			Assert.Contains("gameTime", time.Result)
+		Finally
+			asking.ForEach(Sub(t) t.Start())
+		End Try
 	End Sub
 
 	<Fact>

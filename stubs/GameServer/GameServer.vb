@@ -44,6 +44,7 @@ Module GameServer
 	Dim TimeBase As Double = 8 * 60 ' game minutes since day 1, 00:00, at TimeSetAt
 	Dim TimeSetAt As Date = Now
 	Dim LogFile As StreamWriter
+	Dim SaveFolder As String ' with -configfile: the world's save folder, which holds the players' files
 
 	Sub Main(args As String())
 		Dim telnetPort As String = Nothing, webPort As String = Nothing, password As String = Nothing
@@ -57,7 +58,8 @@ Module GameServer
 				Next
 				' The save folder, as the game makes it on start; an RWG world is named after its seed.
 				Dim world = Pref("GameWorld", "Navezgane"), userData = Pref("UserDataFolder", Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "7DaysToDie"))
-				Directory.CreateDirectory(Path.Combine(userData, "Saves", If(world = "RWG", Pref("WorldGenSeed", world), world), Pref("GameName", "MyGame")))
+				SaveFolder = Path.Combine(userData, "Saves", If(world = "RWG", Pref("WorldGenSeed", world), world), Pref("GameName", "MyGame"))
+				Directory.CreateDirectory(SaveFolder)
 			ElseIf a.StartsWith("-telnetport=") Then : telnetPort = v
 			ElseIf a.StartsWith("-webport=") Then : webPort = v
 			ElseIf a.StartsWith("-password=") Then : password = v
@@ -435,6 +437,10 @@ Module GameServer
 			Else
 				p.Online = True
 				p.JoinedAt = Now
+				If SaveFolder IsNot Nothing Then
+					Directory.CreateDirectory(Path.Combine(SaveFolder, "Player", p.CrossId))
+					File.WriteAllText(Path.Combine(SaveFolder, "Player", p.CrossId & ".ttp"), p.Name)
+				End If
 				Log($"RequestToEnterGame: {p.Name}/{p.SteamId}")
 				Log($"Player connected, entityid={p.EntityId}, name={p.Name}, steamid={p.SteamId}, crossid={p.CrossId}, ip={p.Ip}")
 				Spawned(p, "JoinMultiplayer")
