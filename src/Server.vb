@@ -1375,10 +1375,6 @@ Module Server
         End If
 
 
-        ' The server learns the web token over telnet, so it is made again on each connect, ahead
-        ' of the web API requests that the timers below start.
-        If Config.ResetWebtokenOnConnect Then WD.CreateToken()
-
         timers.RATInternalTimers.Item("RATPLAYERLIST").Enabled = True
         timers.RATInternalTimers.Item("RATGAMETIME").Enabled = True
         timers.RATInternalTimers.Item("RATSTARTUP").Enabled = True

@@ -193,6 +193,8 @@ Partial Public Class frmMain
     Friend Async Sub ConnectedToServerStartup()
 
         'more wd stuff
+        ' The server learns the web token over telnet, so it is made again on each connect.
+        If Server.Config.ResetWebtokenOnConnect Then WD.CreateToken()
         '--- Note: All game prefs start with a capital letter, except "ServerName".
         Server.Send("getgamepref ServerMaxPlayerCount")
 

@@ -395,5 +395,12 @@ Public Class StandInStop
 	Implements IDisposable
 	Public Sub Dispose() Implements IDisposable.Dispose
 		GameServerTests.GS.Stop()
+		' The lines the program read last are shown before the UI loop stops: the telnet reader
+		' hands each one to the window's thread and waits for it.
+		Dim until = Now.AddSeconds(1)
+		While Now < until
+			Application.DoEvents()
+			Threading.Thread.Sleep(20)
+		End While
 	End Sub
 End Class
