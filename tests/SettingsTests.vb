@@ -17,16 +17,9 @@ Public Class SettingsTests
 		Server.Save(Saved)
 	End Sub
 
-	Private Shared Function Opened() As frmSettings
-		Dim f As New frmSettings
-		f.Show()
-		WaitFor(Function() f.Visible, 10)
-		Return f
-	End Function
-
 	<Fact>
 	Public Sub EveryDeclaredControlIsOnTheWindowAndEachListShowsTheIndexTheConfigHolds()
-		Dim f = Opened()
+		Dim f = Opened(New frmSettings)
 		Try
 			For Each field In GetType(frmSettings).GetFields(BindingFlags.NonPublic Or BindingFlags.Instance).Where(Function(x) GetType(Control).IsAssignableFrom(x.FieldType))
 				Dim c = TryCast(field.GetValue(f), Control)
@@ -49,7 +42,7 @@ Public Class SettingsTests
 
 	<Fact>
 	Public Sub SaveKeepsEveryPageAndReloadShowsTheSavedValuesAgain()
-		Dim f = Opened()
+		Dim f = Opened(New frmSettings)
 		Dim minimizeOnClose As Boolean = My.Settings.MinimizeOnClose
 		Try
 			f.txtDisplayName.Text = "Shown Name"
@@ -105,7 +98,7 @@ Public Class SettingsTests
 		Threading.Thread.Sleep(20)
 		Directory.CreateDirectory(Path.Combine(work, "Saves", "East Nuzo", "NewGame"))
 		Server.Config.UserDataFolder = work
-		Dim f = Opened()
+		Dim f = Opened(New frmSettings)
 		Try
 			f.cmbGameWorldName.Text = "Navezgane"
 			f.btnRefreshGameWorlds.PerformClick()

@@ -87,6 +87,13 @@ Friend Module TestHelpers
 		grid.EndEdit()
 	End Sub
 
+	''' <summary>Shows the window and waits until it is on screen.</summary>
+	Friend Function Opened(Of T As Form)(f As T) As T
+		f.Show()
+		WaitFor(Function() f.Visible, 10)
+		Return f
+	End Function
+
 End Module
 
 ''' <summary>

@@ -45,12 +45,6 @@ Public Class WindowsTests
 		GetType(Control).GetMethod(onMethod, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
 	End Sub
 
-	Private Shared Function Opened(Of T As Form)(f As T) As T
-		f.Show()
-		WaitFor(Function() f.Visible, 10)
-		Return f
-	End Function
-
 	<Fact>
 	Public Sub GroupEditorOpensAndEditsGroupsAttributesAndTheSetGroupMenu()
 		Dim main = StartProgram()
