@@ -107,6 +107,12 @@ Public Class WindowsTests
 		StartProgram()
 		Dim about = Opened(New FrmAbout)
 		Assert.Contains(Application.ProductVersion, about.lblVersion.Text)
+		' Under the runner, About reads the runner's assembly; run, it reads the program's, which is
+		' named as the main window's title names it, with a version that fits the label.
+		Dim info = Function(t As Type) GetType(FrmAbout).Assembly.GetCustomAttributes(t, False).Single
+		Assert.Equal({"7D2D RAT", "7D2D RAT"}, {info(GetType(Reflection.AssemblyProductAttribute)).Product, info(GetType(Reflection.AssemblyTitleAttribute)).Title})
+		Dim version = info(GetType(Reflection.AssemblyInformationalVersionAttribute)).InformationalVersion
+		Assert.True(TextRenderer.MeasureText("Version " & version, about.lblVersion.Font).Width <= about.lblVersion.Width, version)
 		about.Close()
 		Dim net = Opened(New FrmNetworkInfo)
 		WaitFor(Function() net.txtInfo.Text.Contains("Local IP: " & Utils.GetMyLocalIP()) AndAlso Not net.txtInfo.Text.Contains("Looking up"), 20)
