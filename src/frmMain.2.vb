@@ -348,12 +348,6 @@ Partial Public Class frmMain
         ' instead.
         IsCloseApp = True
 
-        ' clean up ratDB connection
-        ratDB.CloseConnection()
-
-        ' dispose of notification icon
-        niMain.Dispose()
-
         Me.Close()
 
     End Sub
@@ -371,6 +365,7 @@ Partial Public Class frmMain
             If My.Settings.PromptOnRatClose Then
                 If Not RadMessageBox.Show(Me, "Are you sure?", "Shutdown RAT?", MessageBoxButtons.YesNo, RadMessageIcon.Exclamation) = DialogResult.Yes Then
                     e.Cancel = True
+                    IsCloseApp = False
                 End If
             End If
 
@@ -393,6 +388,8 @@ Partial Public Class frmMain
 
                 ' clean up ratDB connection
                 ratDB.CloseConnection()
+                ' The tray icon is disposed so it does not stay in the notification area after exit.
+                niMain.Dispose()
 
                 RATLog("************************** RAT Shutdown **************************", False, Nothing, False)
             End If

@@ -72,20 +72,20 @@ Partial Public Class frmMain
 
     '   / NotifyI Icon Menu Events
     Private Sub mnuNiShowRAT_click(sender As Object, e As EventArgs) Handles mnuNiShowRAT.Click
+        ' Show raises Resize while the window is still minimised, and frmMain_Resize would send it
+        ' back to the tray: it is left out until the window is restored.
+        RemoveHandler Resize, AddressOf frmMain_Resize
         Show()
+        WindowState = FormWindowState.Normal
+        AddHandler Resize, AddressOf frmMain_Resize
         BringToFront()
         TopMost = True
         Activate()
-        WindowState = FormWindowState.Normal
     End Sub
     Private Sub mnuNiCloseRAT_click(sender As Object, e As EventArgs) Handles mnuNiCloseRAT.Click
         ' Marks this close as a real exit requested from the tray menu.
         IsCloseApp = True
 
-        ' The database is closed before the form closes.
-        ratDB.CloseConnection()
-        ' The tray icon is disposed so it does not stay in the notification area after exit.
-        niMain.Dispose()
         Me.Close()
     End Sub
 
@@ -145,8 +145,11 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub trayIcon_MouseDoubleClick(sender As Object, e As MouseEventArgs) Handles trayIcon.MouseDoubleClick
+        ' As in mnuNiShowRAT_click, frmMain_Resize is left out while the window is restored.
+        RemoveHandler Resize, AddressOf frmMain_Resize
         Me.Show()
         Me.WindowState = FormWindowState.Normal
+        AddHandler Resize, AddressOf frmMain_Resize
         trayIcon.Visible = False
         TrayPopupVisible = False
     End Sub

@@ -218,32 +218,35 @@ Public Class WindowsTests
 		main.menuMainThemeRat4Light.PerformClick()
 		Assert.Equal("rat4_light", Telerik.WinControls.ThemeResolutionService.ApplicationThemeName)
 
-		' Closing only minimises, and the close from the tray menu asks first.
+		' The close from the tray menu or File, Exit asks first; answered No, the program goes on
+		' with its tray icon, and closing the window again only minimises.
+		My.Settings.PromptOnRatClose = True
+		Assert.Equal({"Shutdown RAT?"}, Answering(DialogResult.No, Sub() main.mnuNiCloseRAT.PerformClick()))
+		Assert.Equal({"Shutdown RAT?"}, Answering(DialogResult.No, Sub() main.menuMainExit.PerformClick()))
+		Assert.True(main.Visible AndAlso main.niMain.ShowTrayIcon)
 		My.Settings.MinimizeOnClose = True
 		My.Settings.PromptOnRatClose = False
 		main.Close()
 		WaitFor(Function() main.WindowState = FormWindowState.Minimized, 5)
 		My.Settings.MinimizeOnClose = False
 		My.Settings.PromptOnRatClose = True
-		Assert.Equal({"Shutdown RAT?"}, Answering(DialogResult.No, Sub() main.mnuNiCloseRAT.PerformClick()))
-		Assert.True(main.Visible)
 
 		' The tray menu shows the window again; minimised with MinimizeToTray on, it goes to the
-		' tray, and stays the open main form that commands are sent through.
+		' tray, stays the open main form that commands are sent through, and one click of the
+		' tray menu brings it back.
 		main.mnuNiShowRAT.PerformClick()
 		WaitFor(Function() main.WindowState = FormWindowState.Normal, 5)
 		My.Settings.MinimizeToTray = True
 		main.WindowState = FormWindowState.Minimized
 		WaitFor(Function() Not main.Visible AndAlso main.trayIcon.Visible, 5)
 		Assert.Contains(main, Application.OpenForms.OfType(Of frmMain))
-		' Under Mono, Show raises Resize while the window is still minimised, which hides it
-		' again: the second click shows it.
 		main.mnuNiShowRAT.PerformClick()
-		WaitFor(Function() main.WindowState = FormWindowState.Normal, 5)
-		main.mnuNiShowRAT.PerformClick()
+		WaitFor(Function() main.Visible AndAlso main.WindowState = FormWindowState.Normal, 5)
+		Dim settled = Now.AddSeconds(1)
+		WaitFor(Function() Now > settled, 5)
+		Assert.True(main.Visible AndAlso main.WindowState = FormWindowState.Normal)
 		main.TopMost = False
 		My.Settings.MinimizeToTray = False
-		WaitFor(Function() main.Visible AndAlso main.WindowState = FormWindowState.Normal, 5)
 
 		script.ProcessEventScript(New cev._event With {.Name = "notify", .Script = ".NOTIFY:RAT Says:Hello there"})
 		WaitFor(Function() Application.OpenForms.Cast(Of Form).Any(Function(t) t.Text = "RAT Says"), 5)
