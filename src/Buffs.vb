@@ -82,9 +82,9 @@ Module Buffs
     End Structure
 
     ''' <summary>
-    ''' Async Sub, so callers cannot await the import or see its exceptions.
+    ''' A Task, so the Import Buffs menu can await the rows before it shows them.
     ''' </summary>
-    Friend Async Sub importBuffs()
+    Friend Async Function importBuffs() As Task
         Dim tmpDict As New Dictionary(Of String, String)
 
         Dim tmpResult = Await WD.SendCommand("buffplayer")
@@ -128,7 +128,7 @@ Module Buffs
         Catch ex As Exception
             RATLog("Error in importBuffs: " & ex.Message, True, ex, False)
         End Try
-    End Sub
+    End Function
 
 End Module
 End Namespace

@@ -451,8 +451,8 @@ Partial Public Class frmMain
         frmSettings.ShowDialog()
     End Sub
 
-    Private Sub miToolsImportBuffs_Click(sender As Object, e As EventArgs) Handles miToolsImportBuffs.Click
-        Buffs.importBuffs()
+    Private Async Sub miToolsImportBuffs_Click(sender As Object, e As EventArgs) Handles miToolsImportBuffs.Click
+        Await Buffs.importBuffs()
         DisplayBuffs(Me)
         RadMessageBox.Show(Me, "Buff import completed.", "Import Buffs", MessageBoxButtons.OK, RadMessageIcon.Info)
     End Sub
@@ -463,8 +463,8 @@ Partial Public Class frmMain
         RadMessageBox.Show(Me, "Console command import completed.", "Import Console Commands", MessageBoxButtons.OK, RadMessageIcon.Info)
     End Sub
 
-    Private Sub miToolsImportEntities_Click(sender As Object, e As EventArgs) Handles miToolsImportEntities.Click
-        importEntities()
+    Private Async Sub miToolsImportEntities_Click(sender As Object, e As EventArgs) Handles miToolsImportEntities.Click
+        Await importEntities()
         DisplayEntities(Me)
         RadMessageBox.Show(Me, "Entity import completed.", "Import Entities", MessageBoxButtons.OK, RadMessageIcon.Info)
 

@@ -43,7 +43,7 @@ Module modEntities
 
 
 	'get data from the game
-	Friend Async Sub importEntities()
+	Friend Async Function importEntities() As Task
 		Dim dictionary As New Dictionary(Of String, String)
 
 		Dim rEntity = Await WD.SendCommand("se")
@@ -82,7 +82,7 @@ Module modEntities
 			rc = ratDB.SqlCommand(Sql, sqlParams)
 		Next
 
-	End Sub
+	End Function
 
 End Module
 End Namespace

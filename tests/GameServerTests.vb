@@ -252,11 +252,14 @@ Public Class GameServerTests
 	<Fact>
 	Public Sub PlayerActionsAndTheBanDialogAreCarriedOutByTheStandIn()
 		Dim main = Connect()
-		Buffs.importBuffs()
-		modEntities.importEntities()
-		WaitFor(Function() Scalar("SELECT COUNT(*) FROM buffs") = "5" AndAlso Scalar("SELECT COUNT(*) FROM entities") = "8", 20)
-		Buffs.DisplayBuffs(main)
-		modEntities.DisplayEntities(main)
+		' The Tools menu's imports fill the toolbar's lists, from empty tables.
+		frmMain.ratDB.SqlCommand("DELETE FROM buffs; DELETE FROM entities", Nothing)
+		Assert.Equal({"Import Buffs", "Import Entities"}, Answering(DialogResult.OK, Sub()
+																						 main.miToolsImportBuffs.PerformClick()
+																						 WaitFor(Function() main.cbPlayersBuffList.Items.Count > 0, 20)
+																						 main.miToolsImportEntities.PerformClick()
+																						 WaitFor(Function() main.cbPlayersEntityList.Items.Count > 0, 20)
+																					 End Sub))
 		Join(main, "Eve")
 
 		main.ctxPlayerListKillPlayer.PerformClick()
