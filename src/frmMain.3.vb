@@ -94,7 +94,7 @@ Partial Public Class frmMain
         Process.Start("http://" & Server.Config.RemoteHost & ":" & Server.Config.WDPort)
     End Sub
 
-    Private Sub BuildTeleportToPlayerList()
+    Private Sub BuildTeleportToPlayerList() Handles cntxMenuPlayerList.DropDownOpening
         ' With no current row the menu keeps whatever items it already had.
         If IsNothing(gridPlayers.CurrentRow) Then Exit Sub
 

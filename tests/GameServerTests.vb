@@ -289,12 +289,18 @@ Public Class GameServerTests
 		Dim main = Connect()
 		Join(main, "Jan")
 		Join(main, "Kim")
-		' The teleport list leaves out the player who was selected when it was built.
-		Dim target = main.ctxPlayerListTeleportToPlayer.Items.Cast(Of Telerik.WinControls.UI.RadMenuItem).First(Function(i) i.Text = "Jan" OrElse i.Text = "Kim")
-		Dim mover = If(target.Text = "Jan", "Kim", "Jan")
-		main.gridPlayers.CurrentRow = Row(main, mover)
-		target.PerformClick()
-		WaitFor(Function() Said($"Teleported {mover} to"), 10)
+		' A right-click on a player opens the menu on them: its teleport list offers the others.
+		Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+		Dim rightClick = Function(name As String)
+							 Dim button As New MouseEventArgs(MouseButtons.Right, 1, 1, 1, 0)
+							 GetType(DataGridView).GetMethod("OnCellMouseDown", flags).Invoke(main.gridPlayers, {New DataGridViewCellMouseEventArgs(0, Row(main, name).Index, 1, 1, button)})
+							 GetType(Control).GetMethod("OnMouseUp", flags).Invoke(main.gridPlayers, {button})
+							 main.cntxMenuPlayerList.DropDown.Close()
+							 Return main.ctxPlayerListTeleportToPlayer.Items.Cast(Of Telerik.WinControls.UI.RadMenuItem).Where(Function(i) i.Text = "Jan" OrElse i.Text = "Kim").ToList
+						 End Function
+		Assert.Equal({"Jan"}, rightClick("Kim").Select(Function(i) i.Text))
+		rightClick("Jan").Single(Function(i) i.Text = "Kim").PerformClick()
+		WaitFor(Function() Said("Teleported Jan to"), 10)
 
 		Dim jan = Players.GetPlayer("Jan")
 		EditCell(main.gridPlayers, Row(main, "Jan"), "adminLevel", "100")
