@@ -397,6 +397,24 @@ Public Class GameServerTests
 		Next
 	End Sub
 
+	<Fact>
+	Public Sub AfterThePlayerListRefreshTheMenuActsOnTheHighlightedPlayer()
+		Dim main = Connect()
+		Join(main, "Lou")
+		Dim shown = Join(main, "Mia")
+		' All players are listed, so that the row the redraw leaves current is shown, whoever it is.
+		main.cbDropDownPlayerFilter.SelectedIndex = 2
+		' The player-list timer, made quicker, redraws the rows.
+		Dim listTimer = timers.RATInternalTimers("RATPLAYERLIST")
+		listTimer.Interval = 500
+		WaitFor(Function() shown.DataGridView Is Nothing, 15)
+		listTimer.Interval = 30000
+		Dim highlighted = main.gridPlayers.SelectedRows.Single
+		main.ctxPlayerListKillPlayer.PerformClick()
+		WaitFor(Function() Said($"Executing command 'kill EOS_{highlighted.Cells("crossId").Tag}'"), 10)
+		main.cbDropDownPlayerFilter.SelectedIndex = 0
+	End Sub
+
 End Class
 
 ''' <summary>Stops the stand-in when the tests of GameServerTests are done.</summary>

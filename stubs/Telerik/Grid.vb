@@ -834,7 +834,10 @@ Namespace Telerik.WinControls.UI
 			Dim dir As ListSortDirection = If(d IsNot Nothing, d.Direction, If(SortOrder = SortOrder.Descending, ListSortDirection.Descending, ListSortDirection.Ascending))
 			Dim sign As Integer = If(dir = ListSortDirection.Descending, -1, 1)
 			Dim i As Integer = col.Index
+			' Telerik's grid keeps its current row through a sort; Mono's DataGridView.Sort drops it.
+			Dim current As DataGridViewCell = CurrentCell
 			Sort(New RowComparer(Function(x As DataGridViewRow, y As DataGridViewRow) sign * FilterDescriptor.CompareValues(x.Cells(i).Value, y.Cells(i).Value)))
+			If current IsNot Nothing Then CurrentCell = current
 			col.HeaderCell.SortGlyphDirection = If(sign < 0, SortOrder.Descending, SortOrder.Ascending)
 		End Sub
 		Private Class RowComparer
