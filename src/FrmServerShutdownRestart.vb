@@ -23,11 +23,7 @@ Public Class FrmServerShutdownRestart
     End Sub
 
     Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
-        Dispose()
-    End Sub
-
-    Private Sub FrmServerShutdownRestart_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
-        Dispose()
+        Close()
     End Sub
 
     Private Async Sub btnPerformAction_Click(sender As Object, e As EventArgs) Handles btnPerformAction.Click
@@ -61,7 +57,7 @@ Public Class FrmServerShutdownRestart
 
         Call frmMain.UpdateServerStatusDisplay(Server.IsRunning(Server.Config.ServerExecutableName))
 
-        Dispose()
+        Close()
     End Sub
 End Class
 End Namespace

@@ -384,4 +384,21 @@ Public Class WindowsTests
 		End Try
 	End Sub
 
+	<Fact>
+	Public Sub TheShutdownWindowGivesTheMainWindowBackWhenItCloses()
+		Dim main = StartProgram()
+		Dim user As New Timer With {.Interval = 100}
+		AddHandler user.Tick, Sub()
+								  For Each f In Application.OpenForms.OfType(Of FrmServerShutdownRestart).ToList
+									  f.btnCancel.PerformClick()
+								  Next
+							  End Sub
+		user.Start()
+		main.cbarShutdownWindow.PerformClick()
+		user.Stop()
+		' Under Mono a modal window disables its owner's native window while it is shown.
+		Dim xplat = GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUI")
+		Assert.True(CBool(xplat.GetMethod("IsEnabled", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).Invoke(Nothing, {main.Handle})))
+	End Sub
+
 End Class
