@@ -124,6 +124,10 @@ Partial Public Class frmSettings
 	Private Sub btnInstallAllocsMod_Click(sender As Object, e As EventArgs) Handles btnInstallAllocsMod.Click
 		allocs.InstallAllocs(Server.Config.ServerPath, True)
 	End Sub
+
+	Private Sub lblAllocsDownload_Click(sender As Object, e As EventArgs) Handles lblAllocsDownload.Click
+		System.Diagnostics.Process.Start("https://github.com/AllocsFixes/AllocsFixes/")
+	End Sub
 #End Region
 
 #Region "SteamCMD and game server install"
@@ -168,7 +172,7 @@ Partial Public Class frmSettings
 #End Region
 
 #Region "Backups"
-	Private Sub swBackupCompressionEnabled_ValueChanged(sender As Object, e As EventArgs) Handles swBackupCompressionEnabled.ValueChanged
+	Private Sub swBackupCompressionEnabled_Click(sender As Object, e As EventArgs) Handles swBackupCompressionEnabled.Click
 		cmbBackupCompressionType.Enabled = swBackupCompressionEnabled.Value
 		getBackupFiles(swBackupCompressionEnabled.Value)
 	End Sub
@@ -185,6 +189,10 @@ Partial Public Class frmSettings
 	End Sub
 
 	Private Sub btnBackupRestore_Click(sender As Object, e As EventArgs) Handles btnBackupRestore.Click
+		FrmRestoreFromBackup.ShowDialog(Me)
+	End Sub
+
+	Private Sub lstBackups_DoubleClick(sender As Object, e As EventArgs) Handles lstBackups.DoubleClick
 		FrmRestoreFromBackup.ShowDialog(Me)
 	End Sub
 

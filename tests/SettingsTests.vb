@@ -110,4 +110,37 @@ Public Class SettingsTests
 		End Try
 	End Sub
 
+	<Fact>
+	Public Sub DoubleClickOnABackupSetOpensItsRestoreAndTheAllocsLabelOpensItsPage()
+		Dim work As String = Path.Combine(Path.GetTempPath(), "rat_sets_" & Guid.NewGuid.ToString("N"))
+		Directory.CreateDirectory(work)
+		File.WriteAllText(Path.Combine(work, "World_Game_1.zip"), "")
+		File.WriteAllText(Path.Combine(work, "World_Game_2.zip"), "")
+		Server.Config.Backup.OutputLocation = work
+		Server.Config.Backup.CompressionEnabled = False
+		Dim f = Opened(My.MyProject.Forms.frmSettings) ' the window the main menu opens
+		Try
+			WindowsTests.UserDoes(f.swBackupCompressionEnabled, "OnClick")
+			Assert.Equal(2, f.lstBackups.Items.Count)
+			f.lstBackups.SelectedIndex = 1
+			Dim shown As String = Nothing
+			Dim user As New Timer With {.Interval = 100}
+			AddHandler user.Tick, Sub()
+									  For Each r In Application.OpenForms.OfType(Of FrmRestoreFromBackup).ToList
+										  shown = r.cmbBackupSet.Text
+										  r.Close()
+									  Next
+								  End Sub
+			user.Start()
+			WindowsTests.UserDoes(f.lstBackups, "OnDoubleClick")
+			user.Stop()
+			Assert.Equal(f.lstBackups.Items(1).Text, shown)
+			' Under Mono, opening a web address throws (see README).
+			Dim opening = Assert.Throws(Of TargetInvocationException)(Sub() WindowsTests.UserDoes(f.lblAllocsDownload, "OnClick"))
+			Assert.IsType(Of ComponentModel.Win32Exception)(opening.InnerException)
+		Finally
+			f.Close()
+		End Try
+	End Sub
+
 End Class

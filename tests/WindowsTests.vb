@@ -41,7 +41,7 @@ Public Class WindowsTests
 	End Function
 
 	''' <summary>Raises a protected On... method, as the user's click or double click does.</summary>
-	Private Shared Sub UserDoes(c As Control, onMethod As String)
+	Friend Shared Sub UserDoes(c As Control, onMethod As String)
 		GetType(Control).GetMethod(onMethod, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
 	End Sub
 
