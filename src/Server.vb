@@ -31,10 +31,13 @@ Module Server
     Friend ServerCountDownInProgress = False
     Friend ServerShutdownRestart As Boolean = True
     ''' <summary>
-    ''' Built once at module initialization from the path loaded then. A later change to ServerPath
-    ''' does not move it.
+    ''' The custom start file in the current server path.
     ''' </summary>
-    Friend CustomStartFile As String = Config.ServerPath & "\rat_server_start.bat"
+    Friend ReadOnly Property CustomStartFile As String
+        Get
+            Return Config.ServerPath & "\rat_server_start.bat"
+        End Get
+    End Property
 
     ''' <summary>
     ''' Runtime state of the running server. ProcessId is kept as text and compared with numbers

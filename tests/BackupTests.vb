@@ -7,10 +7,10 @@ Public Class BackupTests
 	Implements IDisposable
 
 	' The program's settings and events as the other tests left them, put back after each test.
-	Private ReadOnly Before As Server._config = Server.Config, BeforeStartFile As String = CustomStartFile, BeforeCoolDowns As List(Of cooldown._cooldown) = cooldown.CoolDowns
+	Private ReadOnly Before As Server._config = Server.Config, BeforeCoolDowns As List(Of cooldown._cooldown) = cooldown.CoolDowns
 
 	Public Sub Dispose() Implements IDisposable.Dispose
-		Server.Config = Before : CustomStartFile = BeforeStartFile : cooldown.CoolDowns = BeforeCoolDowns
+		Server.Config = Before : cooldown.CoolDowns = BeforeCoolDowns
 		If Directory.Exists(Root) Then Directory.Delete(Root, True)
 		For Each type In {"BACKUP STARTED", "BACKUP COMPLETED", "BACKUP FAILED"}
 			cev.EventList.Remove(type)
@@ -46,7 +46,6 @@ Public Class BackupTests
 			.Backup.CompressionEnabled = True : .Backup.DeleteOldEnabled = True : .Backup.KeepLastBackups = 3
 			.ArchivePlayers.Enabled = False
 		End With
-		CustomStartFile = Config.ServerPath & "\rat_server_start.bat"
 		File.WriteAllText(GetRATDataFolder() & "/Backup test_schedule.dat", "schedule")
 		File.WriteAllText(GetRATDataFolder() & "/Backup test_cooldowns.dat", "[{""CrossId"":""EOS_1"",""Command"":""1"",""ExpireTime"":1}]")
 		RATInternalTimers("RATGAMEBACKUP").Enabled = False ' no scheduled backup runs beside the test's

@@ -155,10 +155,9 @@ Public Class LocalServerTests
 	<Fact>
 	Public Sub TheCustomStartFileStartsTheServerWhenChosen()
 		Dim srv = NewServer()
-		' The program takes the file's path from the server path at its start; on Linux the file is a script.
-		Server.CustomStartFile = Path.Combine(srv, "rat_server_start.bat")
+		' The file goes into the server path set in this session; on Linux it is a script.
 		Assert.True(Server.WriteCustomStartFile($"#!/bin/sh{vbLf}exec mono 7DaysToDieServer.exe -telnetport={Server.Config.TelnetPort} -webport={Server.Config.WDPort} -password=pw -logfile logs/custom.txt{vbLf}"))
-		Process.Start("chmod", "+x " & Server.CustomStartFile).WaitForExit()
+		Process.Start("chmod", "+x " & Path.Combine(srv, "rat_server_start.bat")).WaitForExit()
 		My.Settings.UseCustomServerStartup = True
 		Try
 			Assert.True(Server.StartServer())
