@@ -580,9 +580,9 @@ Module Server
     ''' </summary>
     Friend Function StopServer(telCon As telnet, Optional forceShutdown As Boolean = False) As Boolean
 
-        If Not IsRunning(Config.ServerExecutableName) Then Return True
-
         If Config.EnableLocalServer = True Then ' If the game server is running locally
+
+            If Not IsRunning(Config.ServerExecutableName) Then Return True
 
             If telCon.IsConnected = True Then ' If telnet is running, begin the shutdown process
 
@@ -751,15 +751,16 @@ Module Server
     End Function
 
     ''' <summary>
-    ''' Whether the process runs the executable (name without ".exe"). Under Mono a managed server's
-    ''' process is named after the runtime; its command line names the .exe it runs. A process that
-    ''' ends while the list is read runs nothing.
+    ''' Whether the process runs the executable (name without ".exe") of the server path. Under Mono
+    ''' a managed server's process is named after the runtime; its command line names the .exe it
+    ''' runs. A process that ends while the list is read runs nothing.
     ''' </summary>
     Private Function RunsExecutable(aProcess As Process, executableName As String) As Boolean
+        Dim exe As String = Path.Combine(Config.ServerPath, executableName & ".exe").Replace("\"c, Path.DirectorySeparatorChar)
         Try
-            If aProcess.ProcessName = executableName Then Return True
+            If aProcess.ProcessName = executableName Then Return String.Equals(aProcess.MainModule.FileName, exe, StringComparison.OrdinalIgnoreCase)
             Dim cmdLine As String = "/proc/" & aProcess.Id & "/cmdline"
-            Return File.Exists(cmdLine) AndAlso File.ReadAllText(cmdLine).Split(ChrW(0)).Any(Function(a) a.EndsWith(executableName & ".exe", StringComparison.OrdinalIgnoreCase))
+            Return File.Exists(cmdLine) AndAlso File.ReadAllText(cmdLine).Split(ChrW(0)).Any(Function(a) String.Equals(a, exe, StringComparison.OrdinalIgnoreCase))
         Catch ex As InvalidOperationException
             Return False
         End Try

@@ -239,4 +239,40 @@ Public Class LocalServerTests
 		End Try
 	End Sub
 
+	<Fact>
+	Public Sub AServerRunningFromAnotherFolderIsNotTakenForThisOne()
+		Dim other As New StandIn
+		other.Start()
+		Try
+			Server.Config.ServerPath = Work
+			Server.Config.ServerExecutableName = "GameServer.exe"
+			Assert.False(Server.IsRunning())
+		Finally
+			other.Stop()
+		End Try
+	End Sub
+
+	<Fact>
+	Public Sub AScheduledRemoteRestartShutsTheRemoteServerDown()
+		Dim remote As New StandIn
+		remote.Start()
+		With Server.Config
+			.EnableLocalServer = False
+			.RemoteHost = "127.0.0.1"
+			.RemotePort = remote.TelnetPort
+			.RemotePassword = "secret"
+			.WDPort = remote.WebPort
+		End With
+		Connect()
+		Dim due As New Telerik.WinControls.UI.Appointment(Now, TimeSpan.FromMinutes(1), "Restart", "MINUTES=0") With {.ResourceId = New Telerik.WinControls.UI.EventId("Remote Server Restart")}
+		Main.SEvents.Appointments.Add(due)
+		Try
+			scheduled_events.CheckForEvent()
+			WaitFor(Function() remote.Said("Shutting down the server"), 30)
+		Finally
+			Main.SEvents.Appointments.Remove(due)
+			remote.Stop()
+		End Try
+	End Sub
+
 End Class
