@@ -388,6 +388,14 @@ Public Class GameServerTests
 		Next
 	End Sub
 
+	<Fact>
+	Public Sub ImportConsoleCommandsFromTheToolsMenuReadsTheShippedFileCopiedToTheDataFolder()
+		Dim main = StartProgram()
+		File.Copy(Path.Combine(Application.StartupPath, "support_files", "console_commands.json"), GetRATDataFolder() & "\console_commands.json", True)
+		Assert.Contains("Import Console Commands", Answering(DialogResult.OK, Sub() main.miToolsImportConsoleCommands.PerformClick()))
+		Assert.Equal("Shuts the server down", main.cmbConsoleCommands.Items.First(Function(i) i.Text = "shutdown").Tag)
+	End Sub
+
 End Class
 
 ''' <summary>Stops the stand-in when the tests of GameServerTests are done.</summary>
