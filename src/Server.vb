@@ -690,9 +690,9 @@ Module Server
     End Function
 
     ''' <summary>
-    ''' Checks first by the recorded process id, then by executable name, and adopts the id of the
-    ''' first process found by name. Every call also updates Config.Current.Status and the main
-    ''' form's status display.
+    ''' Checks first by the recorded process id, then by the server path's executable, and adopts
+    ''' the id of the first process found so. Every call also updates Config.Current.Status and the
+    ''' main form's status display.
     ''' </summary>
     Friend Function IsRunning(Optional serverExecutableName As String = Nothing) As Boolean
 
@@ -753,7 +753,7 @@ Module Server
     ''' <summary>
     ''' Whether the process runs the executable (name without ".exe") of the server path. Under Mono
     ''' a managed server's process is named after the runtime; its command line names the .exe it
-    ''' runs. A process that ends while the list is read runs nothing.
+    ''' runs. A process that ends while the list is read, or whose module can't be read, runs nothing.
     ''' </summary>
     Private Function RunsExecutable(aProcess As Process, executableName As String) As Boolean
         Dim exe As String = Path.Combine(Config.ServerPath, executableName & ".exe").Replace("\"c, Path.DirectorySeparatorChar)
@@ -762,6 +762,8 @@ Module Server
             Dim cmdLine As String = "/proc/" & aProcess.Id & "/cmdline"
             Return File.Exists(cmdLine) AndAlso File.ReadAllText(cmdLine).Split(ChrW(0)).Any(Function(a) String.Equals(a, exe, StringComparison.OrdinalIgnoreCase))
         Catch ex As InvalidOperationException
+            Return False
+        Catch ex As Win32Exception
             Return False
         End Try
     End Function
