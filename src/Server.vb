@@ -31,10 +31,13 @@ Module Server
     Friend ServerCountDownInProgress = False
     Friend ServerShutdownRestart As Boolean = True
     ''' <summary>
-    ''' Built once at module initialization from the path loaded then. A later change to ServerPath
-    ''' does not move it.
+    ''' The custom start file in the current server path.
     ''' </summary>
-    Friend CustomStartFile As String = Config.ServerPath & "\rat_server_start.bat"
+    Friend ReadOnly Property CustomStartFile As String
+        Get
+            Return Config.ServerPath & "\rat_server_start.bat"
+        End Get
+    End Property
 
     ''' <summary>
     ''' Runtime state of the running server. ProcessId is kept as text and compared with numbers
@@ -577,9 +580,9 @@ Module Server
     ''' </summary>
     Friend Function StopServer(telCon As telnet, Optional forceShutdown As Boolean = False) As Boolean
 
-        If Not IsRunning(Config.ServerExecutableName) Then Return True
-
         If Config.EnableLocalServer = True Then ' If the game server is running locally
+
+            If Not IsRunning(Config.ServerExecutableName) Then Return True
 
             If telCon.IsConnected = True Then ' If telnet is running, begin the shutdown process
 
@@ -687,9 +690,9 @@ Module Server
     End Function
 
     ''' <summary>
-    ''' Checks first by the recorded process id, then by executable name, and adopts the id of the
-    ''' first process found by name. Every call also updates Config.Current.Status and the main
-    ''' form's status display.
+    ''' Checks first by the recorded process id, then by the server path's executable, and adopts
+    ''' the id of the first process found so. Every call also updates Config.Current.Status and the
+    ''' main form's status display.
     ''' </summary>
     Friend Function IsRunning(Optional serverExecutableName As String = Nothing) As Boolean
 
@@ -748,16 +751,19 @@ Module Server
     End Function
 
     ''' <summary>
-    ''' Whether the process runs the executable (name without ".exe"). Under Mono a managed server's
-    ''' process is named after the runtime; its command line names the .exe it runs. A process that
-    ''' ends while the list is read runs nothing.
+    ''' Whether the process runs the executable (name without ".exe") of the server path. Under Mono
+    ''' a managed server's process is named after the runtime; its command line names the .exe it
+    ''' runs. A process that ends while the list is read, or whose module can't be read, runs nothing.
     ''' </summary>
     Private Function RunsExecutable(aProcess As Process, executableName As String) As Boolean
+        Dim exe As String = Path.Combine(Config.ServerPath, executableName & ".exe").Replace("\"c, Path.DirectorySeparatorChar)
         Try
-            If aProcess.ProcessName = executableName Then Return True
+            If aProcess.ProcessName = executableName Then Return String.Equals(aProcess.MainModule.FileName, exe, StringComparison.OrdinalIgnoreCase)
             Dim cmdLine As String = "/proc/" & aProcess.Id & "/cmdline"
-            Return File.Exists(cmdLine) AndAlso File.ReadAllText(cmdLine).Split(ChrW(0)).Any(Function(a) a.EndsWith(executableName & ".exe", StringComparison.OrdinalIgnoreCase))
+            Return File.Exists(cmdLine) AndAlso File.ReadAllText(cmdLine).Split(ChrW(0)).Any(Function(a) String.Equals(a, exe, StringComparison.OrdinalIgnoreCase))
         Catch ex As InvalidOperationException
+            Return False
+        Catch ex As Win32Exception
             Return False
         End Try
     End Function

@@ -155,10 +155,9 @@ Public Class LocalServerTests
 	<Fact>
 	Public Sub TheCustomStartFileStartsTheServerWhenChosen()
 		Dim srv = NewServer()
-		' The program takes the file's path from the server path at its start; on Linux the file is a script.
-		Server.CustomStartFile = Path.Combine(srv, "rat_server_start.bat")
+		' The file goes into the server path set in this session; on Linux it is a script.
 		Assert.True(Server.WriteCustomStartFile($"#!/bin/sh{vbLf}exec mono 7DaysToDieServer.exe -telnetport={Server.Config.TelnetPort} -webport={Server.Config.WDPort} -password=pw -logfile logs/custom.txt{vbLf}"))
-		Process.Start("chmod", "+x " & Server.CustomStartFile).WaitForExit()
+		Process.Start("chmod", "+x " & Path.Combine(srv, "rat_server_start.bat")).WaitForExit()
 		My.Settings.UseCustomServerStartup = True
 		Try
 			Assert.True(Server.StartServer())
@@ -237,6 +236,42 @@ Public Class LocalServerTests
 			Assert.Contains("-db=""" & newDB & """", File.ReadAllText(shortcut))
 		Finally
 			File.Delete(shortcut)
+		End Try
+	End Sub
+
+	<Fact>
+	Public Sub AServerRunningFromAnotherFolderIsNotTakenForThisOne()
+		Dim other As New StandIn
+		other.Start()
+		Try
+			Server.Config.ServerPath = Work
+			Server.Config.ServerExecutableName = "GameServer.exe"
+			Assert.False(Server.IsRunning())
+		Finally
+			other.Stop()
+		End Try
+	End Sub
+
+	<Fact>
+	Public Sub AScheduledRemoteRestartShutsTheRemoteServerDown()
+		Dim remote As New StandIn
+		remote.Start()
+		With Server.Config
+			.EnableLocalServer = False
+			.RemoteHost = "127.0.0.1"
+			.RemotePort = remote.TelnetPort
+			.RemotePassword = "secret"
+			.WDPort = remote.WebPort
+		End With
+		Connect()
+		Dim due As New Telerik.WinControls.UI.Appointment(Now, TimeSpan.FromMinutes(1), "Restart", "MINUTES=0") With {.ResourceId = New Telerik.WinControls.UI.EventId("Remote Server Restart")}
+		Main.SEvents.Appointments.Add(due)
+		Try
+			scheduled_events.CheckForEvent()
+			WaitFor(Function() remote.Said("Shutting down the server"), 30)
+		Finally
+			Main.SEvents.Appointments.Remove(due)
+			remote.Stop()
 		End Try
 	End Sub
 

@@ -41,7 +41,7 @@ Public Class WindowsTests
 	End Function
 
 	''' <summary>Raises a protected On... method, as the user's click or double click does.</summary>
-	Private Shared Sub UserDoes(c As Control, onMethod As String)
+	Friend Shared Sub UserDoes(c As Control, onMethod As String)
 		GetType(Control).GetMethod(onMethod, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
 	End Sub
 
@@ -391,6 +391,23 @@ Public Class WindowsTests
 			timers.RATInternalTimers("INVENTORYCHECK").Enabled = False
 			UpdateAttr("DEFAULT", "banned_items_enabled", "false")
 		End Try
+	End Sub
+
+	<Fact>
+	Public Sub TheShutdownWindowGivesTheMainWindowBackWhenItCloses()
+		Dim main = StartProgram()
+		Dim user As New Timer With {.Interval = 100}
+		AddHandler user.Tick, Sub()
+								  For Each f In Application.OpenForms.OfType(Of FrmServerShutdownRestart).ToList
+									  f.btnCancel.PerformClick()
+								  Next
+							  End Sub
+		user.Start()
+		main.cbarShutdownWindow.PerformClick()
+		user.Stop()
+		' Under Mono a modal window disables its owner's native window while it is shown.
+		Dim xplat = GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUI")
+		Assert.True(CBool(xplat.GetMethod("IsEnabled", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).Invoke(Nothing, {main.Handle})))
 	End Sub
 
 End Class
