@@ -209,7 +209,7 @@ Public Class FrmGrabBags
         bagItem.QualityMax = gridBagContents.CurrentRow.Cells("itemQualityMax").Value
         bagItem.QuantityMin = gridBagContents.CurrentRow.Cells("itemQuantityMin").Value
         bagItem.QuantityMax = gridBagContents.CurrentRow.Cells("itemQuantityMax").Value
-        bagItem.Chance = gridBagContents.CurrentRow.Cells("itemPerChance").Value
+        bagItem.Chance = gridBagContents.CurrentRow.Cells("ItemPerChance").Value
         bagItem.Enabled = gridBagContents.CurrentRow.Cells("itemEnabled").Value
 
         SaveItem(bagItem)

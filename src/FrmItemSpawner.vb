@@ -184,7 +184,7 @@ Public Class FrmItemSpawner
                     Send(ParseAllTokens(itemtxtHeader, P, Nothing), False, Nothing)
                 End If
 
-                SetEventVar("spawn_item_name", (row.Cells("itemName").Value))
+                SetEventVar("spawn_item_name", (row.Cells("ItemName").Value))
                 SetEventVar("spawn_item_code", (row.Cells("ItemKey").Value))
                 Dim result = (From itm In AllItems
                               Where itm.Name = row.Cells("ItemKey").Value.ToString).FirstOrDefault

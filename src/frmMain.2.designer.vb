@@ -1165,9 +1165,9 @@ Partial Class frmMain
         '
         Me.txtGameChatInput.Anchor = CType(((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.txtGameChatInput.Location = New System.Drawing.Point(4, 694)
+        Me.txtGameChatInput.Location = New System.Drawing.Point(4, 716)
         Me.txtGameChatInput.Name = "txtGameChatInput"
-        Me.txtGameChatInput.Size = New System.Drawing.Size(1005, 24)
+        Me.txtGameChatInput.Size = New System.Drawing.Size(1005, 0)
         Me.txtGameChatInput.TabIndex = 12
         Me.txtGameChatInput.ThemeName = "VisualStudio2022Light"
         '
@@ -1337,9 +1337,9 @@ Partial Class frmMain
         '
         Me.txtDiscordChatInput.Anchor = CType(((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.txtDiscordChatInput.Location = New System.Drawing.Point(300, 694)
+        Me.txtDiscordChatInput.Location = New System.Drawing.Point(300, 716)
         Me.txtDiscordChatInput.Name = "txtDiscordChatInput"
-        Me.txtDiscordChatInput.Size = New System.Drawing.Size(709, 24)
+        Me.txtDiscordChatInput.Size = New System.Drawing.Size(709, 0)
         Me.txtDiscordChatInput.TabIndex = 15
         Me.txtDiscordChatInput.ThemeName = "VisualStudio2022Light"
         '

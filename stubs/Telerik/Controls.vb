@@ -125,6 +125,12 @@ Namespace Telerik.WinControls.UI
 				TextAlign = value
 			End Set
 		End Property
+		''' <summary>A single-line box takes its height from its font (TextBox does that); anchored to the
+		''' bottom only, it grows upward from its bottom edge, as an auto-sized control does.</summary>
+		Protected Overrides Sub SetBoundsCore(x As Integer, y As Integer, width As Integer, height As Integer, specified As BoundsSpecified)
+			If Not Multiline AndAlso (Anchor And (AnchorStyles.Top Or AnchorStyles.Bottom)) = AnchorStyles.Bottom Then y += height - PreferredHeight
+			MyBase.SetBoundsCore(x, y, width, height, specified)
+		End Sub
 		Public Sub BeginInit() Implements ISupportInitialize.BeginInit
 			SuspendLayout()
 		End Sub

@@ -305,7 +305,7 @@ Namespace Telerik.WinControls.UI
 		End Function
 	End Class
 
-	''' <summary>The grid's columns, found by index or name (or field or header text).</summary>
+	''' <summary>The grid's columns, found by index or name (or field or header text), ignoring case.</summary>
 	Public Class GridViewColumnCollection
 		Implements IEnumerable(Of GridViewDataColumn)
 		Private ReadOnly _grid As RadGridView
@@ -329,7 +329,7 @@ Namespace Telerik.WinControls.UI
 		End Property
 		Default Public ReadOnly Property Item(name As String) As GridViewDataColumn
 			Get
-				Dim c As DataGridViewColumn = If(Base(name), Base.Cast(Of DataGridViewColumn).FirstOrDefault(Function(x) String.Equals(x.DataPropertyName, name, StringComparison.OrdinalIgnoreCase) OrElse String.Equals(x.HeaderText, name, StringComparison.OrdinalIgnoreCase)))
+				Dim c As DataGridViewColumn = If(Base(name), Base.Cast(Of DataGridViewColumn).FirstOrDefault(Function(x) String.Equals(x.Name, name, StringComparison.OrdinalIgnoreCase) OrElse String.Equals(x.DataPropertyName, name, StringComparison.OrdinalIgnoreCase) OrElse String.Equals(x.HeaderText, name, StringComparison.OrdinalIgnoreCase)))
 				Return TryCast(c, GridViewDataColumn)
 			End Get
 		End Property
