@@ -74,11 +74,11 @@ Public Class FrmRestoreFromBackup
 		Dim backupName As String = cmbBackupSet.SelectedItem.ToString
 		Dim zipFile As String = Config.Backup.OutputLocation & "\" & backupName
 		Dim userDataFolder As String = Config.UserDataFolder
-		' The set name must have at least three underscore-separated parts, or indexing throws.
-		' For example, "Navezgane_MyGame_3.zip" gives world "Navezgane", game "MyGame" and "3".
-		Dim gameWorld As String = backupName.Split("_"c)(0)
-		Dim gameName As String = backupName.Split("_"c)(1)
-		Dim backupNumDate As String = backupName.Split("_"c)(2).Replace(".zip", "")
+		' The backup names a set World_Game_Stamp.zip from the configured world and game, either of
+		' which may hold "_", so what follows "World_Game_" is the stamp (as modBackups reads it).
+		Dim gameWorld As String = Config.GameWorld
+		Dim gameName As String = Config.GameName
+		Dim backupNumDate As String = backupName.Substring((gameWorld & "_" & gameName & "_").Length).Replace(".zip", "")
 		Dim backupSourceLocation As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\7DaysToDie\GeneratedWorlds\" & Config.GameWorld
 		Dim backupVanillaDestination As String = Config.UserDataFolder & "\GeneratedWorlds\" & Config.GameWorld
 		Dim backupSaveGameLocation As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\7DaysToDie\Saves\" & Config.GameWorld & "\" & Config.GameName

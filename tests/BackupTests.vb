@@ -22,14 +22,14 @@ Public Class BackupTests
 	Private Shared Root As String
 
 	''' <summary>A server folder as the game leaves it, with the program's settings pointing at it.</summary>
-	Private Shared Function NewServer() As String
+	Private Shared Function NewServer(Optional gameWorld As String = World) As String
 		StartProgram()
 		' The program starts backups on its UI thread, whose awaits come back to that thread.
 		Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext)
 		Dim root = Path.Combine(Path.GetTempPath, "rat_bk_" & Guid.NewGuid.ToString("N").Substring(0, 8))
 		BackupTests.Root = root
-		Dim save = root & "/user/Saves/" & World & "/" & Game
-		For Each f In {"server/serverconfig.xml", "server/rat_server_start.bat", "user/GeneratedWorlds/" & World & "/map_info.xml", "user/Saves/serveradmin.xml", "a/", "b/"}
+		Dim save = root & "/user/Saves/" & gameWorld & "/" & Game
+		For Each f In {"server/serverconfig.xml", "server/rat_server_start.bat", "user/GeneratedWorlds/" & gameWorld & "/map_info.xml", "user/Saves/serveradmin.xml", "a/", "b/"}
 			Directory.CreateDirectory(Path.GetDirectoryName(root & "/" & f))
 			If Not f.EndsWith("/") Then File.WriteAllText(root & "/" & f, f)
 		Next
@@ -40,7 +40,7 @@ Public Class BackupTests
 		Server.Config = Server.GetServerInfo()
 		With Config
 			.DisplayName = "Backup test"
-			.ServerPath = root & "/server" : .UserDataFolder = root & "/user" : .GameWorld = World : .GameName = Game
+			.ServerPath = root & "/server" : .UserDataFolder = root & "/user" : .GameWorld = gameWorld : .GameName = Game
 			.ServerConfigFilename = "serverconfig.xml"
 			.Backup.OutputLocation = root & "/a"
 			.Backup.CompressionEnabled = True : .Backup.DeleteOldEnabled = True : .Backup.KeepLastBackups = 3
@@ -164,7 +164,9 @@ Public Class BackupTests
 
 	<Fact>
 	Public Sub RestoringASetPutsBackTheWorldSaveSideFilesAndTheDB()
-		Dim root = NewServer()
+		' The world name has an underscore too: the set's name is read past "World_Game_".
+		Const World As String = "Old_Town"
+		Dim root = NewServer(World)
 		Assert.True(BackUp())
 		Dim save = GetSavedGamesFolder()
 		File.AppendAllText(save & "/Player/EOS_1.ttp", " and more")
