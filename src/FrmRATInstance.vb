@@ -16,13 +16,7 @@ Public Class FrmRATInstance
         txtDestinationGameServerFolder.Text = "D:\devtest"
         txtNewDBPath.Text = dataFolder & "\7d2d_rat4_" & timestamp & ".db"
         ' The clean DB the program ships is made from the schema when the data folder has none yet.
-        Dim cleanDB As String = (dataFolder & "\7d2d_rat4_clean.db").Replace("\"c, Path.DirectorySeparatorChar)
-        If Not File.Exists(cleanDB) Then
-            Using conn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & cleanDB & ";Version=3;"), cmd As New Mono.Data.Sqlite.SqliteCommand(File.ReadAllText(Application.StartupPath & "\support_files\schema.sql"), conn)
-                conn.Open()
-                cmd.ExecuteNonQuery()
-            End Using
-        End If
+        _dbSQLite.OpenFile((dataFolder & "\7d2d_rat4_clean.db").Replace("\"c, Path.DirectorySeparatorChar)).Dispose()
     End Sub
 
     Private Sub RadButton1_Click(sender As Object, e As EventArgs) Handles btnCreateInstance.Click

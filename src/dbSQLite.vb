@@ -21,18 +21,21 @@ Namespace DBSQLite
         End Property
 
         Private Function GetConnection() As SqliteConnection
-            If conn Is Nothing Then
-                Dim file As String = DBPath.Replace("\"c, Path.DirectorySeparatorChar)
-                Dim isNew As Boolean = Not IO.File.Exists(file)
-                conn = New SqliteConnection("Data Source=" & file & ";Version=3;")
-                conn.Open()
-                If isNew Then
-                    Using cmd As New SqliteCommand(IO.File.ReadAllText(Application.StartupPath & "\support_files\schema.sql"), conn)
-                        cmd.ExecuteNonQuery()
-                    End Using
-                End If
-            End If
+            If conn Is Nothing Then conn = OpenFile(DBPath.Replace("\"c, Path.DirectorySeparatorChar))
             Return conn
+        End Function
+
+        ''' <summary>Opens a DB file; a missing one is created from support_files\schema.sql.</summary>
+        Friend Shared Function OpenFile(file As String) As SqliteConnection
+            Dim isNew As Boolean = Not IO.File.Exists(file)
+            Dim c As New SqliteConnection("Data Source=" & file & ";Version=3;")
+            c.Open()
+            If isNew Then
+                Using cmd As New SqliteCommand(IO.File.ReadAllText(Application.StartupPath & "\support_files\schema.sql"), c)
+                    cmd.ExecuteNonQuery()
+                End Using
+            End If
+            Return c
         End Function
 
         Private Function NewCommand(sql As String, params As Dictionary(Of String, Object)) As SqliteCommand
