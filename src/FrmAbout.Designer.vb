@@ -1,7 +1,7 @@
 Namespace RAT4
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Class FrmAbout
-    Inherits System.Windows.Forms.Form
+    Inherits Telerik.WinControls.UI.RadForm
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()>
@@ -20,10 +20,11 @@ Partial Class FrmAbout
 
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
-        Me.lblProduct = New System.Windows.Forms.Label()
-        Me.lblVersion = New System.Windows.Forms.Label()
-        Me.lblCopyright = New System.Windows.Forms.Label()
-        Me.btnOK = New System.Windows.Forms.Button()
+        Me.lblProduct = New Telerik.WinControls.UI.RadLabel()
+        Me.lblVersion = New Telerik.WinControls.UI.RadLabel()
+        Me.lblCopyright = New Telerik.WinControls.UI.RadLabel()
+        Me.btnOK = New Telerik.WinControls.UI.RadButton()
+        CType(Me, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
         'lblProduct
@@ -75,12 +76,13 @@ Partial Class FrmAbout
         Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
         Me.Text = "About"
+        CType(Me, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents lblProduct As Label
-    Friend WithEvents lblVersion As Label
-    Friend WithEvents lblCopyright As Label
-    Friend WithEvents btnOK As Button
+    Friend WithEvents lblProduct As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents lblVersion As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents lblCopyright As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents btnOK As Telerik.WinControls.UI.RadButton
 End Class
 End Namespace

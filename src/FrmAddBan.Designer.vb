@@ -1,7 +1,7 @@
 Namespace RAT4
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Class FrmAddBan
-    Inherits System.Windows.Forms.Form
+    Inherits Telerik.WinControls.UI.RadForm
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()>
@@ -20,15 +20,16 @@ Partial Class FrmAddBan
 
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
-        Me.lblPlayer = New System.Windows.Forms.Label()
-        Me.lblDuration = New System.Windows.Forms.Label()
-        Me.nudDuration = New System.Windows.Forms.NumericUpDown()
-        Me.cmbUnit = New System.Windows.Forms.ComboBox()
-        Me.lblReason = New System.Windows.Forms.Label()
-        Me.txtReason = New System.Windows.Forms.TextBox()
-        Me.btnBan = New System.Windows.Forms.Button()
-        Me.btnCancel = New System.Windows.Forms.Button()
+        Me.lblPlayer = New Telerik.WinControls.UI.RadLabel()
+        Me.lblDuration = New Telerik.WinControls.UI.RadLabel()
+        Me.nudDuration = New Telerik.WinControls.UI.RadSpinEditor()
+        Me.cmbUnit = New Telerik.WinControls.UI.RadDropDownList()
+        Me.lblReason = New Telerik.WinControls.UI.RadLabel()
+        Me.txtReason = New Telerik.WinControls.UI.RadTextBox()
+        Me.btnBan = New Telerik.WinControls.UI.RadButton()
+        Me.btnCancel = New Telerik.WinControls.UI.RadButton()
         CType(Me.nudDuration, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
         'lblPlayer
@@ -58,8 +59,8 @@ Partial Class FrmAddBan
         '
         'cmbUnit
         '
-        Me.cmbUnit.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cmbUnit.Items.AddRange(New Object() {"minutes", "hours", "days", "weeks", "months", "years"})
+        Me.cmbUnit.DropDownStyle = Telerik.WinControls.RadDropDownStyle.DropDownList
+        Me.cmbUnit.Items.AddRange({"minutes", "hours", "days", "weeks", "months", "years"}.Select(Function(t) New Telerik.WinControls.UI.RadListDataItem(t)))
         Me.cmbUnit.Location = New System.Drawing.Point(176, 39)
         Me.cmbUnit.Name = "cmbUnit"
         Me.cmbUnit.Size = New System.Drawing.Size(100, 21)
@@ -120,17 +121,18 @@ Partial Class FrmAddBan
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
         Me.Text = "Ban Player"
         CType(Me.nudDuration, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents lblPlayer As Label
-    Friend WithEvents lblDuration As Label
-    Friend WithEvents nudDuration As NumericUpDown
-    Friend WithEvents cmbUnit As ComboBox
-    Friend WithEvents lblReason As Label
-    Friend WithEvents txtReason As TextBox
-    Friend WithEvents btnBan As Button
-    Friend WithEvents btnCancel As Button
+    Friend WithEvents lblPlayer As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents lblDuration As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents nudDuration As Telerik.WinControls.UI.RadSpinEditor
+    Friend WithEvents cmbUnit As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents lblReason As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents txtReason As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents btnBan As Telerik.WinControls.UI.RadButton
+    Friend WithEvents btnCancel As Telerik.WinControls.UI.RadButton
 End Class
 End Namespace

@@ -1,7 +1,7 @@
 Namespace RAT4
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Class FrmEULA
-    Inherits System.Windows.Forms.Form
+    Inherits Telerik.WinControls.UI.RadForm
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()>
@@ -20,9 +20,10 @@ Partial Class FrmEULA
 
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
-        Me.txtAgreement = New System.Windows.Forms.TextBox()
-        Me.btnAgree = New System.Windows.Forms.Button()
-        Me.btnDecline = New System.Windows.Forms.Button()
+        Me.txtAgreement = New Telerik.WinControls.UI.RadTextBox()
+        Me.btnAgree = New Telerik.WinControls.UI.RadButton()
+        Me.btnDecline = New Telerik.WinControls.UI.RadButton()
+        CType(Me, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
         'txtAgreement
@@ -75,12 +76,13 @@ Partial Class FrmEULA
         Me.Name = "FrmEULA"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Licence Agreement"
+        CType(Me, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents txtAgreement As TextBox
-    Friend WithEvents btnAgree As Button
-    Friend WithEvents btnDecline As Button
+    Friend WithEvents txtAgreement As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents btnAgree As Telerik.WinControls.UI.RadButton
+    Friend WithEvents btnDecline As Telerik.WinControls.UI.RadButton
 End Class
 End Namespace

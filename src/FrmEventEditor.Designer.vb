@@ -1,7 +1,7 @@
 Namespace RAT4
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Class FrmEventEditor
-    Inherits System.Windows.Forms.Form
+    Inherits Telerik.WinControls.UI.RadForm
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()>
@@ -20,63 +20,65 @@ Partial Class FrmEventEditor
 
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
-        Me.lvEvents = New System.Windows.Forms.ListView()
-        Me.colId = New System.Windows.Forms.ColumnHeader()
-        Me.colName = New System.Windows.Forms.ColumnHeader()
-        Me.colType = New System.Windows.Forms.ColumnHeader()
-        Me.colEnabled = New System.Windows.Forms.ColumnHeader()
-        Me.lblName = New System.Windows.Forms.Label()
-        Me.txtName = New System.Windows.Forms.TextBox()
-        Me.lblType = New System.Windows.Forms.Label()
-        Me.cmbType = New System.Windows.Forms.ComboBox()
-        Me.chkEnabled = New System.Windows.Forms.CheckBox()
-        Me.lblOrder = New System.Windows.Forms.Label()
-        Me.txtOrder = New System.Windows.Forms.TextBox()
-        Me.lblDescription = New System.Windows.Forms.Label()
-        Me.txtDescription = New System.Windows.Forms.TextBox()
-        Me.lblConditionals = New System.Windows.Forms.Label()
-        Me.txtConditionals = New System.Windows.Forms.TextBox()
-        Me.lblScript = New System.Windows.Forms.Label()
-        Me.txtScript = New System.Windows.Forms.TextBox()
-        Me.btnNew = New System.Windows.Forms.Button()
-        Me.btnDelete = New System.Windows.Forms.Button()
-        Me.btnImportExport = New System.Windows.Forms.Button()
-        Me.btnSave = New System.Windows.Forms.Button()
+        Dim GridViewTextBoxColumn1 As Telerik.WinControls.UI.GridViewTextBoxColumn = New Telerik.WinControls.UI.GridViewTextBoxColumn()
+        Dim GridViewTextBoxColumn2 As Telerik.WinControls.UI.GridViewTextBoxColumn = New Telerik.WinControls.UI.GridViewTextBoxColumn()
+        Dim GridViewTextBoxColumn3 As Telerik.WinControls.UI.GridViewTextBoxColumn = New Telerik.WinControls.UI.GridViewTextBoxColumn()
+        Dim GridViewTextBoxColumn4 As Telerik.WinControls.UI.GridViewTextBoxColumn = New Telerik.WinControls.UI.GridViewTextBoxColumn()
+        Dim TableViewDefinition1 As Telerik.WinControls.UI.TableViewDefinition = New Telerik.WinControls.UI.TableViewDefinition()
+        Me.gridEvents = New Telerik.WinControls.UI.RadGridView()
+        Me.lblName = New Telerik.WinControls.UI.RadLabel()
+        Me.txtName = New Telerik.WinControls.UI.RadTextBox()
+        Me.lblType = New Telerik.WinControls.UI.RadLabel()
+        Me.cmbType = New Telerik.WinControls.UI.RadDropDownList()
+        Me.chkEnabled = New Telerik.WinControls.UI.RadCheckBox()
+        Me.lblOrder = New Telerik.WinControls.UI.RadLabel()
+        Me.txtOrder = New Telerik.WinControls.UI.RadTextBox()
+        Me.lblDescription = New Telerik.WinControls.UI.RadLabel()
+        Me.txtDescription = New Telerik.WinControls.UI.RadTextBox()
+        Me.lblConditionals = New Telerik.WinControls.UI.RadLabel()
+        Me.txtConditionals = New Telerik.WinControls.UI.RadTextBox()
+        Me.lblScript = New Telerik.WinControls.UI.RadLabel()
+        Me.txtScript = New Telerik.WinControls.UI.RadTextBox()
+        Me.btnNew = New Telerik.WinControls.UI.RadButton()
+        Me.btnDelete = New Telerik.WinControls.UI.RadButton()
+        Me.btnImportExport = New Telerik.WinControls.UI.RadButton()
+        Me.btnSave = New Telerik.WinControls.UI.RadButton()
+        CType(Me.gridEvents, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.gridEvents.MasterTemplate, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
-        'lvEvents
+        'gridEvents
         '
-        Me.lvEvents.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+        Me.gridEvents.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
-        Me.lvEvents.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.colId, Me.colName, Me.colType, Me.colEnabled})
-        Me.lvEvents.FullRowSelect = True
-        Me.lvEvents.HideSelection = False
-        Me.lvEvents.Location = New System.Drawing.Point(12, 12)
-        Me.lvEvents.MultiSelect = False
-        Me.lvEvents.Name = "lvEvents"
-        Me.lvEvents.Size = New System.Drawing.Size(380, 500)
-        Me.lvEvents.TabIndex = 0
-        Me.lvEvents.View = System.Windows.Forms.View.Details
+        Me.gridEvents.Location = New System.Drawing.Point(12, 12)
         '
-        'colId
+        'gridEvents
         '
-        Me.colId.Text = "ID"
-        Me.colId.Width = 40
-        '
-        'colName
-        '
-        Me.colName.Text = "Name"
-        Me.colName.Width = 150
-        '
-        'colType
-        '
-        Me.colType.Text = "Type"
-        Me.colType.Width = 125
-        '
-        'colEnabled
-        '
-        Me.colEnabled.Text = "Enabled"
-        Me.colEnabled.Width = 55
+        Me.gridEvents.MasterTemplate.AllowAddNewRow = False
+        Me.gridEvents.MasterTemplate.AllowDeleteRow = False
+        Me.gridEvents.MasterTemplate.AllowEditRow = False
+        GridViewTextBoxColumn1.HeaderText = "ID"
+        GridViewTextBoxColumn1.Name = "id"
+        GridViewTextBoxColumn1.Width = 40
+        GridViewTextBoxColumn2.HeaderText = "Name"
+        GridViewTextBoxColumn2.Name = "name"
+        GridViewTextBoxColumn2.Width = 150
+        GridViewTextBoxColumn3.HeaderText = "Type"
+        GridViewTextBoxColumn3.Name = "type"
+        GridViewTextBoxColumn3.Width = 125
+        GridViewTextBoxColumn4.HeaderText = "Enabled"
+        GridViewTextBoxColumn4.Name = "enabled"
+        GridViewTextBoxColumn4.Width = 55
+        Me.gridEvents.MasterTemplate.Columns.AddRange(New Telerik.WinControls.UI.GridViewDataColumn() {GridViewTextBoxColumn1, GridViewTextBoxColumn2, GridViewTextBoxColumn3, GridViewTextBoxColumn4})
+        Me.gridEvents.MasterTemplate.EnableGrouping = False
+        Me.gridEvents.MasterTemplate.MultiSelect = False
+        Me.gridEvents.MasterTemplate.ShowRowHeaderColumn = False
+        Me.gridEvents.MasterTemplate.ViewDefinition = TableViewDefinition1
+        Me.gridEvents.Name = "gridEvents"
+        Me.gridEvents.Size = New System.Drawing.Size(380, 500)
+        Me.gridEvents.TabIndex = 0
         '
         'lblName
         '
@@ -103,7 +105,7 @@ Partial Class FrmEventEditor
         '
         'cmbType
         '
-        Me.cmbType.Items.AddRange(New Object() {"Airdrop Spawned", "Backup Completed", "Backup Failed", "Backup Started",
+        Me.cmbType.Items.AddRange(New String() {"Airdrop Spawned", "Backup Completed", "Backup Failed", "Backup Started",
             "Discord Connected", "Discord Disconnected", "Discord Public Chat", "Player Any Chat", "Player Banned",
             "Player Connected", "Player Denied Command", "Player Died", "Player Disconnected", "Player Entered Area",
             "Player Failed Host Check", "Player Failed Ping Check", "Player Failed VAC Ban Check", "Player Friends Chat",
@@ -111,9 +113,9 @@ Partial Class FrmEventEditor
             "Player Party Chat", "Player Public Chat", "Player Spawn Died", "Player Spawn Join", "Player Spawn Teleport",
             "Player Unbanned", "RAT Connected", "Server Down", "Server Failed Ping Check", "Server Failed RAM Check",
             "Server Ready", "Server Restart", "Server Shutdown Minute", "Server Shutdown Second", "Server Shutdown Now",
-            "Server Shutdown Canceled", "Server Up", "Text Match", "Timer Tick"})
+            "Server Shutdown Canceled", "Server Up", "Text Match", "Timer Tick"}.Select(Function(t) New Telerik.WinControls.UI.RadListDataItem(t)))
         Me.cmbType.Location = New System.Drawing.Point(500, 38)
-        Me.cmbType.MaxDropDownItems = 12
+        Me.cmbType.DefaultItemsCountInDropDown = 12
         Me.cmbType.Name = "cmbType"
         Me.cmbType.Size = New System.Drawing.Size(250, 21)
         Me.cmbType.TabIndex = 2
@@ -238,7 +240,7 @@ Partial Class FrmEventEditor
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(900, 560)
-        Me.Controls.Add(Me.lvEvents)
+        Me.Controls.Add(Me.gridEvents)
         Me.Controls.Add(Me.lblName)
         Me.Controls.Add(Me.txtName)
         Me.Controls.Add(Me.lblType)
@@ -260,31 +262,30 @@ Partial Class FrmEventEditor
         Me.Name = "FrmEventEditor"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Event Editor"
+        CType(Me.gridEvents.MasterTemplate, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.gridEvents, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents lvEvents As ListView
-    Friend WithEvents colId As ColumnHeader
-    Friend WithEvents colName As ColumnHeader
-    Friend WithEvents colType As ColumnHeader
-    Friend WithEvents colEnabled As ColumnHeader
-    Friend WithEvents lblName As Label
-    Friend WithEvents txtName As TextBox
-    Friend WithEvents lblType As Label
-    Friend WithEvents cmbType As ComboBox
-    Friend WithEvents chkEnabled As CheckBox
-    Friend WithEvents lblOrder As Label
-    Friend WithEvents txtOrder As TextBox
-    Friend WithEvents lblDescription As Label
-    Friend WithEvents txtDescription As TextBox
-    Friend WithEvents lblConditionals As Label
-    Friend WithEvents txtConditionals As TextBox
-    Friend WithEvents lblScript As Label
-    Friend WithEvents txtScript As TextBox
-    Friend WithEvents btnNew As Button
-    Friend WithEvents btnDelete As Button
-    Friend WithEvents btnImportExport As Button
-    Friend WithEvents btnSave As Button
+    Friend WithEvents gridEvents As Telerik.WinControls.UI.RadGridView
+    Friend WithEvents lblName As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents txtName As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents lblType As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents cmbType As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents chkEnabled As Telerik.WinControls.UI.RadCheckBox
+    Friend WithEvents lblOrder As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents txtOrder As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents lblDescription As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents txtDescription As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents lblConditionals As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents txtConditionals As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents lblScript As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents txtScript As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents btnNew As Telerik.WinControls.UI.RadButton
+    Friend WithEvents btnDelete As Telerik.WinControls.UI.RadButton
+    Friend WithEvents btnImportExport As Telerik.WinControls.UI.RadButton
+    Friend WithEvents btnSave As Telerik.WinControls.UI.RadButton
 End Class
 End Namespace

@@ -15,24 +15,23 @@ Public Class FrmEventEditor
 
     Private Sub LoadEvents(selectId As String)
         cev.GetEvents()
-        lvEvents.BeginUpdate()
-        lvEvents.Items.Clear()
+        gridEvents.BeginUpdate()
+        gridEvents.Rows.Clear()
         Dim found As Boolean = False
         For Each ev As cev._event In cev.EventList.Values
-            Dim item As ListViewItem = lvEvents.Items.Add(New ListViewItem({CStr(ev.ID), ev.Name, ev.Type, If(ev.Enabled, "Yes", "No")}))
-            item.Tag = CStr(ev.ID)
-            If item.Tag = selectId Then
-                item.Selected = True
+            gridEvents.Rows.Add(CStr(ev.ID), ev.Name, ev.Type, If(ev.Enabled, "Yes", "No"))
+            If CStr(ev.ID) = selectId Then
+                gridEvents.CurrentRow = gridEvents.Rows(gridEvents.Rows.Count - 1)
                 found = True
             End If
         Next
-        lvEvents.EndUpdate()
+        gridEvents.EndUpdate()
         If Not found Then ClearFields()
     End Sub
 
     Private Sub ClearFields()
         currentId = ""
-        lvEvents.SelectedItems.Clear()
+        gridEvents.ClearSelection()
         txtName.Text = ""
         cmbType.Text = ""
         txtDescription.Text = ""
@@ -42,10 +41,10 @@ Public Class FrmEventEditor
         chkEnabled.Checked = True
     End Sub
 
-    Private Sub lvEvents_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lvEvents.SelectedIndexChanged
-        If lvEvents.SelectedItems.Count = 0 Then Exit Sub
+    Private Sub gridEvents_SelectionChanged(sender As Object, e As EventArgs) Handles gridEvents.SelectionChanged
+        If gridEvents.SelectedRows.Count = 0 Then Exit Sub
         Dim ev As cev._event = Nothing
-        If Not cev.EventList.TryGetValue(CStr(lvEvents.SelectedItems(0).Tag), ev) Then Exit Sub
+        If Not cev.EventList.TryGetValue(gridEvents.SelectedRows(0).Cells("id").Value & "", ev) Then Exit Sub
 
         currentId = CStr(ev.ID)
         txtName.Text = ev.Name

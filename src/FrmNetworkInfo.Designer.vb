@@ -1,7 +1,7 @@
 Namespace RAT4
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Class FrmNetworkInfo
-    Inherits System.Windows.Forms.Form
+    Inherits Telerik.WinControls.UI.RadForm
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()>
@@ -20,8 +20,9 @@ Partial Class FrmNetworkInfo
 
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
-        Me.txtInfo = New System.Windows.Forms.TextBox()
-        Me.btnClose = New System.Windows.Forms.Button()
+        Me.txtInfo = New Telerik.WinControls.UI.RadTextBox()
+        Me.btnClose = New Telerik.WinControls.UI.RadButton()
+        CType(Me, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
         'txtInfo
@@ -59,11 +60,12 @@ Partial Class FrmNetworkInfo
         Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
         Me.Text = "Network Info"
+        CType(Me, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents txtInfo As TextBox
-    Friend WithEvents btnClose As Button
+    Friend WithEvents txtInfo As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents btnClose As Telerik.WinControls.UI.RadButton
 End Class
 End Namespace

@@ -13,15 +13,15 @@ Public Class frmGlobalVars
     End Sub
 
     Private Sub ShowVars()
-        lvVars.BeginUpdate()
-        lvVars.Items.Clear()
+        gridVars.BeginUpdate()
+        gridVars.Rows.Clear()
         For Each kvp In gVars.globalVars.OrderBy(Function(v) v.Key)
-            lvVars.Items.Add(New ListViewItem({"Var", kvp.Key, If(kvp.Value Is Nothing, "", kvp.Value.ToString)}))
+            gridVars.Rows.Add("Var", kvp.Key, If(kvp.Value Is Nothing, "", kvp.Value.ToString))
         Next
         For Each kvp In gVars.globalCVars.OrderBy(Function(v) v.Key)
-            lvVars.Items.Add(New ListViewItem({"CVar", kvp.Key, If(kvp.Value Is Nothing, "", kvp.Value.ToString)}))
+            gridVars.Rows.Add("CVar", kvp.Key, If(kvp.Value Is Nothing, "", kvp.Value.ToString))
         Next
-        lvVars.EndUpdate()
+        gridVars.EndUpdate()
     End Sub
 End Class
 End Namespace

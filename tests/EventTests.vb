@@ -98,7 +98,7 @@ Public Class EventTests
 		gVars.SetCGlobalVar("shown_cvar", "42")
 		Using g As New frmGlobalVars
 			g.Show()
-			Assert.Contains(g.lvVars.Items.Cast(Of ListViewItem), Function(i) i.SubItems(1).Text = "shown_cvar" AndAlso i.SubItems(2).Text = "42")
+			Assert.Contains(g.gridVars.Rows.Cast(Of Telerik.WinControls.UI.GridViewRowInfo), Function(r) r.Cells("name").Value = "shown_cvar" AndAlso r.Cells("value").Value = "42")
 		End Using
 	End Sub
 
