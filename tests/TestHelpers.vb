@@ -76,7 +76,9 @@ Friend Module TestHelpers
 
 	''' <summary>Edits a grid cell as a user does: begin edit, type, end edit.</summary>
 	Friend Sub EditCell(grid As Telerik.WinControls.UI.RadGridView, row As DataGridViewRow, column As String, value As Object)
-		grid.CurrentCell = row.Cells(grid.Columns(column).Index)
+		Dim cell = row.Cells(grid.Columns(column).Index)
+		' A click on the current cell leaves it current.
+		If grid.CurrentCell IsNot cell Then grid.CurrentCell = cell
 		grid.BeginEdit(True)
 		If grid.EditingControl IsNot Nothing Then
 			grid.EditingControl.Text = value.ToString

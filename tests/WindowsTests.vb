@@ -384,4 +384,16 @@ Public Class WindowsTests
 		End Try
 	End Sub
 
+	<Fact>
+	Public Sub GrabBagsFirstEditOfANewBagUpdatesIt()
+		StartProgram()
+		frmMain.ratDB.SqlCommand("DELETE FROM gb_bags", Nothing)
+		Dim f = Opened(New FrmGrabBags)
+		f.btnBagNew.PerformClick()
+		' The user ticks the new bag's Enabled box, the current cell.
+		EditCell(f.gridBags, f.gridBags.Rows(0), "bagEnabled", True)
+		f.Close()
+		Assert.Equal("1 1", Scalar("SELECT COUNT(*) || ' ' || MAX(enabled) FROM gb_bags"))
+	End Sub
+
 End Class

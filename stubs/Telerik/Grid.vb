@@ -401,6 +401,22 @@ Namespace Telerik.WinControls.UI
 		End Sub
 	End Class
 
+	''' <summary>
+	''' The grid's rows. A row added from values holds them before it is added, as in Telerik's grid,
+	''' so that the handlers its add raises (the first row becomes the current one) read them.
+	''' </summary>
+	Friend Class GridViewRowCollection
+		Inherits DataGridViewRowCollection
+		Public Sub New(grid As DataGridView)
+			MyBase.New(grid)
+		End Sub
+		Public Overrides Function Add(ParamArray values() As Object) As Integer
+			Dim row = DirectCast(DataGridView.RowTemplate.Clone(), DataGridViewRow)
+			row.CreateCells(DataGridView, values)
+			Return Add(row)
+		End Function
+	End Class
+
 	Public Class GridViewInfo
 		Public ReadOnly Property Grid As RadGridView
 		Friend Sub New(grid As RadGridView)
@@ -648,6 +664,10 @@ Namespace Telerik.WinControls.UI
 			SortDescriptors = New RadCollection(Of SortDescriptor) With {.Changed = AddressOf RefreshView}
 			FilterDescriptors = New RadCollection(Of FilterDescriptor) With {.Changed = AddressOf RefreshView}
 		End Sub
+
+		Protected Overrides Function CreateRowsInstance() As DataGridViewRowCollection
+			Return New GridViewRowCollection(Me)
+		End Function
 
 		Public ReadOnly Property MasterTemplate As GridViewTemplate
 		Public ReadOnly Property MasterView As GridViewInfo
