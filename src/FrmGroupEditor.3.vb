@@ -38,8 +38,10 @@ Partial Public Class FrmGroupEditor
         ' must refer to the same group.
         If RadMessageBox.Show(Me, "Are you sure you wish to delete the group " & lstGroups.SelectedItem.Text & "?  This will also delete all associated attributes as well and cannot be undone.", "Delete Player Group", vbYesNo, Telerik.WinControls.RadMessageIcon.Question) <> DialogResult.Yes Then Exit Sub
         DeleteGroup(CurrentGroup)
-        ' The list is redrawn from the database after the delete so the removed group disappears.
+        ' The list is redrawn from the database after the delete so the removed group disappears,
+        ' and the main form's group menu with it.
         DisplayGroupList()
+        frmMain.SetPlayerGroups()
     End Sub
 
     ''' <summary>Discard the new-group form and reselect the first item.</summary>

@@ -87,7 +87,7 @@ Public Class WindowsTests
 		Answering(DialogResult.Yes, Sub() f.btnGroupDelete.PerformClick())
 		f.Close()
 		Assert.Equal("0", Scalar("SELECT COUNT(*) FROM groups WHERE group_tag = 'VIP'"))
-		main.ctxPlayerListSetGroup.PerformClick()
+		' The submenu, opened by pointing at it, is not rebuilt.
 		Assert.DoesNotContain("VIP", main.ctxPlayerListSetGroup.Items.Select(Function(i) i.Text))
 	End Sub
 
