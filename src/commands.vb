@@ -32,7 +32,7 @@ Module commands
         Return Nothing
     End Function
     Friend Function GetConditionParameters(ratCommand As String, scriptLine As String) As String()
-        Dim tmpparams As String = cev.ParseAllTokens(Split(scriptLine, "||").First(Function(tmpScriptLine) tmpScriptLine.StartsWith(ratCommand & ":")))
+        Dim tmpparams As String = cev.ParseAllTokens(scriptLine.Split(New String() {"||", vbNewLine}, StringSplitOptions.None).First(Function(tmpScriptLine) tmpScriptLine.StartsWith(ratCommand & ":")))
         Dim tmpArray() As String = tmpparams.Split(":"c)
         Return tmpArray
     End Function

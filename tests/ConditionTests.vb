@@ -83,4 +83,9 @@ Public Class ConditionTests
 		Assert.True(Passes("COOLDOWN:1M", p:=max))
 	End Sub
 
+	<Fact>
+	Public Sub HasFundsIsReadOnALineOfItsOwn()
+		Assert.True(Passes("CONTAINS:buy" & vbCrLf & "HASFUNDS:50", "buy", p:=AddPlayer("Lea", 50)))
+	End Sub
+
 End Class
