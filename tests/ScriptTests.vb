@@ -148,4 +148,48 @@ Public Class ScriptTests
 		End Try
 	End Sub
 
+	''' <summary>The voting site's requests go to a local listener on this port.</summary>
+	Private Class VotingSite
+		Implements Net.IWebRequestCreate
+		Friend Shared Port As Integer
+		Public Function Create(uri As Uri) As Net.WebRequest Implements Net.IWebRequestCreate.Create
+			Return Net.WebRequest.CreateDefault(New Uri($"http://127.0.0.1:{Port}/"))
+		End Function
+	End Class
+
+	<Fact>
+	Public Sub ServerVoteClaimTrueKeepsTheClaimSingle()
+		Dim joy = AddPlayer("Joy")
+		Dim p As New Dictionary(Of String, Object) From {{"bag_name", "Vote"}, {"bag_chance", 100}, {"enabled", 1}, {"is_excluded", 0}, {"group_name", ""}}
+		Dim bag = frmMain.ratDB.SqlCommand(frmMain.ratDB.SqlCommandTextBuilder("INSERT", "gb_bags", p, ""), p)
+		p = New Dictionary(Of String, Object) From {{"bag_id", bag}, {"item_code", "plum"}, {"item_name", "Plum"}, {"quality_min", 1}, {"quality_max", 1},
+			{"quantity_min", 1}, {"quantity_max", 1}, {"per_chance", 100}, {"enabled", 1}}
+		frmMain.ratDB.SqlCommand(frmMain.ratDB.SqlCommandTextBuilder("INSERT", "gb_bag_items", p, ""), p)
+		' The site says the vote is cast, then that it is claimed.
+		Dim site As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+		site.Start()
+		VotingSite.Port = CType(site.LocalEndpoint, Net.IPEndPoint).Port
+		Net.WebRequest.RegisterPrefix("https://7daystodie-servers.com/", New VotingSite)
+		Task.Run(Sub()
+					 For i = 1 To 2
+						 Using c = site.AcceptTcpClient(), r As New IO.StreamReader(c.GetStream()), w As New IO.StreamWriter(c.GetStream())
+							 While r.ReadLine() <> "" : End While
+							 w.Write("HTTP/1.1 200 OK" & vbCrLf & "Content-Length: 1" & vbCrLf & "Connection: close" & vbCrLf & vbCrLf & "1")
+						 End Using
+					 Next
+				 End Sub)
+		Dim attrs = {"server_voting_enabled", "server_voting_bag_id"}
+		Dim before = attrs.Select(Function(a) GetGroupAttr("DEFAULT", a)).ToList
+		UpdateAttr("DEFAULT", attrs(0), "true")
+		UpdateAttr("DEFAULT", attrs(1), CStr(bag))
+		Try
+			' Single, as with no parameter: the bag's one item may be given twice.
+			Assert.Equal(2, Run(".SERVERVOTECLAIM:true", joy).Where(Function(l) l = "give EOS_Joy plum 1").Count)
+		Finally
+			site.Stop()
+			UpdateAttr("DEFAULT", attrs(0), before(0))
+			UpdateAttr("DEFAULT", attrs(1), before(1))
+		End Try
+	End Sub
+
 End Class
