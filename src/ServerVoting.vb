@@ -34,15 +34,7 @@ Module ServerVoting
         Dim url As String = "https://7daystodie-servers.com/api/?object=votes&element=claim&key=" & Server.Config.ServerVoting.APIKey & "&steamid=" & CleanID(ev.PlayerInfo.Info.SteamID)
 
         Dim request As System.Net.WebRequest = System.Net.WebRequest.Create(url)
-        Dim response As System.Net.WebResponse
-        Try
-            response = request.GetResponse()
-        Catch ex As System.Net.WebException
-            ' No connection, an unknown host or an error status: the player gets the error text.
-            Server.Send(cev.ParseAllTokens(GetGroupAttr(ev.PlayerInfo.Info.GroupName, "server_voting_error_txt"), ev.PlayerInfo))
-            Utils.RATLog("Error during vote claim, Error: " & ex.Message)
-            Exit Sub
-        End Try
+        Dim response As System.Net.WebResponse = request.GetResponse()
         Dim dataStream As System.IO.Stream = response.GetResponseStream
         Dim reader As New System.IO.StreamReader(dataStream)
         Dim responseFromServer As String = reader.ReadToEnd

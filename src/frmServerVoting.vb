@@ -68,8 +68,7 @@ Public Class FrmServerVoting
         End If
 
         Dim request As WebRequest = WebRequest.Create("https://7daystodie-servers.com/api/?object=servers&element=voters&key=" & Server.Config.ServerVoting.APIKey & "&month=" & timePeriod & "&format=json&limit=1000")
-        Dim response As WebResponse = RequestVotingSite(request)
-        If response Is Nothing Then Exit Sub
+        Dim response As WebResponse = request.GetResponse()
         Dim dataStream As Stream = response.GetResponseStream()
         Dim reader As New StreamReader(dataStream)
         Dim responseFromServer As String = reader.ReadToEnd()
@@ -105,8 +104,7 @@ Public Class FrmServerVoting
         End If
         ' Unlike the voters request, this sends no month.
         Dim request As WebRequest = WebRequest.Create("https://7daystodie-servers.com/api/?object=servers&element=votes&key=" & Server.Config.ServerVoting.APIKey & "&format=json&limit=1000")
-        Dim response As WebResponse = RequestVotingSite(request)
-        If response Is Nothing Then Exit Sub
+        Dim response As WebResponse = request.GetResponse()
         Dim dataStream As Stream = response.GetResponseStream()
         Dim reader As New StreamReader(dataStream)
         Dim responseFromServer As String = reader.ReadToEnd()
@@ -134,20 +132,6 @@ Public Class FrmServerVoting
         response.Close()
 
     End Sub
-
-    ''' <summary>
-    ''' The site's response, or Nothing after telling the user why the request failed (no
-    ''' connection, unknown host, or an error status, which GetResponse throws for).
-    ''' </summary>
-    Private Function RequestVotingSite(request As WebRequest) As WebResponse
-        Try
-            Return request.GetResponse()
-        Catch ex As WebException
-            RATLog("Request to 7daystodie-servers.com failed: " & ex.Message, False, Nothing, False)
-            MsgBox("Request to 7daystodie-servers.com failed: " & ex.Message, MsgBoxStyle.Exclamation, "7daystodie-servers.com Error")
-            Return Nothing
-        End Try
-    End Function
 
     Private Sub llServerVote_Click(sender As Object, e As EventArgs) Handles llServerVote.Click
         Process.Start("http://7daystodie-servers.com")

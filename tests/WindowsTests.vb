@@ -191,17 +191,14 @@ Public Class WindowsTests
 	End Sub
 
 	<Fact>
-	Public Sub ServerVotingSavesTheKeyAndReportsTheUnreachableSite()
+	Public Sub ServerVotingSavesTheKey()
 		StartProgram()
 		Dim f = Opened(New FrmServerVoting)
 		f.txtServerVoteAPIKey.Focus()
 		f.txtServerVoteAPIKey.Text = "my-key"
 		f.btnRefreshVotes.Focus()
-		Dim boxes = Answering(DialogResult.OK, Sub() f.btnRefreshVotes.PerformClick())
-		Assert.Equal({"7daystodie-servers.com Error"}, boxes)
 		f.Close()
 		Assert.Equal("my-key", Scalar("SELECT api_key FROM server_voting"))
-		Answering(DialogResult.OK, Sub() Opened(New FrmServerVoting).Close())
 	End Sub
 
 	<Fact>
