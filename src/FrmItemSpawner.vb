@@ -97,7 +97,7 @@ Public Class FrmItemSpawner
 
             If IO.File.Exists(ipath) Then
                 ' Icons are scaled to 60x60 to match the 60-pixel row height set in RowFormatting.
-                Img = New System.Drawing.Bitmap(Image.FromFile(ipath), New Size(60, 60))
+                Img = New System.Drawing.Bitmap(Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(ipath))), New Size(60, 60))
             End If
             ' Values follow the designer's column order: slotId, ItemKey, itemCategory, itemImage,
             ' itemName, quality, count. Quality and count start at 0.

@@ -49,7 +49,7 @@ Public Class FrmPlayerInventory
                     If IO.File.Exists(iconPath) Then
                         ' Icons are scaled to 60x60 to match the 60-pixel row height set in
                         ' RowFormatting.
-                        NewItem.ItemImage = New Bitmap(Image.FromFile(iconPath), New Size(60, 60))
+                        NewItem.ItemImage = New Bitmap(Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(iconPath))), New Size(60, 60))
                     Else
                         NewItem.ItemImage = Nothing
                     End If
@@ -86,7 +86,7 @@ Public Class FrmPlayerInventory
                 Dim icon As String = itemProperty.Value("icon").ToString
                 Dim iconPath As String = Server.Config.ServerPath & "\Data\ItemIcons\" & If(icon <> "", icon & ".png", "")
                 If IO.File.Exists(iconPath) Then
-                    NewItem.ItemImage = New Bitmap(Image.FromFile(iconPath), New Size(60, 60))
+                    NewItem.ItemImage = New Bitmap(Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(iconPath))), New Size(60, 60))
                 Else
                     NewItem.ItemImage = Nothing
                 End If
