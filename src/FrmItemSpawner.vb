@@ -14,15 +14,15 @@ Public Class FrmItemSpawner
 
         ' The main form's selected player is preset, and only players whose status is "Online" are
         ' listed.
-        Dim Player As Players._player = frmMain.GetSelectedPlayer
-        ddlPlayerName.Text = Player.Info.Name
-
         For Each KVP As KeyValuePair(Of String, Players._player) In Players.PlayerList
             Dim p As Players._player = KVP.Value
             If p.Info.Status = "Online" Then
                 ddlPlayerName.Items.Add(p.Info.Name)
             End If
         Next
+
+        Dim Player As Players._player = frmMain.GetSelectedPlayer
+        ddlPlayerName.Text = Player.Info.Name
 
         gridItems.TableElement.RowScroller.ScrollMode = ItemScrollerScrollModes.Smooth
         GetAll2()

@@ -111,16 +111,16 @@ Public Class FrmPlayerInventory
 
     Private Sub FrmPlayerInventory_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ddlPlayerName.Items.Clear()
-        Dim player = frmMain.GetSelectedPlayer
-        ddlPlayerName.Text = player.Info.Name
-        requestInventory(ddlPlayerName.Text)
-
         'Add all online players
         For Each it In Players.PlayerList
             Dim ip As Players._player = it.Value
             ' Only online players are offered in the list.
             If ip.Info.Status = "Online" Then ddlPlayerName.Items.Add(ip.Info.Name)
         Next
+
+        Dim player = frmMain.GetSelectedPlayer
+        ddlPlayerName.Text = player.Info.Name
+        requestInventory(ddlPlayerName.Text)
     End Sub
 
     Private Sub gridInventory_RowFormatting(sender As Object, e As Telerik.WinControls.UI.RowFormattingEventArgs) Handles gridInventory.RowFormatting
