@@ -330,7 +330,7 @@ Public Class WindowsTests
 		Connected()
 		Dim f = Opened(New FrmPlayerInventory)
 		f.ddlPlayerName.SelectedIndex = f.ddlPlayerName.FindStringExact("Bob")
-		WaitFor(Function() f.gridInventory2.Rows.Count = 1 AndAlso f.gridInventory.Rows.Count = 4, 10)
+		WaitFor(Function() f.gridInventory2.Rows.Count > 0 AndAlso f.gridInventory.Rows.Count = 4, 10)
 		Assert.Equal("12", f.gridInventory2.Rows(0).Cells(3).Value.ToString)
 		Assert.Contains("shirt", f.gridInventory.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(4).Value)))
 		f.Close()
@@ -391,6 +391,36 @@ Public Class WindowsTests
 		EditCell(f.gridBags, f.gridBags.Rows(0), "bagEnabled", True)
 		f.Close()
 		Assert.Equal("1 1", Scalar("SELECT COUNT(*) || ' ' || MAX(enabled) FROM gb_bags"))
+	End Sub
+
+	<Fact>
+	Public Sub ItemsSpawnedFromThePlayerMenuShowWithTheirIconsInThePlayersInventory()
+		Dim main = Connected()
+		Dim serverPath = Server.Config.ServerPath
+		Server.Config.ServerPath = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../stubs/GameServer/install"))
+		frmMain.ratDB.SqlCommand("INSERT INTO items (item_name, item_category, item_description, item_custom_icon) VALUES ('gunHandgunT1Pistol', 'Weapon', '', '')", Nothing)
+		Try
+			main.ctxPlayerListSpawnItems.PerformClick()
+			Dim spawner = My.MyProject.Forms.FrmItemSpawner
+			Assert.Equal("Bob", spawner.ddlPlayerName.Text)
+			Dim pistol = spawner.gridItems.Rows.Cast(Of GridViewRowInfo).First(Function(r) CStr(r.Cells("ItemKey").Value) = "gunHandgunT1Pistol")
+			Assert.NotNull(pistol.Cells("itemImage").Value)
+			pistol.Cells("count").Value = 1
+			spawner.btnSpawnItems.PerformClick()
+			spawner.btnSpawnItems.PerformClick()
+			spawner.Close()
+			WaitFor(Function() Said("Gave 1 gunHandgunT1Pistol to Bob"), 10)
+
+			main.ctxPlayerListVIewInventory.PerformClick()
+			Dim inventory = My.MyProject.Forms.FrmPlayerInventory
+			Assert.Equal("Bob", inventory.ddlPlayerName.Text)
+			Dim bag = Function() inventory.gridInventory2.Rows.Cast(Of DataGridViewRow)
+			WaitFor(Function() bag().Any(Function(r) CStr(r.Cells(2).Value) = GetLocalString("gunHandgunT1Pistol")), 10)
+			Assert.All(bag(), Sub(r) Assert.NotNull(r.Cells(0).Value))
+			inventory.Close()
+		Finally
+			Server.Config.ServerPath = serverPath
+		End Try
 	End Sub
 
 End Class

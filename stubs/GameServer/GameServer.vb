@@ -1,5 +1,5 @@
 ' Stand-in for the game's dedicated server: a plain console program, not the game. It keeps a small
-' world (players, game time and blood moon, admins, bans, buffs, spawned entities, web tokens) and
+' world (players and their bags, game time, blood moon, admins, bans, buffs, entities, web tokens) and
 ' offers it on 127.0.0.1 only: the telnet console (password prompt, log lines, commands) and the
 ' web API, answered only to a token added over telnet. World input is typed on standard input, or
 ' sent by any telnet client as "standin <verb> ...": join, leave, chat, die, kill, level, raw.
@@ -17,6 +17,7 @@ Module GameServer
 		Public X, Y, Z, PlayTime As Double
 		Public Online As Boolean, LastOnline, JoinedAt As Date
 		Public Buffs As New List(Of String)
+		Public Bag As New List(Of JObject) From {Item("resourceWood", 12)}
 		Function Ids() As String()
 			Return {CStr(EntityId), SteamId, CrossId, SteamId.Substring(6), CrossId.Substring(4), Name}
 		End Function
@@ -276,6 +277,20 @@ Module GameServer
 		Select Case a(0).ToLower
 			Case "say"
 				Log($"Chat (from '-non-player-', entity id '-1', to 'Global'): 'Server': {Rest(a, 1)}")
+			Case "pm"
+				p = Online(If(a.Count > 1, a(1), ""), out)
+				If p IsNot Nothing Then Log($"Chat (from '-non-player-', entity id '-1', to '{p.Name}'): 'Server': {Rest(a, 2)}") : out.Add($"Message sent to {p.Name}")
+			Case "give"
+				p = Online(If(a.Count > 1, a(1), ""), out)
+				If p Is Nothing Then
+				ElseIf a.Count < 4 OrElse Not IsNumeric(a(3)) Then
+					out.Add("Usage: give <player> <item name> <amount> [quality]")
+				Else
+					Dim given = Item(a(2), CInt(a(3)))
+					If a.Count > 4 Then given("quality") = CInt(Val(a(4)))
+					p.Bag.Add(given)
+					out.Add($"Gave {a(3)} {a(2)} to {p.Name}")
+				End If
 			Case "kick"
 				p = Online(If(a.Count > 1, a(1), ""), out)
 				If p IsNot Nothing Then Kick(p, Rest(a, 2)) : out.Add($"Kicked {p.Name}")
@@ -534,7 +549,7 @@ Module GameServer
 								status = 404
 							Else
 								body = New JObject From {{"userid", p.CrossId}, {"entityid", p.EntityId}, {"playername", p.Name},
-									{"bag", New JArray(Item("resourceWood", 12 + p.ZombieKills))}, {"belt", New JArray(StartBelt.Select(Function(i) Item(i, 1)))},
+									{"bag", New JArray(p.Bag)}, {"belt", New JArray(StartBelt.Select(Function(i) Item(i, 1)))},
 									{"equipment", New JObject From {{"shirt", Item("armorClothJacket", 1)}}}}
 							End If
 						Case Else
