@@ -14,15 +14,15 @@ Public Class FrmItemSpawner
 
         ' The main form's selected player is preset, and only players whose status is "Online" are
         ' listed.
-        Dim Player As Players._player = frmMain.GetSelectedPlayer
-        ddlPlayerName.Text = Player.Info.Name
-
         For Each KVP As KeyValuePair(Of String, Players._player) In Players.PlayerList
             Dim p As Players._player = KVP.Value
             If p.Info.Status = "Online" Then
                 ddlPlayerName.Items.Add(p.Info.Name)
             End If
         Next
+
+        Dim Player As Players._player = frmMain.GetSelectedPlayer
+        ddlPlayerName.Text = Player.Info.Name
 
         gridItems.TableElement.RowScroller.ScrollMode = ItemScrollerScrollModes.Smooth
         GetAll2()
@@ -97,7 +97,7 @@ Public Class FrmItemSpawner
 
             If IO.File.Exists(ipath) Then
                 ' Icons are scaled to 60x60 to match the 60-pixel row height set in RowFormatting.
-                Img = New System.Drawing.Bitmap(Image.FromFile(ipath), New Size(60, 60))
+                Img = New System.Drawing.Bitmap(Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(ipath))), New Size(60, 60))
             End If
             ' Values follow the designer's column order: slotId, ItemKey, itemCategory, itemImage,
             ' itemName, quality, count. Quality and count start at 0.
