@@ -57,14 +57,8 @@ Public Class BackupTests
 		Return root
 	End Function
 
-	''' <summary>The program's task, waited for while its UI loop runs.</summary>
-	Private Shared Function Done(Of T)(run As Task(Of T)) As T
-		WaitFor(Function() run.IsCompleted, 30)
-		Return run.Result
-	End Function
-
 	Private Shared Function BackUp() As Boolean
-		Return Done(modBackups.Start())
+		Return Done(modBackups.Start()).Result
 	End Function
 
 	Private Shared Function SetsIn(folder As String) As String()
@@ -219,9 +213,9 @@ Public Class BackupTests
 			other.SaveTo(root & "/a/other.zip", New SharpCompress.Writers.WriterOptions(SharpCompress.Common.CompressionType.Deflate))
 		End Using
 
-		Assert.Equal("True", Done(modBackups.Restore(setName))("success"))
-		Assert.Equal("True", Done(modBackups.Restore(World & ".zip"))("success"))
-		Assert.Equal("False", Done(modBackups.Restore("other.zip"))("success"))
+		Assert.Equal("True", Done(modBackups.Restore(setName)).Result("success"))
+		Assert.Equal("True", Done(modBackups.Restore(World & ".zip")).Result("success"))
+		Assert.Equal("False", Done(modBackups.Restore("other.zip")).Result("success"))
 
 		Assert.Equal("Player/EOS_1.ttp", File.ReadAllText(save & "/Player/EOS_1.ttp"))
 		Assert.True(File.Exists(root & "/user/GeneratedWorlds/" & World & "/map_info.xml"))

@@ -14,7 +14,7 @@ Public Class ConditionTests
 		If chat Is Nothing Then cev.RemoveEventVar("chat_content") Else cev.SetEventVar("chat_content", chat)
 		Dim ev As New cev._event With {.Name = "T cond", .Parameters = conds, .EventContent = content, .PlayerInfo = If(p, AddPlayer("Kim"))}
 		cev.AddPlayerToEvars(ev.PlayerInfo)       ' as the event's handler does
-		Return Not conditionals.StartProcess(ev).Result
+		Return Not Done(conditionals.StartProcess(ev)).Result
 	End Function
 
 	<Theory>

@@ -58,16 +58,6 @@ Public Class DiscordTests
 		WaitFor(Function() File.Exists(outbox) AndAlso File.ReadAllText(outbox).Replace(vbCrLf, vbLf).Contains(text), 10)
 	End Sub
 
-	''' <summary>A player in the DB and the player list, online, in the DEFAULT group.</summary>
-	Private Shared Function Player(name As String, Optional bank As Integer = 0) As Players._player
-		Dim p As New Players._player
-		p.Info.Name = name : p.Info.CrossID = "EOS_" & name : p.Info.SteamID = "Steam_" & name
-		p.Info.Status = "Online" : p.Info.GroupName = "DEFAULT" : p.Info.Currency = bank : p.Stats.Level = "7"
-		Players.WritePlayerToDB(p).Wait()
-		Players.GetPlayers()
-		Return Players.GetPlayer(name)
-	End Function
-
 	<Fact>
 	Public Sub ToolbarConnectsAndDisconnectsWithChannelsAndGuildEvents()
 		Dim main = Program()
@@ -111,7 +101,7 @@ Public Class DiscordTests
 	Public Sub ReconnectTimerConnectsAgainWhenAutoConnectIsOn()
 		Dim main = Connected()
 		Dim timer = RATInternalTimers("RATDISCORDRECONNECT")
-		main.DiscordDisconnect().Wait()
+		Done(main.DiscordDisconnect())
 		WaitFor(Function() Not main.dBot.IsConnected, 10)
 		Server.Config.Discord.AutoConnect = True
 		timer.Interval = 100 : timer.Enabled = True
@@ -177,14 +167,14 @@ Public Class DiscordTests
 	Public Sub DiscordWShowsTheLineInTheDiscordWindow()
 		Dim main = Connected()
 		AddEvent("DISCORDW TEST", ".DISCORDW:note for {player_name}")
-		cev.ProcessEvent("DISCORDW TEST", "", Player("Wendy"))
+		cev.ProcessEvent("DISCORDW TEST", "", AddPlayer("Wendy", online:=True))
 		Assert.Contains(main.gridDiscordChat.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells("chat_text").Value) = "note for Wendy" AndAlso CStr(r.Cells("chat_name").Value) = "RATBot")
 	End Sub
 
 	<Fact>
 	Public Sub PlayersEmbedAndRawListTheOnlinePlayers()
 		Connected()
-		Player("Bob", 120)
+		AddPlayer("Bob", 120, online:=True)
 		AddEvent("Discord Public Chat", ".DPLAYERSEMBED:general:NAME,LEVEL,BALANCE:Red" & vbCrLf & ".DPLAYERSRAW:admin:{player_name} level {player_level} has {player_currency}", "STARTSWITH:!players")
 		Say("general|Alice|!players")
 		WaitOutbox("Name: Bob" & vbLf & "    Level: 7" & vbLf & "    Balance: 120")
@@ -212,10 +202,10 @@ Public Class DiscordTests
 	<InlineData("1002", ">:Member", True)>
 	Public Sub CheckDiscordRoleComparesTheLinkedUsersHighestRole(discordId As String, test As String, passes As Boolean)
 		Connected()
-		Dim p = Player("Rolf")
+		Dim p = AddPlayer("Rolf", online:=True)
 		p.Info.DiscordLinkAccount = discordId
 		Dim ev As New cev._event With {.Parameters = "CHECKDISCORDROLE:" & test, .PlayerInfo = p, .InitiatedBy = "Rolf"}
-		Assert.Equal(passes, Not conditionals.StartProcess(ev).Result)
+		Assert.Equal(passes, Not Done(conditionals.StartProcess(ev)).Result)
 	End Sub
 
 	<Fact>
@@ -237,7 +227,7 @@ Public Class DiscordTests
 	<Fact>
 	Public Sub LinkCodeLinksTheDiscordUserToTheRequestedPlayerOnly()
 		Connected()
-		Dim lee = Player("Lee"), other = Player("Olga")
+		Dim lee = AddPlayer("Lee", online:=True), other = AddPlayer("Olga", online:=True)
 		AddEvent("Discord Public Chat", ".DLINKREQUEST2GAME:", "STARTSWITH:!link")
 		AddEvent("DLINK TEST", ".DLINK:{code}")
 		Say("general|Alice|!link Lee")

@@ -27,7 +27,7 @@ Public Class EventTests
 		SetEvents({"RAT Connected", "", ".SVAR:trail:{trail}2", "2"}, {"RAT Connected", "", ".SVAR:trail:{trail}1", "1"},
 				  {"RAT Connected", "", ".SVAR:trail:{trail}X", "0", "0"}, {"Server Up", "", ".SVAR:trail:{trail}U"})
 		cev.SetEventVar("trail", "")
-		cev.ProcessEvent("rat connected").Wait()
+		Done(cev.ProcessEvent("rat connected"))
 		Assert.Equal("12", cev.GetEventVar("trail"))
 	End Sub
 
@@ -42,7 +42,7 @@ Public Class EventTests
 	<InlineData("INF Chat (from 'EOS_1', entity id '171', to 'Global'): 'Bob': hi", "")>
 	Public Sub ParserMapsLogLinesToEventTypes(line As String, types As String)
 		StartProgram()
-		Dim found = GS_Parser.ParseMessage(line).Result
+		Dim found = Done(GS_Parser.ParseMessage(line)).Result
 		Assert.Equal(types, String.Join(",", CType(found("TYPES"), List(Of String))))
 	End Sub
 
@@ -74,7 +74,7 @@ Public Class EventTests
 		Server.CancelServerShutdown()
 		Assert.Equal("yes", cev.GetEventVar("canceled"))
 		Dim p = AddPlayer("Laggy")
-		cev.ProcessEvent("PLAYER FAILED PING CHECK", "", p).Wait()
+		Done(cev.ProcessEvent("PLAYER FAILED PING CHECK", "", p))
 		Assert.Equal("Laggy", cev.GetEventVar("pingfail"))
 	End Sub
 
@@ -91,8 +91,7 @@ Public Class EventTests
 			Assert.Equal(".BANKBALANCE:{player_name}", saved.Script)
 			Assert.Equal("STARTSWITH:/bank" & vbCrLf & "COOLDOWN:1M", saved.Parameters)
 			Assert.True(saved.Enabled)
-			AnswerDialogs()
-			f.btnDelete.PerformClick()
+			Answering(DialogResult.Yes, AddressOf f.btnDelete.PerformClick)
 			Assert.DoesNotContain(cev.EventList.Values, Function(e) e.Name = "Bank")
 		End Using
 		gVars.SetCGlobalVar("shown_cvar", "42")
@@ -113,16 +112,14 @@ Public Class EventTests
 				r.Selected = True
 			Next
 			f.txtExportFilename.Text = file
-			AnswerDialogs()
-			f.btnExportEvents.PerformClick()
+			Answering(DialogResult.OK, AddressOf f.btnExportEvents.PerformClick)
 			f.pvImportExport.SelectedPage = f.pvImport
 			f.txtImportFilename.Text = file
 			f.GetType.GetMethod("txtImportFilename_LostFocus", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {f, EventArgs.Empty})
 			For Each mode In {f.rdoDuplicateSkip, f.rdoDuplicatePrefix, f.rdoDuplicateOverwrite}
 				mode.IsChecked = True
 				For Each r As DataGridViewRow In f.gridImportEvents.Rows : r.Selected = True : Next
-				AnswerDialogs()
-				f.btnImportSelectedEvents.PerformClick()
+				Answering(DialogResult.OK, AddressOf f.btnImportSelectedEvents.PerformClick)
 				cev.GetEvents()
 			Next
 		End Using
@@ -138,18 +135,6 @@ Friend Module EventTestHelpers
 	Private listener As TcpListener
 	Private ReadOnly received As New ConcurrentQueue(Of String)
 
-	''' <summary>A player in the DB (offline, so the player-list timer stays off; with a balance) and in Players.PlayerList.</summary>
-	Friend Function AddPlayer(name As String, Optional balance As Integer = 100, Optional group As String = "DEFAULT") As Players._player
-		StartProgram()
-		Dim p As New Players._player
-		p.Info.Name = name : p.Info.CrossID = "EOS_" & name : p.Info.SteamID = "Steam_" & name : p.Info.EntityID = CStr(name.Length)
-		p.Info.Position = "10 20 30" : p.Info.Status = "Offline" : p.Info.Currency = balance : p.Info.GroupName = group
-		p.Stats.Level = "7" : p.Stats.AdminLevel = "0"
-		Players.WritePlayerToDB(p).Wait()
-		Players.GetPlayers()
-		Return Players.GetPlayer(p.Info.CrossID)
-	End Function
-
 	''' <summary>Replaces the test events with these: type, conditionals, script, [order], [enabled].</summary>
 	Friend Sub SetEvents(ParamArray events As String()())
 		frmMain.ratDB.SqlCommand("DELETE FROM events WHERE source = 'Test'", New Dictionary(Of String, Object))
@@ -163,7 +148,7 @@ Friend Module EventTestHelpers
 
 	''' <summary>The player says the text in global chat, as the game's log line reaches the parser.</summary>
 	Friend Sub Chat(name As String, text As String)
-		GS_Parser.ParseMessage($"2026-12-15T12:00:00 100.000 INF (RATB)Global:Player:{name}: {text}").Wait()
+		Done(GS_Parser.ParseMessage($"2026-12-15T12:00:00 100.000 INF (RATB)Global:Player:{name}: {text}"))
 	End Sub
 
 	''' <summary>Connects the program's telnet to a local listener that accepts the login and keeps each line sent.</summary>
@@ -188,9 +173,7 @@ Friend Module EventTestHelpers
 		main.telCon.disconnect()
 		main.telCon.Host = "127.0.0.1"
 		main.telCon.Port = port
-		Dim t = main.telCon.connect()
-		WaitFor(Function() t.IsCompleted, 10)
-		Assert.True(t.Result)
+		Assert.True(Done(main.telCon.connect()).Result)
 		Sent()
 	End Sub
 
@@ -206,17 +189,4 @@ Friend Module EventTestHelpers
 		While received.TryDequeue(line) : lines.Add(line) : End While
 		Return lines
 	End Function
-
-	''' <summary>Answers the next message boxes (OK or Yes) while the UI loop runs.</summary>
-	Friend Sub AnswerDialogs()
-		Dim t As New Timer With {.Interval = 200}
-		AddHandler t.Tick, Sub()
-							   For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList
-								   Dim b = f.Controls.OfType(Of Button).FirstOrDefault(Function(x) {"YES", "OK"}.Contains(x.Text.Replace("&", "").ToUpper))
-								   If b IsNot Nothing Then b.PerformClick() Else f.DialogResult = DialogResult.OK
-								   t.Stop()
-							   Next
-						   End Sub
-		t.Start()
-	End Sub
 End Module

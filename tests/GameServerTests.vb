@@ -116,7 +116,7 @@ Public Class GameServerTests
 								  Next
 							  End Sub
 		Dim login = Server.Connect(main.telCon)
-		Await(login)
+		Done(login)
 		user.Stop()
 		Assert.False(login.Result)
 		Assert.Contains("Telnet login to 127.0.0.1:" & GS.TelnetPort & " failed: Password incorrect", main.txtRATLog.Text)
@@ -128,7 +128,7 @@ Public Class GameServerTests
 		StartStandIn()
 		Server.ManualDisconnect = False
 		Server.Config.RemoteAutoConnect = True
-		Await(StatusChecks.TelnetConnection(main.telCon))
+		Done(StatusChecks.TelnetConnection(main.telCon))
 		Assert.True(main.telCon.IsConnected)
 	End Sub
 
@@ -345,7 +345,7 @@ Public Class GameServerTests
 		Dim main = Connect()
 		Dim readTime = Sub()
 						   Dim t = WD.GetTimeAndBloodmoon()
-						   Await(t)
+						   Done(t)
 						   timers.SetGameTime(t.Result)
 					   End Sub
 		readTime()

@@ -36,10 +36,6 @@ Public Class LocalServerTests
 	''' <summary>The built SteamCMD stand-in, with its depot and branches.txt.</summary>
 	Friend Shared ReadOnly SteamCmdBuild As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../stubs/SteamCMD/bin/Debug/net48"))
 
-	Friend Shared Sub Done(t As Task)
-		WaitFor(Function() t Is Nothing OrElse t.IsCompleted, 30)
-	End Sub
-
 	''' <summary>
 	''' A server installed through a copy of the SteamCMD stand-in (its branches.txt is the test's to
 	''' edit), set up as the local server on free ports.
@@ -74,9 +70,7 @@ Public Class LocalServerTests
 	End Function
 
 	Private Shared Sub Connect()
-		Dim connecting As Task(Of Boolean) = Server.Connect(Main.telCon)
-		Done(connecting)
-		Assert.True(connecting.Result)
+		Assert.True(Done(Server.Connect(Main.telCon)).Result)
 	End Sub
 
 	Private Sub StartAndConnect()

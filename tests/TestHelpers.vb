@@ -42,6 +42,27 @@ Friend Module TestHelpers
 		End While
 	End Sub
 
+	''' <summary>
+	''' Waits for the program's task while the UI loop runs, as its awaits come back to the UI thread
+	''' (blocking that thread with Wait or Result could hold them, and the telnet reader, for ever).
+	''' </summary>
+	Friend Function Done(Of T As Task)(run As T) As T
+		WaitFor(Function() run Is Nothing OrElse run.IsCompleted, 30)
+		Return run
+	End Function
+
+	''' <summary>A player in the DB (offline unless asked, so the player-list timer stays off; with a balance) and in Players.PlayerList.</summary>
+	Friend Function AddPlayer(name As String, Optional balance As Integer = 100, Optional group As String = "DEFAULT", Optional online As Boolean = False) As Players._player
+		StartProgram()
+		Dim p As New Players._player
+		p.Info.Name = name : p.Info.CrossID = "EOS_" & name : p.Info.SteamID = "Steam_" & name : p.Info.EntityID = CStr(name.Length)
+		p.Info.Position = "10 20 30" : p.Info.Status = If(online, "Online", "Offline") : p.Info.Currency = balance : p.Info.GroupName = group
+		p.Stats.Level = "7" : p.Stats.AdminLevel = "0"
+		Done(Players.WritePlayerToDB(p))
+		Players.GetPlayers()
+		Return Players.GetPlayer(p.Info.CrossID)
+	End Function
+
 	Friend Function Scalar(sql As String) As String
 		Dim r = frmMain.ratDB.QueryResultsNew(sql)
 		r.Read()
