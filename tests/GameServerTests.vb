@@ -9,42 +9,6 @@ Imports System.Net.Sockets
 Public Class GameServerTests
 	Implements IDisposable, IClassFixture(Of StandInStop)
 	Friend Shared ReadOnly GS As New StandIn
-	Private Shared Fresh As Boolean
-
-	''' <summary>Starts the stand-in when it is not running (its world is then new).</summary>
-	Private Shared Sub StartStandIn()
-		If GS.Start() Then Fresh = True
-	End Sub
-
-	Private Shared Function Said(text As String) As Boolean
-		Return GS.Said(text)
-	End Function
-
-	Private Shared Sub Await(t As Task)
-		WaitFor(Function() t.IsCompleted, 30)
-	End Sub
-
-	''' <summary>The program connected to the stand-in from its toolbar, with a web token made over telnet.</summary>
-	Private Shared Function Connect() As frmMain
-		Dim main = StartProgram()
-		' The program's awaits go back to its UI thread, as they do in the program; xunit swaps the context per test.
-		Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext)
-		StartStandIn()
-		Server.Config.RemoteHost = "127.0.0.1"
-		Server.Config.RemotePort = GS.TelnetPort
-		Server.Config.RemotePassword = "secret"
-		Server.Config.WDPort = GS.WebPort
-		If Not main.telCon.IsConnected Then
-			main.cbServerConnection.PerformClick()
-			WaitFor(Function() main.telCon.IsConnected, 20)
-		End If
-		If Fresh Then
-			timers.WebTokenReset(Nothing, Nothing)
-			WaitFor(Function() Said("Web API token with name="), 10)
-			Fresh = False
-		End If
-		Return main
-	End Function
 
 	Private Shared Function Row(main As frmMain, name As String) As Telerik.WinControls.UI.GridViewRowInfo
 		Return main.gridPlayers.Rows.Cast(Of Telerik.WinControls.UI.GridViewRowInfo).FirstOrDefault(Function(r) CStr(r.Cells("playerName").Value) = name)
@@ -75,7 +39,7 @@ Public Class GameServerTests
 
 	<Fact>
 	Public Sub ToolbarConnectsFillsTheConsoleAndDisconnects()
-		Dim main = Connect()
+		Dim main = GS.Connect()
 		GS.Type("join Ann")
 		WaitFor(Function() main.txtRawTelnet.Text.Contains("Player Ann joined the game"), 10)
 		' The command chosen in the list goes before the typed text.
@@ -106,7 +70,7 @@ Public Class GameServerTests
 
 	<Fact>
 	Public Sub WrongPasswordFailsAndALostLinkIsRestoredByTheStatusCheck()
-		Dim main = Connect()
+		Dim main = GS.Connect()
 		main.cbServerConnection.PerformClick()
 		Server.Config.RemotePassword = "wrong"
 		Dim user As New Timer With {.Interval = 200, .Enabled = True}
@@ -122,10 +86,10 @@ Public Class GameServerTests
 		Assert.Contains("Telnet login to 127.0.0.1:" & GS.TelnetPort & " failed: Password incorrect", main.txtRATLog.Text)
 		Assert.False(main.telCon.IsConnected)
 
-		main = Connect()
+		main = GS.Connect()
 		GS.Stop()
 		WaitFor(Function() Not main.telCon.IsConnected, 10)
-		StartStandIn()
+		GS.Start()
 		Server.ManualDisconnect = False
 		Server.Config.RemoteAutoConnect = True
 		Done(StatusChecks.TelnetConnection(main.telCon))
@@ -134,19 +98,19 @@ Public Class GameServerTests
 
 	<Fact>
 	Public Sub ChatGoesBothWays()
-		Dim main = Connect()
+		Dim main = GS.Connect()
 		Join(main, "Cid")
 		ShowTabOf(main.btnGameChatSend)
 		main.txtGameChatInput.Text = "hello players"
 		main.btnGameChatSend.PerformClick()
-		WaitFor(Function() Said("'Server': hello players"), 10)
+		WaitFor(Function() GS.Said("'Server': hello players"), 10)
 		GS.Type("chat Cid hi there")
 		WaitFor(Function() main.txtGameChat.Text.Contains("Cid: hi there"), 10)
 	End Sub
 
 	<Fact>
 	Public Sub PlayersGridIsFilledFromTheWebApiAndKeptInTheDB()
-		Dim main = Connect()
+		Dim main = GS.Connect()
 		Join(main, "Dee")
 		Assert.Equal("Online", Scalar("SELECT status FROM players WHERE player_name='Dee'"))
 
@@ -162,7 +126,7 @@ Public Class GameServerTests
 
 	<Fact>
 	Public Sub PlayerListShowsOnlineOfflineOrAllPagesAndKeepsItsLayout()
-		Dim main = Connect()
+		Dim main = GS.Connect()
 		Dim listTimer = timers.RATInternalTimers("RATPLAYERLIST")
 		listTimer.Interval = 500
 		Join(main, "Fay")
@@ -190,7 +154,7 @@ Public Class GameServerTests
 
 	<Fact>
 	Public Sub KickFromThePlayerMenuAsksTheReasonAndTheStandInRemovesThePlayer()
-		Dim main = Connect()
+		Dim main = GS.Connect()
 		Join(main, "Ike")
 		Dim user As New Timer With {.Interval = 100, .Enabled = True}
 		AddHandler user.Tick, Sub()
@@ -201,12 +165,12 @@ Public Class GameServerTests
 							  End Sub
 		main.ctxPlayerListKickPlayer.PerformClick()
 		user.Stop()
-		WaitFor(Function() Said("('Ike') kicked by 'SERVER', reason: ""afk"""), 10)
+		WaitFor(Function() GS.Said("('Ike') kicked by 'SERVER', reason: ""afk"""), 10)
 	End Sub
 
 	<Fact>
 	Public Sub PingCheckStatsAndPositionLogsFollowThePlayerList()
-		Dim main = Connect()
+		Dim main = GS.Connect()
 		Dim attrs = {"ping_enabled", "ping_max_value", "ping_max_failures", "rat_player_positions_csv_enabled"}
 		Dim before = attrs.Select(Function(a) modGroups.GetGroupAttr("DEFAULT", a)).ToList
 		For i = 0 To 3
@@ -215,12 +179,12 @@ Public Class GameServerTests
 		SetEvents({"Player Failed Ping Check", "", "say slow {player_name}"})
 		Try
 			GS.Type("join Hal 400")
-			WaitFor(Function() Said("slow Hal"), 15)
+			WaitFor(Function() GS.Said("slow Hal"), 15)
 			WaitFor(Function() Directory.GetFiles(GetRATDataFolder() & "\logs", "*_playerpositions_*.csv").Any(Function(f) File.ReadAllText(f).Contains(",Hal,")), 10)
 
 			GS.Type("level Hal 30")
-			WaitFor(Function() Said("made level 30"), 10)
-			Await(Players.GetWDPlayers())
+			WaitFor(Function() GS.Said("made level 30"), 10)
+			Done(Players.GetWDPlayers())
 			Dim statsTimer = timers.RATInternalTimers("RATPLAYERSTATS")
 			statsTimer.Interval = 500
 			WaitFor(Function() gVars.GetGlobalVar("top_level_1_name") = "Hal", 15)
@@ -233,12 +197,17 @@ Public Class GameServerTests
 		End Try
 	End Sub
 
-	<Fact>
-	Public Sub ImportsFillBuffsEntitiesItemsAndConsoleCommands()
-		Dim main = Connect()
+	''' <summary>The stand-in's buffs and entities, imported into the DB.</summary>
+	Private Shared Sub ImportBuffsAndEntities()
 		Buffs.importBuffs()
 		modEntities.importEntities()
 		WaitFor(Function() Scalar("SELECT COUNT(*) FROM buffs") = "5" AndAlso Scalar("SELECT COUNT(*) FROM entities") = "8", 20)
+	End Sub
+
+	<Fact>
+	Public Sub ImportsFillBuffsEntitiesItemsAndConsoleCommands()
+		Dim main = GS.Connect()
+		ImportBuffsAndEntities()
 
 		Server.Config.ServerPath = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../stubs/GameServer/install"))
 		modItems.importItems()
@@ -251,39 +220,37 @@ Public Class GameServerTests
 
 	<Fact>
 	Public Sub PlayerActionsAndTheBanDialogAreCarriedOutByTheStandIn()
-		Dim main = Connect()
-		Buffs.importBuffs()
-		modEntities.importEntities()
-		WaitFor(Function() Scalar("SELECT COUNT(*) FROM buffs") = "5" AndAlso Scalar("SELECT COUNT(*) FROM entities") = "8", 20)
+		Dim main = GS.Connect()
+		ImportBuffsAndEntities()
 		Buffs.DisplayBuffs(main)
 		modEntities.DisplayEntities(main)
 		Join(main, "Eve")
 
 		main.ctxPlayerListKillPlayer.PerformClick()
-		WaitFor(Function() Said("Player 'Eve' died"), 10)
+		WaitFor(Function() GS.Said("Player 'Eve' died"), 10)
 		main.cbPlayersBuffList.SelectedIndex = 0
 		main.cbPlayersMenuBuffAdd.PerformClick()
-		WaitFor(Function() Said("given to player Eve"), 10)
+		WaitFor(Function() GS.Said("given to player Eve"), 10)
 		main.cbPlayersMenuBuffRemove.PerformClick()
-		WaitFor(Function() Said("removed from player Eve"), 10)
+		WaitFor(Function() GS.Said("removed from player Eve"), 10)
 		main.cbPlayersEntityList.SelectedIndex = 0
 		main.cbPlayersMenuSpawnEntity.PerformClick()
 		main.cbPlayersMenuSpawnScouts.PerformClick()
-		WaitFor(Function() Said("Spawned zombieScreamer near Eve"), 10)
+		WaitFor(Function() GS.Said("Spawned zombieScreamer near Eve"), 10)
 		main.cbPlayerKillAllZombies.PerformClick()
-		WaitFor(Function() Said("Killed 2 entities."), 10)
+		WaitFor(Function() GS.Said("Killed 2 entities."), 10)
 
 		Dim ban = My.MyProject.Forms.FrmAddBan
 		ban.Show()
 		ban.txtReason.Text = "griefing"
 		ban.btnBan.PerformClick()
-		WaitFor(Function() Said("banned by 'SERVER' for 1 days, reason: ""griefing""") AndAlso Said("Player kicked: " & main.GetSelectedPlayer.Info.CrossID), 10)
+		WaitFor(Function() GS.Said("banned by 'SERVER' for 1 days, reason: ""griefing""") AndAlso GS.Said("Player kicked: " & main.GetSelectedPlayer.Info.CrossID), 10)
 		ban.Close()
 	End Sub
 
 	<Fact>
 	Public Sub PlayerMenuTeleportsUnbansSetsTheAdminLevelCopiesACellAndDeletesRatData()
-		Dim main = Connect()
+		Dim main = GS.Connect()
 		Join(main, "Jan")
 		Join(main, "Kim")
 		' The teleport list leaves out the player who was selected when it was built.
@@ -291,17 +258,17 @@ Public Class GameServerTests
 		Dim mover = If(target.Text = "Jan", "Kim", "Jan")
 		main.gridPlayers.CurrentRow = Row(main, mover)
 		target.PerformClick()
-		WaitFor(Function() Said($"Teleported {mover} to"), 10)
+		WaitFor(Function() GS.Said($"Teleported {mover} to"), 10)
 
 		Dim jan = Players.GetPlayer("Jan")
 		EditCell(main.gridPlayers, Row(main, "Jan"), "adminLevel", "100")
-		WaitFor(Function() Said($"{jan.Info.CrossID} added to the admin list with permission level 100"), 10)
+		WaitFor(Function() GS.Said($"{jan.Info.CrossID} added to the admin list with permission level 100"), 10)
 		Assert.Equal("100", Scalar("SELECT admin_level FROM players WHERE player_name = 'Jan'"))
 
 		Server.Send($"ban add {jan.Info.CrossID} 1 day test")
 		main.gridPlayers.CurrentRow = Row(main, "Jan")
 		Answering(DialogResult.Yes, AddressOf main.ctxPlayerListUnBan.PerformClick)
-		WaitFor(Function() Said($"Player '{jan.Info.CrossID}' unbanned by 'SERVER'"), 10)
+		WaitFor(Function() GS.Said($"Player '{jan.Info.CrossID}' unbanned by 'SERVER'"), 10)
 
 		' Copy takes the cell the user last clicked.
 		Dim cell As New DataGridViewCellEventArgs(main.gridPlayers.Columns("ip").Index, Row(main, "Jan").Index)
@@ -316,7 +283,7 @@ Public Class GameServerTests
 
 	<Fact>
 	Public Sub WebTokenIsMadeAgainFromTheStatusBarAndClearedFromTheToolsMenu()
-		Dim main = Connect()
+		Dim main = GS.Connect()
 		' The timers that ask the web API wait meanwhile: a request between the old token's removal
 		' and the new one's arrival is refused, and a refusal pauses the web API for a minute.
 		Dim asking = {"RATGAMETIME", "RATPLAYERLIST"}.Select(Function(t) timers.RATInternalTimers(t)).Where(Function(t) t.Enabled).ToList
@@ -326,14 +293,14 @@ Public Class GameServerTests
 			Dim first = token()
 			Assert.Equal({"Reset WebAPI Token"}, Answering(DialogResult.Yes, AddressOf main.lblSBWebAPI.PerformClick))
 			Assert.NotEqual(first, token())
-			WaitFor(Function() Said("webtokens add RAT_WEBAPI_USER_7D2DRAT " & token()), 10)
+			WaitFor(Function() GS.Said("webtokens add RAT_WEBAPI_USER_7D2DRAT " & token()), 10)
 
 			Dim second = token()
 			Answering(DialogResult.OK, AddressOf main.menuToolsClearWebtoken.PerformClick)
 			Assert.NotEqual(second, token())
-			WaitFor(Function() Said("webtokens add RAT_WEBAPI_USER_7D2DRAT " & token()), 10)
+			WaitFor(Function() GS.Said("webtokens add RAT_WEBAPI_USER_7D2DRAT " & token()), 10)
 			Dim time = WD.GetTimeAndBloodmoon()
-			Await(time)
+			Done(time)
 			Assert.Contains("gameTime", time.Result)
 		Finally
 			asking.ForEach(Sub(t) t.Start())
@@ -342,7 +309,7 @@ Public Class GameServerTests
 
 	<Fact>
 	Public Sub GameTimeIsShownAndSetWithTheGameTimeDialog()
-		Dim main = Connect()
+		Dim main = GS.Connect()
 		Dim readTime = Sub()
 						   Dim t = WD.GetTimeAndBloodmoon()
 						   Done(t)
@@ -356,7 +323,7 @@ Public Class GameServerTests
 		dialog.rdoPM.IsChecked = True
 		dialog.nudMinute.Value = 30
 		dialog.btnSetTime.PerformClick()
-		WaitFor(Function() Said("Set time to Day 3, 14:30"), 10)
+		WaitFor(Function() GS.Said("Set time to Day 3, 14:30"), 10)
 		readTime()
 		Assert.Contains("Day 3, 14:3", main.lblGameTime.Text)
 	End Sub

@@ -151,6 +151,30 @@ Friend Class StandIn
 		Return True
 	End Function
 
+	''' <summary>The program connected to the stand-in from its toolbar, with a web token made over telnet.</summary>
+	Friend Function Connect() As frmMain
+		Dim main = StartProgram()
+		' The program's awaits go back to its UI thread, as they do in the program; xunit swaps the context per test.
+		Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext)
+		Start()
+		Server.Config.RemoteHost = "127.0.0.1"
+		Server.Config.RemotePort = TelnetPort
+		Server.Config.RemotePassword = "secret"
+		Server.Config.WDPort = WebPort
+		' The test makes the token, as the program's timer does after a refused request: one made on
+		' connecting (the setting's default) can reach the server after the first web request, and a
+		' refusal pauses the web requests for a minute.
+		My.Settings.ResetWebTokenOnConnect = False : Server.Config.ResetWebtokenOnConnect = False
+		If main.telCon.IsConnected AndAlso main.telCon.Port <> TelnetPort.ToString Then main.cbServerConnection.PerformClick()
+		If Not main.telCon.IsConnected Then
+			main.cbServerConnection.PerformClick()
+			WaitFor(Function() main.telCon.IsConnected, 20)
+			timers.WebTokenReset(Nothing, Nothing)
+			WaitFor(Function() Said($"secret={GetGroupAttr("DEFAULT", "WebTokenAdminToken")} added"), 10)
+		End If
+		Return main
+	End Function
+
 	Friend Function Said(text As String) As Boolean
 		SyncLock Printed
 			Return Printed.ToString.Contains(text)

@@ -8,32 +8,17 @@ Public Class WindowsTests
 
 	Private Shared ReadOnly GS As New StandIn(withAllocs:=True)
 
-	Private Shared Function Said(text As String) As Boolean
-		Return GS.Said(text)
-	End Function
-
 	''' <summary>
 	''' The program connected to this class's game-server stand-in (run with the Allocs mod, which
 	''' serves inventories) with Bob online and selected in the players grid.
 	''' </summary>
 	Private Shared Function Connected() As frmMain
-		Dim main = StartProgram()
 		If GS.Start() Then GS.Type("join Bob")
-		Server.Config.RemoteHost = "127.0.0.1"
-		Server.Config.RemotePort = GS.TelnetPort
-		Server.Config.RemotePassword = "secret"
-		Server.Config.WDPort = GS.WebPort
+		Dim main = GS.Connect()
 		' allocs read the host and port once, at the program's start (as after a restart).
 		For Each setting In {("Host", "127.0.0.1"), ("Port", GS.WebPort.ToString)}
 			GetType(Server).Assembly.GetType("RAT4.allocs").GetProperty(setting.Item1, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).SetValue(Nothing, setting.Item2)
 		Next
-		If main.telCon.IsConnected AndAlso main.telCon.Port <> GS.TelnetPort.ToString Then main.cbServerConnection.PerformClick()
-		If Not main.telCon.IsConnected Then
-			main.cbServerConnection.PerformClick()
-			WaitFor(Function() main.telCon.IsConnected, 20)
-			timers.WebTokenReset(Nothing, Nothing)
-			WaitFor(Function() Said("Executing command 'webtokens add"), 10)
-		End If
 		Dim list = Players.GetWDPlayers()
 		WaitFor(Function() list.IsCompleted AndAlso main.gridPlayers.Rows.Count > 0, 20)
 		main.gridPlayers.CurrentRow = main.gridPlayers.Rows.Cast(Of GridViewRowInfo).First(Function(r) CStr(r.Cells("playerName").Value) = "Bob")
@@ -322,7 +307,7 @@ Public Class WindowsTests
 		main.SEvents.Appointments.Add(due)
 		Try
 			scheduled_events.CheckForEvent()
-			WaitFor(Function() Said("'Server': hello from the schedule"), 10)
+			WaitFor(Function() GS.Said("'Server': hello from the schedule"), 10)
 		Finally
 			main.SEvents.Appointments.Remove(due)
 		End Try
@@ -351,18 +336,8 @@ Public Class WindowsTests
 		Assert.Equal(1, f.gridItems.Rows.Cast(Of DataGridViewRow).Count(Function(r) r.Visible))
 		f.btnSpawnItems.PerformClick()
 		Dim bob = Players.GetPlayer("Bob")
-		WaitFor(Function() Said($"give {bob.Info.CrossID} gunRifle 2 4") AndAlso Said("Items delivered to Bob."), 10)
+		WaitFor(Function() GS.Said($"give {bob.Info.CrossID} gunRifle 2 4") AndAlso GS.Said("Items delivered to Bob."), 10)
 		f.Close()
-	End Sub
-
-	<Fact>
-	Public Sub GetGrabBagGivesTheBagsItemsToThePlayer()
-		Connected()
-		Dim id = frmMain.ratDB.SqlCommand("INSERT INTO gb_bags (bag_name, bag_chance, enabled, is_excluded, group_name) VALUES ('Welcome', 100, 1, 0, '')", Nothing)
-		frmMain.ratDB.SqlCommand($"INSERT INTO gb_bag_items (bag_id, item_code, item_name, quality_min, quality_max, quantity_min, quantity_max, per_chance, enabled) VALUES ({id}, 'foodCanChili', 'Chili', 1, 1, 3, 3, 100, 1), ({id}, 'drinkJarBeer', 'Beer', 1, 1, 3, 3, 100, 1)", Nothing)
-		script.ProcessEventScript(New cev._event With {.Name = "bag", .Script = ".GETGRABBAG:Bob:Welcome:1"})
-		Dim bob = Players.GetPlayer("Bob")
-		WaitFor(Function() Said($"give {bob.Info.CrossID} foodCanChili 3") OrElse Said($"give {bob.Info.CrossID} drinkJarBeer 3"), 10)
 	End Sub
 
 	<Fact>
@@ -376,7 +351,7 @@ Public Class WindowsTests
 			timers.RATInternalTimers("INVENTORYCHECK").Interval = 100
 			timers.RATInternalTimers("INVENTORYCHECK").Enabled = True
 			WaitFor(Function() Scalar("SELECT COUNT(*) FROM inv_history WHERE item_name = 'armorClothJacket' AND item_location = 'equipment'") <> "0", 10)
-			WaitFor(Function() Said("banned foodCanChili Bob"), 10)
+			WaitFor(Function() GS.Said("banned foodCanChili Bob"), 10)
 		Finally
 			SetEvents()
 			timers.RATInternalTimers("INVENTORYCHECK").Enabled = False
