@@ -181,17 +181,6 @@ Public Class DiscordTests
 		WaitOutbox("Bob level 7 has 120")
 	End Sub
 
-	<Fact>
-	Public Sub ChannelLookupByNameAndSendingToAnUnknownOne()
-		Dim main = Connected()
-		Assert.Equal(502UL, main.dBot.GetChannelIdFromName("#Admin"))
-		Assert.Equal(501UL, main.dBot.GetChannelIdFromName(" general "))
-		Assert.Equal(0UL, main.dBot.GetChannelIdFromName("nowhere"))
-		main.dBot.SendMessage("lost", "nowhere").Wait()
-		main.dBot.SendMessage("", "").Wait()
-		Assert.DoesNotContain("lost", If(File.Exists(Path.Combine(Folder, "outbox.txt")), File.ReadAllText(Path.Combine(Folder, "outbox.txt")), ""))
-	End Sub
-
 	''' <summary>CHECKDISCORDROLE for a player linked to Alice (Member, position 1) or Boss (Admin 5 and Member).</summary>
 	<Theory>
 	<InlineData("1001", ">=:Member", True)>

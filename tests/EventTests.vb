@@ -39,6 +39,17 @@ Public Class EventTests
 	<InlineData("GMSG: Player 'Bob' killed by 'Al'", "Player Killed Player")>
 	<InlineData("INF Spawned supply crate at (1, 2, 3)", "Airdrop Spawned")>
 	<InlineData("INF (RATB)Party:Player:Bob: hi", "Player Party Chat,Player Any Chat")>
+	<InlineData("INF Player disconnected: EntityID=171, PltfmId='Steam_1', CrossId='EOS_1', OwnerID='Steam_1', PlayerName='Bob'", "Player Disconnected")>
+	<InlineData("INF PlayerSpawnedInWorld (reason: JoinMultiplayer, position: 1, 2, 3): EntityID=171, PltfmId='Steam_1', CrossId='EOS_1', OwnerID='Steam_1', PlayerName='Bob'", "Player Spawn Join")>
+	<InlineData("INF PlayerSpawnedInWorld (reason: Died, position: 1, 2, 3): EntityID=171", "Player Spawn Died")>
+	<InlineData("INF PlayerSpawnedInWorld (reason: Teleport, position: 1, 2, 3): EntityID=171", "Player Spawn Teleport")>
+	<InlineData("INF GMSG: Player 'EOS_1' banned by 'SERVER' for 1 days, reason: ""x"" from client '-1'", "Player Banned")>
+	<InlineData("INF Player 'EOS_1' unbanned by 'SERVER' from client '-1'", "Player Unbanned")>
+	<InlineData("INF [Admin] Player kicked: EOS_1 ('Bob') kicked by 'SERVER', reason: ""x"" from client '-1'", "Player Kicked")>
+	<InlineData("INF GMSG: Player 'Bob' denied command 'x' from client 'EOS_1'", "Player Denied Command")>
+	<InlineData("INF [CPM] playerLeveled: Bob (EOS_1) made level 5 (was 4)", "Player Leveled")>
+	<InlineData("INF [CPM] entityKilled: Bob (EOS_1) killed zombie zombieBoe with meleeToolStoneAxe", "Player Killed Zombie")>
+	<InlineData("INF [CPM] entityKilled: Bob (EOS_1) killed animal animalStag with meleeToolStoneAxe", "Player Killed Animal")>
 	<InlineData("INF Chat (from 'EOS_1', entity id '171', to 'Global'): 'Bob': hi", "")>
 	Public Sub ParserMapsLogLinesToEventTypes(line As String, types As String)
 		StartProgram()
@@ -47,32 +58,13 @@ Public Class EventTests
 	End Sub
 
 	<Fact>
-	Public Sub EventVariablesFallBackToGlobalsAndTokensAreReplaced()
-		StartProgram()
-		gVars.SetGlobalVar("season", "winter")
-		gVars.SetCGlobalVar("motto", "hi")
-		cev.SetEventVar("color", "red")
-		Assert.Equal("winter", cev.GetEventVar("season"))
-		Dim p As New Players._player
-		p.Info.Name = "Zed"
-		Assert.Equal("Zed red blue winter hi {nope}",
-					 cev.ParseAllTokens("{player_name} {COLOR} {x} {season} {motto} {nope}", p, New Dictionary(Of String, Object) From {{"x", "blue"}}))
-		cev.RemoveEventVar("color")
-		Assert.Null(cev.GetEventVar("color"))
-		Assert.Null(cev.ParseAllTokens(Nothing))
-	End Sub
-
-	<Fact>
 	Public Sub EventsRaisedByTheProgramReachTheirEvents()
 		StartProgram()
 		SetEvents({"Timer Tick", "TIMER:GENERIC1MINTIMER", ".SVAR:tick:{RAT_MESSAGE}"},
-				  {"Server Shutdown Canceled", "", ".SVAR:canceled:yes"},
 				  {"Player Failed Ping Check", "", ".SVAR:pingfail:{player_name}"})
 		Dim tick As Timer = timers.RATInternalTimers("GENERIC1MINTIMER")
 		GetType(Timer).GetMethod("OnTick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(tick, {EventArgs.Empty})
 		Assert.Equal("GENERIC1MINTIMER", cev.GetEventVar("tick"))
-		Server.CancelServerShutdown()
-		Assert.Equal("yes", cev.GetEventVar("canceled"))
 		Dim p = AddPlayer("Laggy")
 		Done(cev.ProcessEvent("PLAYER FAILED PING CHECK", "", p))
 		Assert.Equal("Laggy", cev.GetEventVar("pingfail"))

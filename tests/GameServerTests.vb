@@ -328,33 +328,6 @@ Public Class GameServerTests
 		Assert.Contains("Day 3, 14:3", main.lblGameTime.Text)
 	End Sub
 
-	<Fact>
-	Public Sub ParserMapsEachLogLineToItsEventType()
-		StartProgram()
-		For Each c In {({"2026-01-01T10:00:00 1.0 INF Player connected, entityid=171, name=Bob, steamid=Steam_1, crossid=EOS_1, ip=203.0.113.1", "Player Connected"}),
-				({"INF RequestToEnterGame: Bob/Steam_1", "Player Connecting"}),
-				({"INF Server: Player Bob joined the game", "Player New Connected"}),
-				({"INF Player disconnected: EntityID=171, PltfmId='Steam_1', CrossId='EOS_1', OwnerID='Steam_1', PlayerName='Bob'", "Player Disconnected"}),
-				({"INF PlayerSpawnedInWorld (reason: JoinMultiplayer, position: 1, 2, 3): EntityID=171, PltfmId='Steam_1', CrossId='EOS_1', OwnerID='Steam_1', PlayerName='Bob'", "Player Spawn Join"}),
-				({"INF PlayerSpawnedInWorld (reason: Died, position: 1, 2, 3): EntityID=171", "Player Spawn Died"}),
-				({"INF PlayerSpawnedInWorld (reason: Teleport, position: 1, 2, 3): EntityID=171", "Player Spawn Teleport"}),
-				({"INF GMSG: Player 'Bob' died", "Player Died"}),
-				({"INF GMSG: Player 'Ann' killed by 'Bob'", "Player Killed Player"}),
-				({"INF GMSG: Player 'EOS_1' banned by 'SERVER' for 1 days, reason: ""x"" from client '-1'", "Player Banned"}),
-				({"INF Player 'EOS_1' unbanned by 'SERVER' from client '-1'", "Player Unbanned"}),
-				({"INF [Admin] Player kicked: EOS_1 ('Bob') kicked by 'SERVER', reason: ""x"" from client '-1'", "Player Kicked"}),
-				({"INF GMSG: Player 'Bob' denied command 'x' from client 'EOS_1'", "Player Denied Command"}),
-				({"INF Spawned supply crate at (19431, 47, 22892)", "Airdrop Spawned"}),
-				({"INF [CPM] playerLeveled: Bob (EOS_1) made level 5 (was 4)", "Player Leveled"}),
-				({"INF [CPM] entityKilled: Bob (EOS_1) killed zombie zombieBoe with meleeToolStoneAxe", "Player Killed Zombie"}),
-				({"INF [CPM] entityKilled: Bob (EOS_1) killed animal animalStag with meleeToolStoneAxe", "Player Killed Animal"}),
-				({"INF (RATB)Global:Player:Bob: hi", "Player Public Chat"})}
-			Dim parse = GS_Parser.ParseMessage(c(0))
-			WaitFor(Function() parse.IsCompleted, 10)
-			Assert.Contains(c(1), CType(parse.Result("TYPES"), List(Of String)))
-		Next
-	End Sub
-
 End Class
 
 ''' <summary>Stops the stand-in when the tests of GameServerTests are done.</summary>

@@ -189,9 +189,11 @@ Public Class LocalServerTests
 	Public Sub CancelStopsTheCountdownAndRestartBringsTheServerBack()
 		NewServer()
 		StartAndConnect()
+		SetEvents({"Server Shutdown Canceled", "", ".SVAR:canceled:yes"})
 		Server.BeginServerShutdownCountDown(5, 10, True)
-		Server.CancelServerShutdown()
-		WaitFor(Function() Not Server.ServerCountDownInProgress, 10)
+		script.ProcessEventScript(New cev._event With {.Name = "cancel", .Script = ".CANCELSHUTDOWN"})
+		WaitFor(Function() Not Server.ServerCountDownInProgress AndAlso CStr(cev.GetEventVar("canceled")) = "yes", 10)
+		SetEvents()
 		Assert.False(timers.RATInternalTimers("RATSERVERSHUTDOWNMINUTES").Enabled)
 		Assert.True(Server.IsRunning())
 		Dim firstId As String = Server.Config.Current.ProcessId

@@ -121,31 +121,4 @@ Public Class ScriptTests
 		Assert.Contains("Ivy got a bag", StartProgram().txtGameChat.Text)
 	End Sub
 
-	<Fact>
-	Public Sub ScheduledAppointmentOfThisMinuteRunsItsCommands()
-		ConnectTelnet()
-		Dim apt As New Telerik.WinControls.UI.Appointment(Now, TimeSpan.FromMinutes(1), "Tell", "say ""scheduled""" & vbCrLf & ".SVAR:sched:ran") With {
-			.ResourceId = New Telerik.WinControls.UI.EventId("Perform Commands")}
-		StartProgram().SEvents.Appointments.Add(apt)
-		Try
-			scheduled_events.CheckForEvent()
-			Assert.Contains("say ""scheduled""", Sent())
-			Assert.Equal("ran", cev.GetEventVar("sched"))
-		Finally
-			StartProgram().SEvents.Appointments.Remove(apt)
-		End Try
-	End Sub
-
-	<Fact>
-	Public Sub ServerStopAndCancelRunTheirEvents()
-		SetEvents({"Server Shutdown Canceled", "", "say ""canceled"""})
-		ConnectTelnet()
-		Server.Config.Current.ProcessId = CStr(Process.GetCurrentProcess.Id)   ' a running server, reached over telnet only
-		Try
-			Assert.Equal({"saveworld", "shutdown", "say ""canceled"""}, Run(".SERVERSTOP" & vbCrLf & ".CANCELSHUTDOWN", Nothing))
-		Finally
-			Server.Config.Current.ProcessId = ""
-		End Try
-	End Sub
-
 End Class

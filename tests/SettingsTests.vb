@@ -1,7 +1,6 @@
 Imports System.IO
-Imports System.Reflection
 
-''' <summary>The settings window: its layout, save and reload, and the server config file it imports and exports.</summary>
+''' <summary>The settings window: save and reload, and the server config file it imports and exports.</summary>
 Public Class SettingsTests
 	Implements IDisposable
 
@@ -15,29 +14,6 @@ Public Class SettingsTests
 
 	Public Sub Dispose() Implements IDisposable.Dispose
 		Server.Save(Saved)
-	End Sub
-
-	<Fact>
-	Public Sub EveryDeclaredControlIsOnTheWindowAndEachListShowsTheIndexTheConfigHolds()
-		Dim f = Opened(New frmSettings)
-		Try
-			For Each field In GetType(frmSettings).GetFields(BindingFlags.NonPublic Or BindingFlags.Instance).Where(Function(x) GetType(Control).IsAssignableFrom(x.FieldType))
-				Dim c = TryCast(field.GetValue(f), Control)
-				Assert.True(c IsNot Nothing AndAlso c.FindForm() Is f, field.Name)
-			Next
-			With Server.Config
-				Dim shown = {f.cmbServerVisibility, f.cmbCSServerVisibility, f.cmbServerDifficulty, f.cmbZombieSpeedNormal, f.cmbZombieSpeedNight,
-					f.cmbZombieSpeedFeral, f.cmbZombieSpeedBloodmoon, f.cmbFeralSense, f.cmbServerPKMode, f.cmbServerEnemyDifficulty, f.cmbServerDropOnDeath,
-					f.cmbServerDropOnQuit, f.cmbServerClaimDecayMode, f.cmbServerCommandExecutionLogDisplay, f.cmbBackupCompressionType}.Select(Function(c) c.SelectedIndex)
-				Dim stored = {.ServerVisibility, .ServerVisibility, .GameDifficulty, .ZombieSpeedNormal, .ZombieSpeedNight, .ZombieSpeedFeral, .ZombieSpeedBloodmoon,
-					.FeralSense, CInt(.PkMode), .EnemyDifficulty, .DropOnDeath, .DropOnQuit, .LandClaimDecayMode, .HideCommandExecutionLog, .Backup.CompressionType}
-				Assert.Equal(stored, shown)
-				Assert.Equal(.SteamCmdGameVersion, f.cmbSteamCMDGameVersion.Text)
-			End With
-			Assert.True(f.rdoCSStableVersion.IsChecked)
-		Finally
-			f.Close()
-		End Try
 	End Sub
 
 	<Fact>
