@@ -83,15 +83,15 @@ Public Class LocalServerTests
 		Dim srv = NewServer()
 		Assert.True(File.Exists(Path.Combine(srv, "7DaysToDieServer.exe")))
 		Assert.Equal("1001", Server.GetCurrentGameVersion(srv))
-		Dim acf As String = Path.Combine(srv, "steamapps", "appmanifest_294420.acf")
-		Dim installed As Date = File.GetLastWriteTimeUtc(acf)
+		' Each install first backs up serverconfig.xml, under a name of its second.
+		Dim backups = Function() Directory.GetFiles(srv, "serverconfig.xml_*")
 		Server.CheckForGameUpdate(srv, Nothing, "Release", Steam, False)
-		Assert.Equal(installed, File.GetLastWriteTimeUtc(acf))
+		Assert.Empty(backups())
 		File.WriteAllText(Path.Combine(Steam, "branches.txt"), "public 1005" & vbLf & "latest_experimental 1009" & vbLf)
 		Server.CheckForGameUpdate(srv, Nothing, "Release", Steam, False)
 		Assert.Equal("1005", Server.GetCurrentGameVersion(srv))
+		File.Delete(backups().Single) ' the next install may fall in the same second
 		Server.Config.SteamCmdGameVersion = "Latest Experimental"
-		Threading.Thread.Sleep(1100) ' the serverconfig.xml backup is named to the second
 		Assert.True(Server.Install(srv, False, "", Steam))
 		Assert.Equal("1009", Server.GetCurrentGameVersion(srv))
 		Assert.Equal("0", Server.GetCurrentGameVersion(Work))
