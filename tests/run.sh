@@ -21,11 +21,8 @@ run() {
     sh -c 'openbox >/dev/null 2>&1 & exec mono "$@"' - "$out/xunit.console.exe" "$out/App.Tests.dll" -noappdomain -parallel none "$@" 2>&1 | tee "$log" || true
   grep -q "Errors: 0, Failed: 0," "$log"
 }
-# A group that fails or hangs is run once more, and its second run decides: a run of the window
-# tests has been seen to hang once under load, and never when run again.
-group() { run "$@" || { echo "== running the group again: $*"; run "$@"; }; }
 if [ $# -gt 0 ]; then run "$@"; exit; fi
-group -noclass GameServerTests -noclass WindowsTests -noclass ConditionTests
-group -class ConditionTests
-group -class GameServerTests
-group -class WindowsTests
+run -noclass GameServerTests -noclass WindowsTests -noclass ConditionTests
+run -class ConditionTests
+run -class GameServerTests
+run -class WindowsTests
