@@ -9,7 +9,7 @@ Public Class ConditionTests
 	End Sub
 
 	''' <summary>True when the conditionals let the event of the player run, for this chat text or event content.</summary>
-	Private Function Passes(conds As String, Optional chat As String = Nothing, Optional content As String = "",
+	Friend Shared Function Passes(conds As String, Optional chat As String = Nothing, Optional content As String = "",
 							Optional p As Players._player = Nothing) As Boolean
 		If chat Is Nothing Then cev.RemoveEventVar("chat_content") Else cev.SetEventVar("chat_content", chat)
 		Dim ev As New cev._event With {.Name = "T cond", .Parameters = conds, .EventContent = content, .PlayerInfo = If(p, AddPlayer("Kim"))}

@@ -193,8 +193,7 @@ Public Class DiscordTests
 		Connected()
 		Dim p = AddPlayer("Rolf", online:=True)
 		p.Info.DiscordLinkAccount = discordId
-		Dim ev As New cev._event With {.Parameters = "CHECKDISCORDROLE:" & test, .PlayerInfo = p, .InitiatedBy = "Rolf"}
-		Assert.Equal(passes, Not Done(conditionals.StartProcess(ev)).Result)
+		Assert.Equal(passes, ConditionTests.Passes("CHECKDISCORDROLE:" & test, p:=p))
 	End Sub
 
 	<Fact>
