@@ -36,10 +36,6 @@ Public Class LocalServerTests
 	''' <summary>The built SteamCMD stand-in, with its depot and branches.txt.</summary>
 	Friend Shared ReadOnly SteamCmdBuild As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../stubs/SteamCMD/bin/Debug/net48"))
 
-	Friend Shared Sub Done(t As Task)
-		WaitFor(Function() t Is Nothing OrElse t.IsCompleted, 30)
-	End Sub
-
 	''' <summary>
 	''' A server installed through a copy of the SteamCMD stand-in (its branches.txt is the test's to
 	''' edit), set up as the local server on free ports.
@@ -74,9 +70,7 @@ Public Class LocalServerTests
 	End Function
 
 	Private Shared Sub Connect()
-		Dim connecting As Task(Of Boolean) = Server.Connect(Main.telCon)
-		Done(connecting)
-		Assert.True(connecting.Result)
+		Assert.True(Done(Server.Connect(Main.telCon)).Result)
 	End Sub
 
 	Private Sub StartAndConnect()
@@ -89,15 +83,15 @@ Public Class LocalServerTests
 		Dim srv = NewServer()
 		Assert.True(File.Exists(Path.Combine(srv, "7DaysToDieServer.exe")))
 		Assert.Equal("1001", Server.GetCurrentGameVersion(srv))
-		Dim acf As String = Path.Combine(srv, "steamapps", "appmanifest_294420.acf")
-		Dim installed As Date = File.GetLastWriteTimeUtc(acf)
+		' Each install first backs up serverconfig.xml, under a name of its second.
+		Dim backups = Function() Directory.GetFiles(srv, "serverconfig.xml_*")
 		Server.CheckForGameUpdate(srv, Nothing, "Release", Steam, False)
-		Assert.Equal(installed, File.GetLastWriteTimeUtc(acf))
+		Assert.Empty(backups())
 		File.WriteAllText(Path.Combine(Steam, "branches.txt"), "public 1005" & vbLf & "latest_experimental 1009" & vbLf)
 		Server.CheckForGameUpdate(srv, Nothing, "Release", Steam, False)
 		Assert.Equal("1005", Server.GetCurrentGameVersion(srv))
+		File.Delete(backups().Single) ' the next install may fall in the same second
 		Server.Config.SteamCmdGameVersion = "Latest Experimental"
-		Threading.Thread.Sleep(1100) ' the serverconfig.xml backup is named to the second
 		Assert.True(Server.Install(srv, False, "", Steam))
 		Assert.Equal("1009", Server.GetCurrentGameVersion(srv))
 		Assert.Equal("0", Server.GetCurrentGameVersion(Work))
@@ -194,9 +188,11 @@ Public Class LocalServerTests
 	Public Sub CancelStopsTheCountdownAndRestartBringsTheServerBack()
 		NewServer()
 		StartAndConnect()
+		SetEvents({"Server Shutdown Canceled", "", ".SVAR:canceled:yes"})
 		Server.BeginServerShutdownCountDown(5, 10, True)
-		Server.CancelServerShutdown()
-		WaitFor(Function() Not Server.ServerCountDownInProgress, 10)
+		script.ProcessEventScript(New cev._event With {.Name = "cancel", .Script = ".CANCELSHUTDOWN"})
+		WaitFor(Function() Not Server.ServerCountDownInProgress AndAlso CStr(cev.GetEventVar("canceled")) = "yes", 10)
+		SetEvents()
 		Assert.False(timers.RATInternalTimers("RATSERVERSHUTDOWNMINUTES").Enabled)
 		Assert.True(Server.IsRunning())
 		Dim firstId As String = Server.Config.Current.ProcessId

@@ -42,6 +42,27 @@ Friend Module TestHelpers
 		End While
 	End Sub
 
+	''' <summary>
+	''' Waits for the program's task while the UI loop runs, as its awaits come back to the UI thread
+	''' (blocking that thread with Wait or Result could hold them, and the telnet reader, for ever).
+	''' </summary>
+	Friend Function Done(Of T As Task)(run As T) As T
+		WaitFor(Function() run Is Nothing OrElse run.IsCompleted, 30)
+		Return run
+	End Function
+
+	''' <summary>A player in the DB (offline unless asked, so the player-list timer stays off; with a balance) and in Players.PlayerList.</summary>
+	Friend Function AddPlayer(name As String, Optional balance As Integer = 100, Optional group As String = "DEFAULT", Optional online As Boolean = False) As Players._player
+		StartProgram()
+		Dim p As New Players._player
+		p.Info.Name = name : p.Info.CrossID = "EOS_" & name : p.Info.SteamID = "Steam_" & name : p.Info.EntityID = CStr(name.Length)
+		p.Info.Position = "10 20 30" : p.Info.Status = If(online, "Online", "Offline") : p.Info.Currency = balance : p.Info.GroupName = group
+		p.Stats.Level = "7" : p.Stats.AdminLevel = "0"
+		Done(Players.WritePlayerToDB(p))
+		Players.GetPlayers()
+		Return Players.GetPlayer(p.Info.CrossID)
+	End Function
+
 	Friend Function Scalar(sql As String) As String
 		Dim r = frmMain.ratDB.QueryResultsNew(sql)
 		r.Read()
@@ -130,6 +151,30 @@ Friend Class StandIn
 		Proc.BeginOutputReadLine()
 		WaitFor(Function() Said("stand-in started"), 20)
 		Return True
+	End Function
+
+	''' <summary>The program connected to the stand-in from its toolbar, with a web token made over telnet.</summary>
+	Friend Function Connect() As frmMain
+		Dim main = StartProgram()
+		' The program's awaits go back to its UI thread, as they do in the program; xunit swaps the context per test.
+		Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext)
+		Start()
+		Server.Config.RemoteHost = "127.0.0.1"
+		Server.Config.RemotePort = TelnetPort
+		Server.Config.RemotePassword = "secret"
+		Server.Config.WDPort = WebPort
+		' The test makes the token, as the program's timer does after a refused request: one made on
+		' connecting (the setting's default) can reach the server after the first web request, and a
+		' refusal pauses the web requests for a minute.
+		My.Settings.ResetWebTokenOnConnect = False : Server.Config.ResetWebtokenOnConnect = False
+		If main.telCon.IsConnected AndAlso main.telCon.Port <> TelnetPort.ToString Then main.cbServerConnection.PerformClick()
+		If Not main.telCon.IsConnected Then
+			main.cbServerConnection.PerformClick()
+			WaitFor(Function() main.telCon.IsConnected, 20)
+			timers.WebTokenReset(Nothing, Nothing)
+			WaitFor(Function() Said($"secret={GetGroupAttr("DEFAULT", "WebTokenAdminToken")} added"), 10)
+		End If
+		Return main
 	End Function
 
 	Friend Function Said(text As String) As Boolean
