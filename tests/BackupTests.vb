@@ -177,17 +177,9 @@ Public Class BackupTests
 		For Each box In {form.chkRestoreGameWorld, form.chkRestoreSaveGame, form.chkRestoreServerConfigFile, form.chkRestoreCustomBatchFile, form.chkRestoreRATDB, form.chkRestoreRATSchedules, form.chkRestoreRATCooldowns}
 			box.Checked = True
 		Next
-		Dim user As New Timer With {.Interval = 50}
-		AddHandler user.Tick, Sub()
-								  For Each box In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType.Name = "MessageBoxForm").ToList
-									  box.DialogResult = DialogResult.Yes
-								  Next
-							  End Sub
-		user.Start()
 		Config.Current.ProcessId = "" ' no server of this folder runs, and the user has disconnected
 		If StartProgram().telCon.IsConnected Then StartProgram().telCon.disconnect()
-		form.btnBeginRestore.PerformClick()
-		user.Stop()
+		Answering(DialogResult.Yes, AddressOf form.btnBeginRestore.PerformClick)
 		form.Close()
 
 		Assert.EndsWith("Restore complete." & vbNewLine, form.txtRestoreLog.Text)

@@ -96,7 +96,7 @@ Public Class SettingsTests
 		Server.Config.Backup.CompressionEnabled = False
 		Dim f = Opened(My.MyProject.Forms.frmSettings) ' the window the main menu opens
 		Try
-			WindowsTests.UserDoes(f.swBackupCompressionEnabled, "OnClick")
+			UserDoes(f.swBackupCompressionEnabled, "OnClick")
 			Assert.Equal(2, f.lstBackups.Items.Count)
 			f.lstBackups.SelectedIndex = 1
 			Dim shown As String = Nothing
@@ -108,11 +108,11 @@ Public Class SettingsTests
 									  Next
 								  End Sub
 			user.Start()
-			WindowsTests.UserDoes(f.lstBackups, "OnDoubleClick")
+			UserDoes(f.lstBackups, "OnDoubleClick")
 			user.Stop()
 			Assert.Equal(f.lstBackups.Items(1).Text, shown)
 			' Under Mono, opening a web address throws (see README).
-			Dim opening = Assert.Throws(Of Reflection.TargetInvocationException)(Sub() WindowsTests.UserDoes(f.lblAllocsDownload, "OnClick"))
+			Dim opening = Assert.Throws(Of Reflection.TargetInvocationException)(Sub() UserDoes(f.lblAllocsDownload, "OnClick"))
 			Assert.IsType(Of ComponentModel.Win32Exception)(opening.InnerException)
 		Finally
 			f.Close()

@@ -95,6 +95,11 @@ Friend Module TestHelpers
 		Return seen
 	End Function
 
+	''' <summary>Raises a protected On... method, as the user's click or double click does.</summary>
+	Friend Sub UserDoes(c As Control, onMethod As String)
+		GetType(Control).GetMethod(onMethod, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
+	End Sub
+
 	''' <summary>Edits a grid cell as a user does: begin edit, type, end edit.</summary>
 	Friend Sub EditCell(grid As Telerik.WinControls.UI.RadGridView, row As DataGridViewRow, column As String, value As Object)
 		Dim cell = row.Cells(grid.Columns(column).Index)

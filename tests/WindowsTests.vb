@@ -25,11 +25,6 @@ Public Class WindowsTests
 		Return main
 	End Function
 
-	''' <summary>Raises a protected On... method, as the user's click or double click does.</summary>
-	Friend Shared Sub UserDoes(c As Control, onMethod As String)
-		GetType(Control).GetMethod(onMethod, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
-	End Sub
-
 	<Fact>
 	Public Sub GroupEditorOpensAndEditsGroupsAttributesAndTheSetGroupMenu()
 		Dim main = StartProgram()
