@@ -17,7 +17,10 @@ namespace RAT4
 	{
 		internal static async Task<Dictionary<string, string>> Restore(string filePath)
 		{
-			string sZipPath = Server.Config.Backup.OutputLocation + "/" + filePath;
+			string sZipPath = Server.Config.Backup.OutputLocation.Split(new char[]
+			{
+				','
+			})[0] + "/" + filePath;
 			Dictionary<string, string> dFeedback = new Dictionary<string, string>();
 			bool bSuccess = true;
 			ZipArchive zipArchive = ZipFile.OpenRead(sZipPath);
@@ -63,7 +66,7 @@ namespace RAT4
 				}
 				try
 				{
-					ZipFile.ExtractToDirectory(Server.Config.Backup.OutputLocation + "\\" + filePath, sPath);
+					ZipFile.ExtractToDirectory(sZipPath, sPath);
 				}
 				catch (Exception ex)
 				{
@@ -81,7 +84,7 @@ namespace RAT4
 				}
 				try
 				{
-					ZipFile.ExtractToDirectory(Server.Config.Backup.OutputLocation + "\\" + filePath, sWorldPath);
+					ZipFile.ExtractToDirectory(sZipPath, sWorldPath);
 				}
 				catch (Exception ex)
 				{
@@ -353,8 +356,12 @@ namespace RAT4
 						if (Conversions.ToBoolean(zipParams["compress"]))
 						{
 							string sTempFolder = Utils.GetRATDataFolder() + "\\tempbackup";
+							if (Directory.Exists(sTempFolder))
+							{
+								FileSystem.DeleteDirectory(sTempFolder, DeleteDirectoryOption.DeleteAllContents);
+							}
 							FileSystem.CopyDirectory(Conversions.ToString(zipParams["source"]), sTempFolder, true);
-							ZipFile.CreateFromDirectory(sTempFolder, Conversions.ToString(zipParams["destination"]), (CompressionLevel)Conversions.ToInteger(zipParams["c_level"]), false);
+							ZipFile.CreateFromDirectory(sTempFolder, Conversions.ToString(zipParams["destination"]), (CompressionLevel)Enum.Parse(typeof(CompressionLevel), zipParams["c_level"].ToString()), false);
 							FileSystem.DeleteDirectory(sTempFolder, DeleteDirectoryOption.DeleteAllContents);
 						}
 						else
