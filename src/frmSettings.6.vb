@@ -34,12 +34,12 @@ Partial Public Class frmSettings
 	End Sub
 
 	''' <summary>
-	''' Lists the backup sets in the backup folder: the zip files when backups are compressed,
+	''' Lists the backup sets in the first backup folder: the zip files when backups are compressed,
 	''' else the folders, in the order FrmRestoreFromBackup lists them.
 	''' </summary>
 	Friend Sub getBackupFiles(compressed As Boolean)
 		lstBackups.Items.Clear()
-		Dim folder As String = Server.Config.Backup.OutputLocation
+		Dim folder As String = Server.Config.Backup.OutputLocation.Split(","c)(0)
 		If folder = "" OrElse Not Directory.Exists(folder) Then Exit Sub
 		Dim sets As String() = If(compressed, Directory.GetFileSystemEntries(folder, "*.zip", SearchOption.TopDirectoryOnly), Directory.GetDirectories(folder))
 		For Each entry In sets

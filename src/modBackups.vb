@@ -293,8 +293,10 @@ Module modBackups
                     Try
                         If compress Then
                             ' The archive is built from a staged copy rather than the live folder.
-                            ' The staging folder is removed only after SaveTo succeeds.
+                            ' The staging folder is removed only after SaveTo succeeds, so one left by a
+                            ' failed run is removed before the copy.
                             Dim x = Utils.GetRATDataFolder() & "\tempbackup"
+                            If Directory.Exists(x) Then My.Computer.FileSystem.DeleteDirectory(x, Microsoft.VisualBasic.FileIO.DeleteDirectoryOption.DeleteAllContents)
                             My.Computer.FileSystem.CopyDirectory(sourceFolder, x, True)
                             Using ZipArchive As ZipArchive = ZipArchive.Create()
                                 ZipArchive.DeflateCompressionLevel = CompressionLevel.BestCompression
@@ -405,14 +407,14 @@ Module modBackups
     End Function
 
     ''' <summary>
-    ''' Restores one archive of the backup folder: a save game (it holds Region/) into the save
+    ''' Restores one archive of the first backup folder: a save game (it holds Region/) into the save
     ''' folder of the world and game named in the set name, or a game world (it holds map_info.xml)
     ''' into the generated worlds folder. The target folder is emptied first.
     ''' </summary>
     Friend Async Function Restore(ByVal filePath As String) As Task(Of Dictionary(Of String, String))
         Dim feedback As New Dictionary(Of String, String)
         Dim success As Boolean = True
-        Dim zipPath As String = Config.Backup.OutputLocation & "\" & filePath
+        Dim zipPath As String = Config.Backup.OutputLocation.Split(","c)(0) & "\" & filePath
         Dim isGameWorld As Boolean = False
         Dim isSaveGame As Boolean = False
 

@@ -74,6 +74,8 @@ Public Class BackupTests
 		settings.Show()
 		settings.pvSettingsTopNav.SelectedPage = settings.settingsLocalServerTab
 		settings.pvSettingsLeftNav.SelectedPage = settings.RadPageViewPage6 ' Backups
+		' A staging folder left behind by a backup that failed part way.
+		Directory.CreateDirectory(GetRATDataFolder() & "/tempbackup") : File.WriteAllText(GetRATDataFolder() & "/tempbackup/stale.txt", "")
 
 		settings.btnBackupNow.PerformClick()
 		WaitFor(Function() settings.btnBackupNow.Enabled, 30)
@@ -81,7 +83,9 @@ Public Class BackupTests
 
 		For Each folder In {root & "/a", root & "/b"}
 			Dim setName = SetsIn(folder).Single
-			Assert.True(File.Exists(folder & "/" & World & ".zip"))
+			Using zip = ZipArchive.Open(folder & "/" & World & ".zip")
+				Assert.Equal({"map_info.xml"}, zip.Entries.Select(Function(e) e.Key))
+			End Using
 			For Each side In {"_serverconfig.xml", "_serveradmin.xml", "rat_server_start.bat", "_7d2d_rat4.db", "_schedule.dat", "_cooldowns.dat"}
 				Assert.True(File.Exists(folder & "/" & setName & side), setName & side)
 			Next
@@ -160,6 +164,7 @@ Public Class BackupTests
 		' The world name has an underscore too: the set's name is read past "World_Game_".
 		Const World As String = "Old_Town"
 		Dim root = NewServer(World)
+		Config.Backup.OutputLocation = root & "/a," & root & "/b"
 		Assert.True(BackUp())
 		Dim save = GetSavedGamesFolder()
 		File.AppendAllText(save & "/Player/EOS_1.ttp", " and more")
@@ -196,6 +201,7 @@ Public Class BackupTests
 	<Fact>
 	Public Sub RestoreTakesTheSaveToTheWorldAndGameOfTheSetNameAndTellsUnknownArchives()
 		Dim root = NewServer()
+		Config.Backup.OutputLocation = root & "/a," & root & "/b"
 		Assert.True(BackUp())
 		Dim setName = SetsIn(root & "/a").Single & ".zip"
 		Dim save = GetSavedGamesFolder()
