@@ -460,7 +460,7 @@ Namespace Telerik.WinControls.UI
 		Public Function GetEnumerator() As IEnumerator(Of RadPageViewPage) Implements IEnumerable(Of RadPageViewPage).GetEnumerator
 			Return _owner.TabPages.OfType(Of RadPageViewPage)().GetEnumerator()
 		End Function
-		Private Function GetEnumerator1() As IEnumerator Implements IEnumerable.GetEnumerator
+		Private Function GetNonGenericEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
 			Return GetEnumerator()
 		End Function
 	End Class

@@ -339,7 +339,7 @@ Namespace Telerik.WinControls.UI
 		Public Function GetEnumerator() As IEnumerator(Of GridViewDataColumn) Implements IEnumerable(Of GridViewDataColumn).GetEnumerator
 			Return Base.OfType(Of GridViewDataColumn)().ToList().GetEnumerator()
 		End Function
-		Private Function GetEnumerator1() As IEnumerator Implements IEnumerable.GetEnumerator
+		Private Function GetNonGenericEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
 			Return GetEnumerator()
 		End Function
 	End Class
