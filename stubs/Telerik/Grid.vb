@@ -636,7 +636,7 @@ Namespace Telerik.WinControls.UI
 	Public Class RadGridView
 		Inherits DataGridView
 		Private _updates As Integer
-		Private _dirty, _sortQueued As Boolean
+		Private _dirty, _refreshQueued As Boolean
 		Private _paging, _pagerShown As Boolean
 		Private _pageSize As Integer = 20
 		Private _page As Integer
@@ -793,7 +793,7 @@ Namespace Telerik.WinControls.UI
 
 		''' <summary>Applies the sort, the filter and the current page to all rows.</summary>
 		Public Sub RefreshView()
-			_sortQueued = False
+			_refreshQueued = False
 			If _updates > 0 Then
 				_dirty = True
 				Return
@@ -890,8 +890,8 @@ Namespace Telerik.WinControls.UI
 				_dirty = True
 			ElseIf _paging OrElse SortDescriptors.Count > 0 OrElse SortedColumn IsNot Nothing OrElse FilterDescriptors.Count > 0 Then
 				If IsHandleCreated Then
-					If Not _sortQueued Then
-						_sortQueued = True
+					If Not _refreshQueued Then
+						_refreshQueued = True
 						BeginInvoke(New MethodInvoker(AddressOf RefreshView))
 					End If
 				Else
