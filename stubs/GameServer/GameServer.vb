@@ -304,10 +304,10 @@ Module GameServer
 					out.Add("Admins: " & String.Join(", ", Admins.Select(Function(k) $"{k.Key} ({k.Value})")))
 				End If
 			Case "ban"
-				Dim minutes As Integer = 0
-				If a.Count > 4 Then minutes = Array.IndexOf({"minute", "hour", "day", "week", "month", "year"}, a(4).ToLower.TrimEnd("s"c))
-				If a.Count > 4 AndAlso a(1) = "add" AndAlso minutes >= 0 AndAlso Val(a(3)) > 0 Then
-					Dim until = Now.AddMinutes(Val(a(3)) * {1, 60, 1440, 10080, 43200, 525600}(minutes))
+				Dim unit As Integer = 0
+				If a.Count > 4 Then unit = Array.IndexOf({"minute", "hour", "day", "week", "month", "year"}, a(4).ToLower.TrimEnd("s"c))
+				If a.Count > 4 AndAlso a(1) = "add" AndAlso unit >= 0 AndAlso Val(a(3)) > 0 Then
+					Dim until = Now.AddMinutes(Val(a(3)) * {1, 60, 1440, 10080, 43200, 525600}(unit))
 					Bans(a(2)) = Tuple.Create(until, Rest(a, 5))
 					Log($"GMSG: Player '{a(2)}' banned by 'SERVER' for {a(3)} {a(4)}, reason: ""{Rest(a, 5)}"" from client '-1'")
 					p = Find(a(2))
