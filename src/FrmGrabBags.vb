@@ -22,7 +22,7 @@ Public Class FrmGrabBags
             ' selected before CurrentBagId is read here.
             DisplayBagItems(CurrentBagId)
         End If
-        GetAll2()
+        LoadAllItems()
         DisplayItems()
     End Sub
 #Region "Item Chooser"

@@ -25,7 +25,7 @@ Public Class FrmItemSpawner
         ddlPlayerName.Text = Player.Info.Name
 
         gridItems.TableElement.RowScroller.ScrollMode = ItemScrollerScrollModes.Smooth
-        GetAll2()
+        LoadAllItems()
         DisplayItems()
     End Sub
     Private Sub DisplayItems()

@@ -490,7 +490,7 @@ Module commands
         Else
             Try
 
-                If AllItems.Count <= 0 Then GetAll2()
+                If AllItems.Count <= 0 Then LoadAllItems()
 
                 ' Get a list of N random items from the bag   
                 resultItems = modGrabBags.GetBagItems(bagId, itemCount, allowDuplicates)

@@ -17,7 +17,7 @@ Friend Module modItems
     ''' Rebuilds AllItems ordered by category, then name. If the query returns no reader, the
     ''' previous contents are kept.
     ''' </summary>
-    Friend Sub GetAll2()
+    Friend Sub LoadAllItems()
         Dim strSQL As String = "SELECT item_name, item_category, item_description, item_custom_icon FROM items order by item_category, item_name"
 
         Dim dataReader As DataTableReader = ratDB.QueryResultsNew(strSQL, Nothing)
