@@ -41,28 +41,28 @@ Module modBackups
                     ' never counts or deletes it.
                     Dim zipFiles = New DirectoryInfo(BackupFolder).GetFiles(Config.GameWorld & "_" & Config.GameName & "*.zip")
                     Dim orderedzipFiles = zipFiles.OrderBy(Function(x) x.CreationTime)
-                    Dim zipFilesOnDisk As Integer = 0
+                    Dim zipFilesDeleted As Integer = 0
 
                     For Each fi As FileInfo In orderedzipFiles
                         If fi.Name.StartsWith(Config.GameWorld & "_" & Config.GameName) Then
-                            ' x counts archives not yet deleted. This runs before the new archive
+                            ' zipFilesLeft counts archives not yet deleted. This runs before the new archive
                             ' is written, so it stops one short of KeepLastBackups. For example,
                             ' with 7 archives and a keep count of 5, it deletes 3 and leaves 4,
                             ' and this run's archive makes 5.
-                            Dim x = orderedzipFiles.Count() - zipFilesOnDisk
-                            If x < Config.Backup.KeepLastBackups Then
+                            Dim zipFilesLeft = orderedzipFiles.Count() - zipFilesDeleted
+                            If zipFilesLeft < Config.Backup.KeepLastBackups Then
                                 Exit For
                             Else
-                                zipFilesOnDisk += 1
+                                zipFilesDeleted += 1
                                 ' The names follow World_Game_Stamp.zip, so what follows "World_Game_" is the
                                 ' stamp of the run that made the archive.
                                 Dim backupFTimeStamp As String = fi.Name.Substring((Config.GameWorld & "_" & Config.GameName & "_").Length).Replace(".zip", "")
 
                                 ' This pattern also matches the archive itself, so the archive and
                                 ' that run's single files are all removed together.
-                                Dim regexSearch = String.Format("*_{0}*.*", backupFTimeStamp)
+                                Dim searchPattern = String.Format("*_{0}*.*", backupFTimeStamp)
 
-                                For Each fName In Directory.GetFiles(BackupFolder, regexSearch, SearchOption.TopDirectoryOnly).ToList()
+                                For Each fName In Directory.GetFiles(BackupFolder, searchPattern, SearchOption.TopDirectoryOnly).ToList()
                                     File.Delete(fName)
                                 Next
 
@@ -72,16 +72,16 @@ Module modBackups
                 Else
                     Dim folders = New DirectoryInfo(BackupFolder).GetDirectories(Config.GameWorld & "_" & Config.GameName & "*")
                     Dim orderedFolders = folders.OrderBy(Function(x) x.CreationTime)
-                    Dim foldersOnDisk As Integer = 0
+                    Dim foldersDeleted As Integer = 0
                     For Each di As DirectoryInfo In orderedFolders
                         If di.Name.StartsWith(Config.GameWorld & "_" & Config.GameName) Then
-                            Dim x = orderedFolders.Count() - foldersOnDisk
+                            Dim foldersLeft = orderedFolders.Count() - foldersDeleted
                             ' Same count rule as for archives. The folder for this run is made
                             ' after deletion, so one fewer than KeepLastBackups is left here.
-                            If x < Config.Backup.KeepLastBackups Then
+                            If foldersLeft < Config.Backup.KeepLastBackups Then
                                 Exit For
                             Else
-                                foldersOnDisk += 1
+                                foldersDeleted += 1
                                 My.Computer.FileSystem.DeleteDirectory(BackupFolder & "\" & di.Name, Microsoft.VisualBasic.FileIO.DeleteDirectoryOption.DeleteAllContents)
 
                                 ' Same as the zip branch: the folder name is World_Game_Stamp, so
@@ -89,9 +89,9 @@ Module modBackups
                                 ' remove the single files copied beside it.
                                 Dim backupFTimeStamp As String = di.Name.Substring((Config.GameWorld & "_" & Config.GameName & "_").Length).Replace(".zip", "")
 
-                                Dim regexSearch = String.Format("*_{0}*.*", backupFTimeStamp)
+                                Dim searchPattern = String.Format("*_{0}*.*", backupFTimeStamp)
 
-                                For Each fName In Directory.GetFiles(BackupFolder, regexSearch, SearchOption.TopDirectoryOnly).ToList()
+                                For Each fName In Directory.GetFiles(BackupFolder, searchPattern, SearchOption.TopDirectoryOnly).ToList()
                                     File.Delete(fName)
                                 Next
 
@@ -187,9 +187,9 @@ Module modBackups
             End Try
             Try
                 ' Backup schedule file for the server
-                Dim x As String = GetRATDataFolder() & "\" & Config.DisplayName & "_schedule.dat"
+                Dim scheduleFile As String = GetRATDataFolder() & "\" & Config.DisplayName & "_schedule.dat"
                 Dim backupPath As String = (BackupFolder & "\" & Config.GameWorld & "_" & Config.GameName & "_" & dirDateFile & "_schedule.dat")
-                File.Copy(x, backupPath)
+                File.Copy(scheduleFile, backupPath)
             Catch ex As System.Exception
                 Debug.WriteLine("SingleFileBackups: " & ex.Message)
 
@@ -197,9 +197,9 @@ Module modBackups
 
             Try
                 ' Backup cooldowns file for the server
-                Dim y As String = GetRATDataFolder() & "\" & Config.DisplayName & "_cooldowns.dat"
+                Dim cooldownsFile As String = GetRATDataFolder() & "\" & Config.DisplayName & "_cooldowns.dat"
                 Dim backupPath As String = (BackupFolder & "\" & Config.GameWorld & "_" & Config.GameName & "_" & dirDateFile & "_cooldowns.dat")
-                File.Copy(y, backupPath)
+                File.Copy(cooldownsFile, backupPath)
             Catch ex As System.Exception
                 Debug.WriteLine("SingleFileBackups: " & ex.Message)
             End Try
@@ -295,15 +295,15 @@ Module modBackups
                             ' The archive is built from a staged copy rather than the live folder.
                             ' The staging folder is removed only after SaveTo succeeds, so one left by a
                             ' failed run is removed before the copy.
-                            Dim x = Utils.GetRATDataFolder() & "\tempbackup"
-                            If Directory.Exists(x) Then My.Computer.FileSystem.DeleteDirectory(x, Microsoft.VisualBasic.FileIO.DeleteDirectoryOption.DeleteAllContents)
-                            My.Computer.FileSystem.CopyDirectory(sourceFolder, x, True)
+                            Dim stagingFolder = Utils.GetRATDataFolder() & "\tempbackup"
+                            If Directory.Exists(stagingFolder) Then My.Computer.FileSystem.DeleteDirectory(stagingFolder, Microsoft.VisualBasic.FileIO.DeleteDirectoryOption.DeleteAllContents)
+                            My.Computer.FileSystem.CopyDirectory(sourceFolder, stagingFolder, True)
                             Using ZipArchive As ZipArchive = ZipArchive.Create()
                                 ZipArchive.DeflateCompressionLevel = CompressionLevel.BestCompression
-                                ZipArchive.AddAllFromDirectory(x, "*.*", SearchOption.AllDirectories)
+                                ZipArchive.AddAllFromDirectory(stagingFolder, "*.*", SearchOption.AllDirectories)
                                 ZipArchive.SaveTo(outputFile, New WriterOptions(CompressionType.Deflate))
                             End Using
-                            My.Computer.FileSystem.DeleteDirectory(x, Microsoft.VisualBasic.FileIO.DeleteDirectoryOption.DeleteAllContents)
+                            My.Computer.FileSystem.DeleteDirectory(stagingFolder, Microsoft.VisualBasic.FileIO.DeleteDirectoryOption.DeleteAllContents)
                         Else
                             ' Without compression, the target is a folder whose path is the zip
                             ' path with every ".zip" removed.
