@@ -862,8 +862,7 @@ Module Players
       End If
 
       If Not IsNothing(j.SelectToken("level")) Then
-        Dim intLevel As Integer = CType(j.SelectToken("level"), Integer)
-        p.Stats.Level = intLevel
+        p.Stats.Level = CType(j.SelectToken("level"), Integer)
       End If
 
       If Not IsNothing(j.SelectToken("score")) Then

@@ -92,8 +92,7 @@ Module WD
     End Sub
 
     Friend Async Function GetTimeAndBloodmoon() As Task(Of String)
-        Dim jsonResponse = Await SendGet("bloodmoon", "")
-        Return jsonResponse
+        Return Await SendGet("bloodmoon", "")
     End Function
 
     Friend Async Function GetPlayers(Optional Filter As String = "ONLINE") As Task(Of List(Of WDStructs.Player))

@@ -332,7 +332,6 @@ Module modBackups
         ' The world archive has no stamp. Once it exists, later runs skip the world, and
         ' old-backup cleanup never deletes it.
         Dim gwTargetPath As String = BackupFolder & "\" & Config.GameWorld & ".zip"
-        Dim oEx As Exception
 
         If File.Exists(gwTargetPath) Then
             RATLog("BACKUP: File already exists, skipping backup of game world (this is not a problem).  File: " & gwTargetPath)
@@ -356,9 +355,8 @@ Module modBackups
         Try
             Await ZipFolder(gwSourcePath, gwTargetPath, Config.Backup.CompressionEnabled)
         Catch ex As Exception
-            oEx = ex
             RATLog("Error while backing up game world")
-            LogException(oEx)
+            LogException(ex)
             Return False
         End Try
 

@@ -166,8 +166,7 @@ Module scheduled_events
                     Utils.RATLog("Scheduled restart happened during bloodmoon, skipping restart.", False, Nothing, False)
                     Return
                 End If
-                Dim res = cev.ProcessEvent("SERVER RESTART", "", Nothing, Nothing)
-                Await res
+                Await cev.ProcessEvent("SERVER RESTART", "", Nothing, Nothing)
                 If minutes = 0 Then
                     ' RESTART is not read here, so shutdown is always called with False.
                     Server.ServerShutdown(False)
