@@ -404,8 +404,8 @@ Module Players
                   Next
 
                   'delete the player folders EOS_0000000000000000000000000000000000000000/backpack.ini etc
-                  Dim diePlayerdie() As String = IO.Directory.GetDirectories(savegamefolder & "\Player")
-                  For Each playerFolder In diePlayerdie
+                  Dim playerFolders() As String = IO.Directory.GetDirectories(savegamefolder & "\Player")
+                  For Each playerFolder In playerFolders
                     IO.Directory.Delete(playerFolder, True)
                     IO.File.Delete(playerFolder)
                   Next
@@ -461,8 +461,8 @@ Module Players
                 ' Only the .ttp file decides whether anything is deleted. If it exists, all files
                 ' named CrossID.* and the folder named after the cross id are removed.
                 If System.IO.File.Exists(pfile) Then 'player file path
-                  Dim diePlayer() As String = System.IO.Directory.GetFiles(savegamefolder & "\Player", Player.Info.CrossID & ".*")
-                  For Each playerFile In diePlayer
+                  Dim playerFiles() As String = System.IO.Directory.GetFiles(savegamefolder & "\Player", Player.Info.CrossID & ".*")
+                  For Each playerFile In playerFiles
                     IO.File.Delete(playerFile) 'delete files like player.map or player.ttp
                   Next
                   pfile = savegamefolder + "/Player/" + Player.Info.CrossID

@@ -378,7 +378,7 @@ Module Utils
         Dim queryParams As New Dictionary(Of String, Object)
         queryParams.Add("@code", countryCode)
         Dim r As DataTableReader = frmMain.ratDB.QueryResultsNew(sql, queryParams)
-        Dim img1 As Image = Nothing
+        Dim countryFlag As Image = Nothing
         If Not r Is Nothing AndAlso r.HasRows Then
             r.Read()
             Dim imageBuffer As Byte() = r("flag_image")
@@ -387,7 +387,7 @@ Module Utils
             Dim ms As New MemoryStream(imageBuffer)
 
             ' Create an Image object from the memory stream
-            img1 = Image.FromStream(ms)
+            countryFlag = Image.FromStream(ms)
         Else
             Try
                 ' Use WebClient to download the image data
@@ -408,7 +408,7 @@ Module Utils
                 If Not rows > 0 Then
                     Debug.WriteLine("Error inserting countries, code: " & countryCode)
                 End If
-                img1 = flagImage
+                countryFlag = flagImage
             Catch ex As Exception
                 RATLog("Unable to retrieve player country flag: " & countryCode.ToLower & ".gif")
             End Try
@@ -418,7 +418,7 @@ Module Utils
             r.Close()
             r.Dispose()
         End If
-        Return img1
+        Return countryFlag
 
     End Function
 
@@ -451,13 +451,13 @@ Module Utils
         Return responseFromServer
     End Function
 
-    Friend Function StringToUTF8(ByVal inputString As String) As String
-        Dim WindowsEncoding As Encoding = Encoding.UTF8
-        Dim NtfsEncoding As Encoding = Encoding.GetEncoding(Encoding.ASCII.EncodingName,
+    Friend Function StringToASCII(ByVal inputString As String) As String
+        Dim utf8Encoding As Encoding = Encoding.UTF8
+        Dim asciiEncoding As Encoding = Encoding.GetEncoding(Encoding.ASCII.EncodingName,
                                                             New EncoderReplacementFallback(String.Empty),
                                                             New DecoderExceptionFallback())
 
-        Return Encoding.ASCII.GetString(Encoding.Convert(WindowsEncoding, NtfsEncoding, WindowsEncoding.GetBytes(inputString)))
+        Return Encoding.ASCII.GetString(Encoding.Convert(utf8Encoding, asciiEncoding, utf8Encoding.GetBytes(inputString)))
 
     End Function
 
