@@ -992,15 +992,15 @@ Module Server
                 FrmWait.IncPB(5, False)
 
                 If i.name = "branches" Then
-                    For Each i2 In i
+                    For Each branches In i
 
 
                         FrmWait.IncPB(5, False)
 
-                        For Each i3 As JProperty In i2
+                        For Each branch As JProperty In branches
                             ' Branch names starting with "test" never count toward the latest
                             ' version.
-                            If i3.Name.StartsWith("test") Then
+                            If branch.Name.StartsWith("test") Then
                                 Continue For  ' Skip any experimental versions
                             Else
                                 ' A custom version name must equal a branch name exactly. When it
@@ -1008,9 +1008,9 @@ Module Server
                                 ' used at all.
                                 If Config.SteamCmdCustomGameVersion <> "" Then
 
-                                    If i3.Name = Config.SteamCmdCustomGameVersion Then
-                                        If Not i3.Value("buildid").ToString = "" Then
-                                            latestGameVersion = CInt(i3.Value("buildid").ToString)
+                                    If branch.Name = Config.SteamCmdCustomGameVersion Then
+                                        If Not branch.Value("buildid").ToString = "" Then
+                                            latestGameVersion = CInt(branch.Value("buildid").ToString)
                                         End If
                                     End If
 
@@ -1019,14 +1019,14 @@ Module Server
                                     ' while latest_experimental is keyed off the stored
                                     ' SteamCmdGameVersion setting. If several branches match, the
                                     ' last one read wins.
-                                    If i3.Name = "public" And gameInstallType = "Release" Then
-                                        If Not i3.Value("buildid").ToString = "" Then
-                                            latestGameVersion = CInt(i3.Value("buildid").ToString)
+                                    If branch.Name = "public" And gameInstallType = "Release" Then
+                                        If Not branch.Value("buildid").ToString = "" Then
+                                            latestGameVersion = CInt(branch.Value("buildid").ToString)
                                         End If
 
-                                    ElseIf i3.Name = "latest_experimental" And Config.SteamCmdGameVersion = "Latest Experimental" Then
-                                        If Not i3.Value("buildid").ToString = "" Then
-                                            latestGameVersion = CInt(i3.Value("buildid").ToString)
+                                    ElseIf branch.Name = "latest_experimental" And Config.SteamCmdGameVersion = "Latest Experimental" Then
+                                        If Not branch.Value("buildid").ToString = "" Then
+                                            latestGameVersion = CInt(branch.Value("buildid").ToString)
                                         End If
 
                                     End If
@@ -1110,19 +1110,19 @@ Module Server
         ' buildid becomes a top-level key.
         acfContents = acfContents.Replace("""AppState""", "")
 
-        Dim j As String
+        Dim buildId As String
 
         Try
 
             ' Manifest files are LF-terminated, so vbLf is passed as the separator.
-            Dim jRtn As JObject = JsonConvert.DeserializeObject(SteamDataToJSON(acfContents, vbLf))
+            Dim manifest As JObject = JsonConvert.DeserializeObject(SteamDataToJSON(acfContents, vbLf))
 
-            j = jRtn.Item("buildid").ToString
+            buildId = manifest.Item("buildid").ToString
         Catch ex As Exception
-            j = "0"
+            buildId = "0"
         End Try
 
-        Return j
+        Return buildId
 
     End Function
 
