@@ -6,8 +6,8 @@ Module modCPM
     ''' indexing throw, and in an Async Sub that exception does not reach the caller.
     ''' </summary>
     Friend Async Sub PlayerLeveled(ev As cev._event, EventContent As String)
-        Dim Str As String = Split(EventContent, "(")(1).Split(")")(0)
-        Dim oPlayer As Players._player = Players.GetPlayer(Str)
+        Dim playerId As String = Split(EventContent, "(")(1).Split(")")(0)
+        Dim oPlayer As Players._player = Players.GetPlayer(playerId)
 
         ' The new level is the word after " made level ", the old one sits between " (was " and
         ' the next ")"; "made level 5 (was 4)" gives 5 and 4.
@@ -52,10 +52,10 @@ Module modCPM
 
         ' Everything after the first " with " is kept as the weapon, while the zombie and animal
         ' handlers cut it to ten words.
-        Dim _andWith As String = Split(EventContent, " with ")(1)
+        Dim _weapon As String = Split(EventContent, " with ")(1)
 
         SetEventVar("RAT_MESSAGE", EventContent)
-        SetEventVar("player_killer_weapon", _andWith)
+        SetEventVar("player_killer_weapon", _weapon)
 
         AddPlayerToEvars(_killerPlayerObject, "killer")
         AddPlayerToEvars(_killedPlayerObject, "killed")
@@ -75,7 +75,7 @@ Module modCPM
         Dim _zombieTag As String = Split(EventContent, ") killed zombie ")(1).Split(" ")(0)
 
         ' Keeps at most the first ten space-separated words after " with ".
-        Dim _spaceSplit As String = Join(Split(EventContent, " with ")(1).Split(" ").Take(10).ToArray(), " ")
+        Dim _weapon As String = Join(Split(EventContent, " with ")(1).Split(" ").Take(10).ToArray(), " ")
 
         SetEventVar("RAT_MESSAGE", EventContent)
 
@@ -83,7 +83,7 @@ Module modCPM
 
         SetEventVar("cpm_zombie_tag", _zombieTag)
         SetEventVar("cpm_zombie_name", GetLocalString(_zombieTag))
-        SetEventVar("cpm_zombie_weapon", _spaceSplit)
+        SetEventVar("cpm_zombie_weapon", _weapon)
 
         Dim _conditionals As Boolean = Await conditionals.StartProcess(ev)
 
@@ -99,7 +99,7 @@ Module modCPM
         Dim _playerObject As Players._player = Players.GetPlayer(_steamID)
         Dim _animalTag As String = Split(EventContent, ") killed animal ")(1).Split(" ")(0)
 
-        Dim _spaceSplit As String = Join(Split(EventContent, " with ")(1).Split(" ").Take(10).ToArray(), " ")
+        Dim _weapon As String = Join(Split(EventContent, " with ")(1).Split(" ").Take(10).ToArray(), " ")
 
 
         SetEventVar("RAT_MESSAGE", EventContent)
@@ -108,7 +108,7 @@ Module modCPM
 
         SetEventVar("cpm_animal_tag", _animalTag)
         SetEventVar("cpm_animal_name", GetLocalString(_animalTag))
-        SetEventVar("cpm_animal_weapon", _spaceSplit)
+        SetEventVar("cpm_animal_weapon", _weapon)
 
         Dim _conditionals As Boolean = Await conditionals.StartProcess(ev)
 
@@ -127,7 +127,7 @@ Module modCPM
 
         ' The zombie tag is taken by position, as the fifth space-separated word of the line.
         Dim _zombieTag As String = Split(EventContent, " ")(4)
-        Dim _zombieSteamID As String = Split(EventContent, "(")(1).Split(")")(0)
+        Dim _zombieLocation As String = Split(EventContent, "(")(1).Split(")")(0)
 
         SetEventVar("RAT_MESSAGE", EventContent)
 
@@ -136,7 +136,7 @@ Module modCPM
         ParseCoords(_locationStr, "")
 
         SetEventVar("cpm_zombie_name", GetLocalString(_zombieTag))
-        SetEventVar("cpm_zombie_location", _zombieSteamID)
+        SetEventVar("cpm_zombie_location", _zombieLocation)
 
         Dim _conditionals As Boolean = Await conditionals.StartProcess(ev)
 

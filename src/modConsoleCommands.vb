@@ -69,9 +69,9 @@ Module modConsoleCommands
 		For Each item As Newtonsoft.Json.Linq.JObject In theJSON
 			' Only the first property of each object is used. For example, {"give item count":
 			' "Gives an item"} stores "give" with that description.
-			Dim test = item.ToObject(Of Dictionary(Of String, String))
-			Dim cKey = (If(IsNothing(test.Keys(0)), "", test.Keys(0))).Split(" ")(0)
-			Dim cValue = If(IsNothing(test.Values(0)), "", test.Values(0))
+			Dim entry = item.ToObject(Of Dictionary(Of String, String))
+			Dim cKey = (If(IsNothing(entry.Keys(0)), "", entry.Keys(0))).Split(" ")(0)
+			Dim cValue = If(IsNothing(entry.Values(0)), "", entry.Values(0))
 			' Permission is always stored as '0'.
 			Dim Sql = "INSERT INTO rat_console_commands (commands, permission, description) VALUES (@commands, '0', @description);"
 			Dim sqlParams As New Dictionary(Of String, Object) From {{"@commands", cKey}, {"@description", cValue}}

@@ -49,23 +49,23 @@ Module modEntities
 		Dim rEntity = Await WD.SendCommand("se")
 
 
-		Dim tmp1 As List(Of String)
+		Dim replyLines As List(Of String)
 		' The reply is split on CR, and the LF left at the start of each line is removed below.
-		tmp1 = rEntity.data.result.Split(vbCr).ToList
+		replyLines = rEntity.data.result.Split(vbCr).ToList
 
 		' Drops the first three lines of the reply before parsing entries.
-		tmp1.RemoveRange(0, 3)
-		For Each sLine In tmp1
-			Dim tmp2() = sLine.Replace(vbLf, "").Split(" ")
+		replyLines.RemoveRange(0, 3)
+		For Each sLine In replyLines
+			Dim fields() = sLine.Replace(vbLf, "").Split(" ")
 
 			' The entity name is the fifth space-separated field, so shorter lines are skipped.
-			If tmp2.Length < 5 Then
+			If fields.Length < 5 Then
 				Continue For
 			End If
 
 			' Only names with these case-sensitive prefixes are imported.
-			If tmp2(4).StartsWith("animal") OrElse tmp2(4).StartsWith("zombie") OrElse tmp2(4).StartsWith("Twitch") Then
-				dictionary.Add(tmp2(4).Trim, tmp2(4).Trim)
+			If fields(4).StartsWith("animal") OrElse fields(4).StartsWith("zombie") OrElse fields(4).StartsWith("Twitch") Then
+				dictionary.Add(fields(4).Trim, fields(4).Trim)
 			End If
 
 		Next
