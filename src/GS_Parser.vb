@@ -111,8 +111,8 @@ Module GS_Parser
 	Private Sub PositionReturned(line As String)
 		Dim id As String = line.Substring(line.IndexOf("RAT-POS-GUID-") + 13)
 		id = New String(id.TakeWhile(Function(ch) Uri.IsHexDigit(ch) OrElse ch = "-"c).ToArray)
-		Dim js As Integer = line.IndexOfAny({"["c, "{"c})
-		If js < 0 OrElse Not cev.EventQueue.ContainsKey(id) Then Exit Sub
+		Dim jsonStart As Integer = line.IndexOfAny({"["c, "{"c})
+		If jsonStart < 0 OrElse Not cev.EventQueue.ContainsKey(id) Then Exit Sub
 		Dim ev As cev._event = cev.EventQueue(id)("EVENT")
 		cev.EventQueue.Remove(id)
 		Dim p As Players._player = ev.PlayerInfo
@@ -121,18 +121,18 @@ Module GS_Parser
 			Exit Sub
 		End If
 
-		Using reader As New JsonTextReader(New IO.StringReader(line.Substring(js)))
+		Using reader As New JsonTextReader(New IO.StringReader(line.Substring(jsonStart)))
 			Dim root As JContainer = JToken.ReadFrom(reader)
 			For Each o As JObject In root.DescendantsAndSelf.OfType(Of JObject)().ToList
 				Dim sid As String = Players.CleanID(o.Value(Of String)("steamid"))
 				Dim found As Boolean = (sid <> "" AndAlso (sid = Players.CleanID(p.Info.SteamID) OrElse sid = Players.CleanID(p.Info.CrossID))) OrElse o.Value(Of String)("name") = p.Info.Name
 				Dim pos As JToken = o("position")
 				If Not found OrElse pos Is Nothing Then Continue For
-				Dim c As String() = If(pos.Type = JTokenType.Object, {CStr(pos("x")), CStr(pos("y")), CStr(pos("z"))},
+				Dim coords As String() = If(pos.Type = JTokenType.Object, {CStr(pos("x")), CStr(pos("y")), CStr(pos("z"))},
 					pos.ToString.Split(New Char() {" "c, ","c, "("c, ")"c}, StringSplitOptions.RemoveEmptyEntries))
-				If c.Length < 3 Then Continue For
-				p.Info.PositionX = c(0) : p.Info.PositionY = c(1) : p.Info.PositionZ = c(2)
-				p.Info.Position = String.Join(" ", c.Take(3))
+				If coords.Length < 3 Then Continue For
+				p.Info.PositionX = coords(0) : p.Info.PositionY = coords(1) : p.Info.PositionZ = coords(2)
+				p.Info.Position = String.Join(" ", coords.Take(3))
 				Select Case ev.CallBackName
 					Case "ADDTELEPORT_RETURNED" : teleports.AddDest(ev, ev.EventContent)
 				End Select

@@ -41,11 +41,11 @@ Module WD
         ' Generate a new token
 
         ' Generate a random token using Guid
-        Dim splitGN = Utils.CleanString(Server.Config.GameName)
+        Dim cleanGameName = Utils.CleanString(Server.Config.GameName)
         ' Dashes in the Guid become underscores, and the token and user go into a space-separated
         ' console command, so neither may contain a space.
-        Dim newToken As String = "RAT_WEBAPI_TOKEN_" & splitGN & "_" & Guid.NewGuid().ToString().Replace("-", "_")
-        Dim newUser As String = "RAT_WEBAPI_USER_" & splitGN
+        Dim newToken As String = "RAT_WEBAPI_TOKEN_" & cleanGameName & "_" & Guid.NewGuid().ToString().Replace("-", "_")
+        Dim newUser As String = "RAT_WEBAPI_USER_" & cleanGameName
 
         Server.Send("webtokens add " & newUser & " " & newToken & " 0", False, Nothing)
 

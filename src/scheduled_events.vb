@@ -84,9 +84,9 @@ Module scheduled_events
         Dim result As New Dictionary(Of String, String)
         Try
             Dim lines As String() = shutdownParams.Split(vbCr)
-            For Each Str As String In lines
+            For Each line As String In lines
 
-                Dim keyValue As String() = Str.Split(New Char() {"="c})
+                Dim keyValue As String() = line.Split(New Char() {"="c})
                 Try
                     ' Lines are split on CR, so the LF left from CRLF is trimmed off the key. Keys
                     ' are case-sensitive. A line without "=" or with a repeated key is logged and

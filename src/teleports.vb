@@ -240,7 +240,7 @@ Module teleports
             End If
         Next
     End Sub
-    Private Sub DeleteDest(playerInfo As Players._player, newTeleName As String)
+    Private Sub DeleteDest(playerInfo As Players._player, teleName As String)
         Dim sqlConn As DBSQLite._dbSQLite = frmMain.ratDB
 
         Dim sqlStr As String
@@ -248,7 +248,7 @@ Module teleports
         Dim sqlParams As New Dictionary(Of String, Object)
 
         sqlParams.Add("cross_id", playerInfo.Info.CrossID)
-        sqlParams.Add("port_name", newTeleName)
+        sqlParams.Add("port_name", teleName)
         ' COLLATE NOCASE makes the name match ignore case, so every row of this player with that
         ' name is removed.
         sqlStr = sqlConn.SqlCommandTextBuilder("DELETE", "teleport_dests", sqlParams, "WHERE cross_id = @cross_id And port_name = @port_name COLLATE NOCASE")

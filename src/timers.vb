@@ -395,10 +395,10 @@ Module timers
         Try
             ' A missing data or gameTime token throws here, before CurrentGameTime is cleared, so
             ' the last good time stays in place.
-            Dim gTemp As JObject = GameTimeReturn.SelectToken("data").SelectToken("gameTime")
-            Dim day As String = gTemp("days").ToString
-            Dim hour As String = gTemp.SelectToken("hours").ToString
-            Dim minute As String = gTemp.SelectToken("minutes").ToString
+            Dim gameTime As JObject = GameTimeReturn.SelectToken("data").SelectToken("gameTime")
+            Dim day As String = gameTime("days").ToString
+            Dim hour As String = gameTime.SelectToken("hours").ToString
+            Dim minute As String = gameTime.SelectToken("minutes").ToString
 
             ' The string is converted to a number for the comparison, so "7" becomes "07" and "12"
             ' is left alone.
