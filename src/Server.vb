@@ -760,7 +760,7 @@ Module Server
         Try
             If aProcess.ProcessName = executableName Then Return String.Equals(aProcess.MainModule.FileName, exe, StringComparison.OrdinalIgnoreCase)
             Dim cmdLine As String = "/proc/" & aProcess.Id & "/cmdline"
-            Return File.Exists(cmdLine) AndAlso File.ReadAllText(cmdLine).Split(ChrW(0)).Any(Function(a) String.Equals(a, exe, StringComparison.OrdinalIgnoreCase))
+            Return File.Exists(cmdLine) AndAlso File.ReadAllText(cmdLine).Split(ControlChars.NullChar).Any(Function(a) String.Equals(a, exe, StringComparison.OrdinalIgnoreCase))
         Catch ex As InvalidOperationException
             Return False
         Catch ex As Win32Exception
@@ -782,7 +782,7 @@ Module Server
 
         If IsRunning() Then
             If showPrompts = True Then
-                MsgBox("The server is currently running, please shut down the server and then attempt the update again.", 48, "Server already running!")
+                MsgBox("The server is currently running, please shut down the server and then attempt the update again.", MsgBoxStyle.Exclamation, "Server already running!")
             Else
                 RATLog("The server is currently running and cannot be updated, please shut down the server and attempt the update again.", False, Nothing, False)
             End If
@@ -1148,14 +1148,14 @@ Module Server
             ' as "buildid""1234" (tabs already removed) yields five parts: empty, key, empty,
             ' value, empty. A line holding only a key yields three parts. A value containing a
             ' quote yields more parts and falls to the raw-line branch.
-            Dim q As String() = line.Split(Chr(34))
+            Dim q As String() = line.Split(ControlChars.Quote)
 
             Select Case q.Count
 
                 Case = 5
-                    jsonData = jsonData & Chr(34) & q(1) & Chr(34) & ":" & Chr(34) & q(3) & Chr(34) & ","
+                    jsonData = jsonData & ControlChars.Quote & q(1) & ControlChars.Quote & ":" & ControlChars.Quote & q(3) & ControlChars.Quote & ","
                 Case = 3
-                    jsonData = jsonData & Chr(34) & q(1) & Chr(34) & ":"
+                    jsonData = jsonData & ControlChars.Quote & q(1) & ControlChars.Quote & ":"
                 ' Braces and any line not matching the two quoted shapes are appended unchanged.
                 Case Else ' For items that are alone on a line  
                     jsonData = jsonData & line
@@ -1168,7 +1168,7 @@ Module Server
         ' Moves a trailing comma past the closing brace. For example, "a":"1",} becomes "a":"1"},.
         jsonData = jsonData.Replace(",}", "},")
         ' Adds the comma that must separate a closed object from the next quoted key.
-        jsonData = jsonData.Replace("}" & Chr(34), "}," & Chr(34))
+        jsonData = jsonData.Replace("}" & ControlChars.Quote, "}," & ControlChars.Quote)
         ' Drops the comma the first replacement leaves between two closing braces.
         jsonData = jsonData.Replace("},}", "}}")
 

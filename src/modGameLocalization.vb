@@ -103,7 +103,7 @@ Module modGameLocalization
 				item.PrimaryText = words(5)
 				' A quoted text may contain commas that shift the later columns, so such rows are
 				' skipped.
-				If item.PrimaryText.StartsWith(Chr(34)) Then
+				If item.PrimaryText.StartsWith(ControlChars.Quote) Then
 					Continue For
 				End If
 				item.AltText = words(6)

@@ -8,12 +8,12 @@ Module Primary_parser
 
         Dim parsedData As New Dictionary(Of String, Object)
         ' Split on CR, then trim LF, so CRLF endings give bare lines; blank lines are skipped.
-        Dim messages As Array = message.Split(Chr(13))
+        Dim messages As Array = message.Split(ControlChars.Cr)
 
         For Each msg As String In messages
 
-            msg = msg.Trim(Chr(13))
-            msg = msg.Trim(Chr(10))
+            msg = msg.Trim(ControlChars.Cr)
+            msg = msg.Trim(ControlChars.Lf)
 
             If Not msg = "" Then
 
