@@ -172,7 +172,7 @@ Module Players
       PlayerGlobals.TotalPlayers = PlayerGlobals.OnlinePlayers + PlayerGlobals.OfflinePlayers
 
       'if we have online players, turn on the player list updater task, otherwise, turn it off.
-      timers.RATInternalTimers("RATPLAYERLIST").Enabled = CBool(PlayerGlobals.OnlinePlayers > 0)
+      timers.RATInternalTimers("RATPLAYERLIST").Enabled = PlayerGlobals.OnlinePlayers > 0
 
     Catch ex As Exception
       LogException(ex)

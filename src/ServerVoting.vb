@@ -23,7 +23,7 @@ Module ServerVoting
             Exit Sub
         End If
         If Not IsNothing(params) Then
-            If params.Length = 2 AndAlso CBool(params(1).ToLower = "true") Then
+            If params.Length = 2 AndAlso params(1).ToLower = "true" Then
                 claimSingle = True
             Else
                 claimSingle = False
