@@ -84,9 +84,9 @@ Module scheduled_events
         Dim result As New Dictionary(Of String, String)
         Try
             Dim lines As String() = shutdownParams.Split(vbCr)
-            For Each Str As String In lines
+            For Each line As String In lines
 
-                Dim keyValue As String() = Str.Split(New Char() {"="c})
+                Dim keyValue As String() = line.Split(New Char() {"="c})
                 Try
                     ' Lines are split on CR, so the LF left from CRLF is trimmed off the key. Keys
                     ' are case-sensitive. A line without "=" or with a repeated key is logged and
@@ -166,8 +166,7 @@ Module scheduled_events
                     Utils.RATLog("Scheduled restart happened during bloodmoon, skipping restart.", False, Nothing, False)
                     Return
                 End If
-                Dim res = cev.ProcessEvent("SERVER RESTART", "", Nothing, Nothing)
-                Await res
+                Await cev.ProcessEvent("SERVER RESTART", "", Nothing, Nothing)
                 If minutes = 0 Then
                     ' RESTART is not read here, so shutdown is always called with False.
                     Server.ServerShutdown(False)
