@@ -136,23 +136,23 @@ Module ASEvents
     Friend Sub TextMatch(ev As cev._event, EventContent As String)
         ' Parameters look like "CONTAINS:abc|STARTSWITH:x". One matching rule is enough. Unknown
         ' keywords are ignored, and an empty string matches nothing.
-        Dim cristals As String() = ev.Parameters.Split("|")
+        Dim rules As String() = ev.Parameters.Split("|")
         Dim runaction As Boolean = False
-        For Each crystal As String In cristals
+        For Each rule As String In rules
             ' Only the text before the second ":" is compared, so match text cannot contain a
             ' colon. The keyword ignores case, but the comparison does not.
-            Dim textCrystal As String() = crystal.Split(":")
-            Select Case textCrystal(0).ToUpper
+            Dim ruleParts As String() = rule.Split(":")
+            Select Case ruleParts(0).ToUpper
                 Case "CONTAINS"
-                    If EventContent.Contains(textCrystal(1)) Then
+                    If EventContent.Contains(ruleParts(1)) Then
                         runaction = True
                     End If
                 Case "STARTSWITH"
-                    If EventContent.StartsWith(textCrystal(1)) Then
+                    If EventContent.StartsWith(ruleParts(1)) Then
                         runaction = True
                     End If
                 Case "ENDSWITH"
-                    If EventContent.EndsWith(textCrystal(1)) Then
+                    If EventContent.EndsWith(ruleParts(1)) Then
                         runaction = True
                     End If
             End Select

@@ -552,13 +552,13 @@ Module ASRATCommands
     End Sub
 
 
-    Private Async Function ShellCallBack(ByVal serverUpdate As Process, ByVal startInfo As ProcessStartInfo) As Task(Of String)
-        serverUpdate.StartInfo = startInfo
-        serverUpdate.Start()
+    Private Async Function ShellCallBack(ByVal shellProcess As Process, ByVal startInfo As ProcessStartInfo) As Task(Of String)
+        shellProcess.StartInfo = startInfo
+        shellProcess.Start()
 
-        Dim SR As System.IO.StreamReader = serverUpdate.StandardOutput
+        Dim SR As System.IO.StreamReader = shellProcess.StandardOutput
         Dim stdOut As String = SR.ReadToEnd
-        serverUpdate.Dispose()
+        shellProcess.Dispose()
 
         stdOut = stdOut.Replace(vbCrLf, "")
         stdOut = stdOut.Replace(vbLf, "")

@@ -143,13 +143,13 @@ Partial Public Class FrmGroupEditor
         Attr = (From x As _GroupAttrs In CurrentGroup.GAttrs
                 Where x.AKey = key).
                 FirstOrDefault
-        Dim DefaultGroupName As String
+        Dim description As String
         ' An empty description falls back to the DEFAULT group's one. For example, "(bank_enabled)
         ' Enables the bank" is shown.
-        If Not Attr.ADesc = "" Then DefaultGroupName = Attr.ADesc Else DefaultGroupName = GetAttr(key, "DEFAULT").ADesc
+        If Not Attr.ADesc = "" Then description = Attr.ADesc Else description = GetAttr(key, "DEFAULT").ADesc
 
 
-        ttGroups.SetToolTip(ctrl, $"({key}) {DefaultGroupName}")
+        ttGroups.SetToolTip(ctrl, $"({key}) {description}")
 
     End Function
     Private Sub DisplayRATAttrs()

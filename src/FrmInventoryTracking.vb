@@ -165,7 +165,7 @@ Public Class FrmInventoryTracking
                     While dbRes.Read()
                         'if we are doing a position check, work out how far the player was'
                         'from the given position along the X and Z axes and display the smaller one'
-                        Dim playerPosZ As Integer
+                        Dim distance As Integer
                         If txtPosition.Text <> "" Then
                             Dim dbX As Integer = CType(dbRes("player_pos_x"), Integer)
                             Dim dbY As Integer = CType(dbRes("player_pos_y"), Integer)
@@ -185,14 +185,14 @@ Public Class FrmInventoryTracking
                                 ZDist = (dbZ - pos(2)) * -1
                             End If
                             If XDist > ZDist Then
-                                playerPosZ = ZDist
+                                distance = ZDist
                             Else
-                                playerPosZ = XDist
+                                distance = XDist
                             End If
                         End If
-                        ' With no position entered, playerPosZ stays 0, so the Distance column
+                        ' With no position entered, distance stays 0, so the Distance column
                         ' shows 0.
-                        playerPosZ = playerPosZ * -1
+                        distance = distance * -1
                         ' A row that fails here is left out of the grid and prevLine is not
                         ' updated.
                         Try
@@ -208,10 +208,10 @@ Public Class FrmInventoryTracking
                                 If prevLine(0) = dbRes("cross_id") AndAlso prevLine(1) = dbRes("player_pos_x") AndAlso prevLine(2) = dbRes("player_pos_y") AndAlso prevLine(3) = dbRes("player_pos_z") Then
                                     gridInvItems.Rows.Add(dbRes("id"), "", "", dt, "", "", dbRes("item_name"), dbRes("item_location"), dbRes("item_count"), dbRes("item_quality"))
                                 Else
-                                    gridInvItems.Rows.Add(dbRes("id"), dbRes("player_name"), dbRes("cross_id"), dt, playerPosZ, dbRes("player_pos_x") & " " & dbRes("player_pos_y") & " " & dbRes("player_pos_z"), dbRes("item_name"), dbRes("item_location"), dbRes("item_count"), dbRes("item_quality"))
+                                    gridInvItems.Rows.Add(dbRes("id"), dbRes("player_name"), dbRes("cross_id"), dt, distance, dbRes("player_pos_x") & " " & dbRes("player_pos_y") & " " & dbRes("player_pos_z"), dbRes("item_name"), dbRes("item_location"), dbRes("item_count"), dbRes("item_quality"))
                                 End If
                             Else
-                                gridInvItems.Rows.Add(dbRes("id"), dbRes("player_name"), dbRes("cross_id"), dt, playerPosZ, dbRes("player_pos_x") & " " & dbRes("player_pos_y") & " " & dbRes("player_pos_z"), dbRes("item_name"), dbRes("item_location"), dbRes("item_count"), dbRes("item_quality"))
+                                gridInvItems.Rows.Add(dbRes("id"), dbRes("player_name"), dbRes("cross_id"), dt, distance, dbRes("player_pos_x") & " " & dbRes("player_pos_y") & " " & dbRes("player_pos_z"), dbRes("item_name"), dbRes("item_location"), dbRes("item_count"), dbRes("item_quality"))
                             End If
                             prevLine = New Object() {dbRes("cross_id"), dbRes("player_pos_x"), dbRes("player_pos_y"), dbRes("player_pos_z")}
                         Catch ex As Exception

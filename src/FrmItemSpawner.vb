@@ -148,13 +148,13 @@ Public Class FrmItemSpawner
         ' Shows only rows whose count is not "0", so the admin can check the selection before
         ' confirming.
         gridItems.BeginEdit()
-        Dim expression2 As FilterDescriptor = New FilterDescriptor()
-        expression2.IsFilterEditor = True
-        expression2.PropertyName = "count"
-        expression2.Operator = FilterOperator.IsNotEqualTo
-        expression2.Value = "0"
-        gridItems.FilterDescriptors.Add(expression2)
-        gridItems.Columns("count").FilterDescriptor = expression2
+        Dim countFilter As FilterDescriptor = New FilterDescriptor()
+        countFilter.IsFilterEditor = True
+        countFilter.PropertyName = "count"
+        countFilter.Operator = FilterOperator.IsNotEqualTo
+        countFilter.Value = "0"
+        gridItems.FilterDescriptors.Add(countFilter)
+        gridItems.Columns("count").FilterDescriptor = countFilter
         gridItems.EndEdit()
     End Sub
     Private Sub SpawnItems()
@@ -243,13 +243,13 @@ Public Class FrmItemSpawner
         btnEditSpawnItems.Visible = False
 
         gridItems.BeginEdit()
-        Dim expression2 As FilterDescriptor = New FilterDescriptor()
-        expression2.IsFilterEditor = True
-        expression2.PropertyName = "count"
-        expression2.Operator = FilterOperator.Contains
-        expression2.Value = ""
-        gridItems.FilterDescriptors.Add(expression2)
-        gridItems.Columns("count").FilterDescriptor = expression2
+        Dim countFilter As FilterDescriptor = New FilterDescriptor()
+        countFilter.IsFilterEditor = True
+        countFilter.PropertyName = "count"
+        countFilter.Operator = FilterOperator.Contains
+        countFilter.Value = ""
+        gridItems.FilterDescriptors.Add(countFilter)
+        gridItems.Columns("count").FilterDescriptor = countFilter
         gridItems.EndEdit()
 
     End Sub

@@ -293,16 +293,16 @@ Module commands
 
         Dim whereClause As String = " Status = 'Online'"
         Dim whereClauseOptions As String = ""
-        Dim fullWhereClause As String
+        Dim playerSQL As String
         Dim sqlParams As New Dictionary(Of String, Object)
 
         Dim playerDR As DataTableReader
 
         Dim recParams As String() = rawParams.Split(":")
         recParams(0) = cev.ParseAllTokens(recParams(0), ev.PlayerInfo) ' the template's {player_*} are each row's, filled below
-        fullWhereClause = "SELECT * FROM players LEFT JOIN players_rat USING (cross_id) WHERE " & whereClause & whereClauseOptions
+        playerSQL = "SELECT * FROM players LEFT JOIN players_rat USING (cross_id) WHERE " & whereClause & whereClauseOptions
 
-        playerDR = ratDB.QueryResultsNew(fullWhereClause, sqlParams)
+        playerDR = ratDB.QueryResultsNew(playerSQL, sqlParams)
 
         Dim message As String = ""
         Dim RecordTemplate As String
@@ -517,11 +517,11 @@ Module commands
 
                     cev.SetEventVar("gb_item_quantity", itm.Quantity)
 
-                    Dim val1 As String = GetGroupAttr(pInfo.Info.GroupName, "cpm_installed")
+                    Dim cpmInstalledAttr As String = GetGroupAttr(pInfo.Info.GroupName, "cpm_installed")
                     Dim cpmInstalled As Boolean
                     Dim qualityToken As String
 
-                    If Boolean.TryParse(val1, cpmInstalled) Then
+                    If Boolean.TryParse(cpmInstalledAttr, cpmInstalled) Then
                         qualityToken = If(cpmInstalled AndAlso cev.GetEventVar("gb_item_quality") <> "", " 0", "")
                     Else
                         'Something is terribly wrong if we can't detect if CPM is installed
@@ -776,15 +776,15 @@ Module commands
         End Try
 
     End Sub
-    Private Async Function ShellCallBack(serverUpdate As Process, startInfo As ProcessStartInfo) As Task(Of String)
+    Private Async Function ShellCallBack(shellProcess As Process, startInfo As ProcessStartInfo) As Task(Of String)
         Dim response As String
         Dim reader As StreamReader
-        serverUpdate.StartInfo = startInfo
-        serverUpdate.Start()
-        reader = serverUpdate.StandardOutput
+        shellProcess.StartInfo = startInfo
+        shellProcess.Start()
+        reader = shellProcess.StandardOutput
 
         response = reader.ReadToEnd()
-        serverUpdate.Dispose()
+        shellProcess.Dispose()
         response = response.Replace(vbCrLf, "")
         response = response.Replace(vbLf, "")
         response = response.Trim

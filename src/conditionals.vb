@@ -2,14 +2,14 @@ Namespace RAT4
 Module conditionals
 
     Private Function CDGetExpireTime(ParamData) As Integer
-        Dim TI As String = ParamData(1).Substring(ParamData(1).Length - 1).ToUpper
-        Dim TE As String = ParamData(1).Substring(0, ParamData(1).Length - 1)
+        Dim unit As String = ParamData(1).Substring(ParamData(1).Length - 1).ToUpper
+        Dim amount As String = ParamData(1).Substring(0, ParamData(1).Length - 1)
 
-        Select Case TI
-            Case "S" : Return GetEpochTime(DateTime.UtcNow.AddSeconds(CDbl(TE)))
-            Case "M" : Return GetEpochTime(DateTime.UtcNow.AddMinutes(CDbl(TE)))
-            Case "H" : Return GetEpochTime(DateTime.UtcNow.AddHours(CDbl(TE)))
-            Case "D" : Return GetEpochTime(DateTime.UtcNow.AddDays(CDbl(TE)))
+        Select Case unit
+            Case "S" : Return GetEpochTime(DateTime.UtcNow.AddSeconds(CDbl(amount)))
+            Case "M" : Return GetEpochTime(DateTime.UtcNow.AddMinutes(CDbl(amount)))
+            Case "H" : Return GetEpochTime(DateTime.UtcNow.AddHours(CDbl(amount)))
+            Case "D" : Return GetEpochTime(DateTime.UtcNow.AddDays(CDbl(amount)))
         End Select
     End Function
     Private ReadOnly Property dBot As _discord3 ' the bot frmMain.NewBot made last
@@ -175,24 +175,24 @@ Module conditionals
                             End If
 
                             Try
-                                Dim userRolePosition As Integer = -1
+                                Dim requiredRolePosition As Integer = -1
 
                                 ' Retrieve the highest role position of the user
                                 Dim QT As Task(Of Integer) = dBot.GetUserHighestRole(userID)
-                                Dim HROle As Integer = QT.Result
-                                Dim comparisonTYpe As String = DataArray(1)
+                                Dim userHighestRole As Integer = QT.Result
+                                Dim comparisonType As String = DataArray(1)
                                 ' Determine the position of the required role
-                                userRolePosition = dBot.GetRolePosition(DataArray(2))
+                                requiredRolePosition = dBot.GetRolePosition(DataArray(2))
 
-                                Select Case comparisonTYpe
+                                Select Case comparisonType
                                     Case ">"
-                                        If HROle > userRolePosition Then RV = False Else RV = True
+                                        If userHighestRole > requiredRolePosition Then RV = False Else RV = True
                                     Case "<"
-                                        If HROle < userRolePosition Then RV = False Else RV = True
+                                        If userHighestRole < requiredRolePosition Then RV = False Else RV = True
                                     Case "<="
-                                        If HROle <= userRolePosition Then RV = False Else RV = True
+                                        If userHighestRole <= requiredRolePosition Then RV = False Else RV = True
                                     Case ">="
-                                        If HROle >= userRolePosition Then RV = False Else RV = True
+                                        If userHighestRole >= requiredRolePosition Then RV = False Else RV = True
                                     Case "="
                                         ' Passes if the user has the role
                                         If Await dBot.UserHasRole(ParseAllTokens(DataArray(2)), userID) = True Then RV = False Else RV = True

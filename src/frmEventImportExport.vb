@@ -21,11 +21,11 @@ Public Class frmEventImportExport
         Dim tmpEventList As Dictionary(Of String, cev._event) = cev.EventList
         gridExportEvents.Rows.Clear()
 
-        For Each kvp In tmpEventList.Values
-            gridExportEvents.Rows.Add({kvp.ID,
-                                       kvp.Name,
-                                       kvp.Type,
-                                       kvp.Source}
+        For Each ev In tmpEventList.Values
+            gridExportEvents.Rows.Add({ev.ID,
+                                       ev.Name,
+                                       ev.Type,
+                                       ev.Source}
                                     )
         Next
     End Sub
@@ -67,8 +67,8 @@ Public Class frmEventImportExport
     Private Function GetExportedEventContent() As String
 
         Dim OutputEventList As New List(Of cev._event)
-        For Each ev As GridViewRowInfo In gridExportEvents.SelectedRows()
-            Dim sid As String = ev.Cells("evId").Value
+        For Each row As GridViewRowInfo In gridExportEvents.SelectedRows()
+            Dim sid As String = row.Cells("evId").Value
             ' Rows with an ID of -1 are never exported.
             If sid = -1 Then
                 Continue For
@@ -168,8 +168,8 @@ Public Class frmEventImportExport
     End Sub
 
     Private Sub btnImportSelectedEvents_Click(sender As Object, e As EventArgs) Handles btnImportSelectedEvents.Click
-        For Each ev As GridViewRowInfo In gridImportEvents.SelectedRows
-            Dim sid As String = ev.Cells("evId").Value
+        For Each row As GridViewRowInfo In gridImportEvents.SelectedRows
+            Dim sid As String = row.Cells("evId").Value
             If sid = -1 Then
                 Continue For
             End If

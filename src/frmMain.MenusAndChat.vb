@@ -120,14 +120,14 @@ Partial Public Class frmMain
         ' Only one channel filter is active at a time: the previous channel's filter is removed
         ' before the new one is added.
         gridDiscordChat.FilterDescriptors.Clear()
-        Dim filter1 As New FilterDescriptor()
-        filter1.IsFilterEditor = True
-        filter1.PropertyName = "Channel ID"
-        filter1.Operator = FilterOperator.IsEqualTo
-        filter1.Value = lstDiscordChannels.SelectedItem.Value
+        Dim channelFilter As New FilterDescriptor()
+        channelFilter.IsFilterEditor = True
+        channelFilter.PropertyName = "Channel ID"
+        channelFilter.Operator = FilterOperator.IsEqualTo
+        channelFilter.Value = lstDiscordChannels.SelectedItem.Value
 
-        gridDiscordChat.FilterDescriptors.Add(filter1)
-        gridDiscordChat.Columns("channel_id").FilterDescriptor = filter1
+        gridDiscordChat.FilterDescriptors.Add(channelFilter)
+        gridDiscordChat.Columns("channel_id").FilterDescriptor = channelFilter
         gridDiscordChat.EnableFiltering = True
         gridDiscordChat.EnableCustomFiltering = False
 
@@ -737,10 +737,10 @@ Partial Public Class frmMain
     Private Sub ctxPlayerListTeleportToPlayer_Clicked(sender As Object, e As EventArgs) Handles ctxPlayerListTeleportToPlayer.Click
         Dim pId As String = gridPlayers.CurrentRow.Cells("crossId").Tag
 
-        Dim i As RadMenuItem = TryCast(sender, RadMenuItem)
+        Dim targetItem As RadMenuItem = TryCast(sender, RadMenuItem)
         ' Same prefixing as in GetSelectedPlayer. The clicked menu item's Tag supplies the
         ' teleport target.
-        Server.Send("teleportplayer " & "EOS_" & pId & " " & i.Tag, False, Nothing)
+        Server.Send("teleportplayer " & "EOS_" & pId & " " & targetItem.Tag, False, Nothing)
 
     End Sub
 End Class

@@ -209,10 +209,10 @@ Namespace RAT4
 
 			UpdateStats()
 
-			Dim WTAdmin As String = GetGroupAttr("DEFAULT", "WebTokenAdminUser")
-			Dim WTAdminT As String = GetGroupAttr("DEFAULT", "WebTokenAdminToken")
+			Dim webTokenAdminUser As String = GetGroupAttr("DEFAULT", "WebTokenAdminUser")
+			Dim webTokenAdminToken As String = GetGroupAttr("DEFAULT", "WebTokenAdminToken")
 			' A missing web token user or token is treated as a first-time setup.
-			If firstServer Or (WTAdmin = "" Or WTAdminT = "") Then
+			If firstServer Or (webTokenAdminUser = "" Or webTokenAdminToken = "") Then
 				If RadMessageBox.Show(Me, "It appears this might be the first time you've setup a server, would you like to create a new server now?", "Create Server", MessageBoxButtons.YesNo, RadMessageIcon.Question) = DialogResult.Yes Then
 					Dim _SettingsForm As New frmSettings
 					_SettingsForm.pvSettingsTopNav.SelectedPage = _SettingsForm.settingsLocalServerTab
@@ -253,24 +253,24 @@ Namespace RAT4
 		Friend Sub SetPlayerGroups()
 
 			'Remove any existing player groups
-			For Each ggg As RadMenuItem In ctxPlayerListSetGroup.Items
+			For Each groupItem As RadMenuItem In ctxPlayerListSetGroup.Items
 				' Handlers are detached before the items are cleared, so the discarded items keep
 				' no reference to this form.
-				RemoveHandler ggg.Click, AddressOf menuSetPlayerGroup_Click
+				RemoveHandler groupItem.Click, AddressOf menuSetPlayerGroup_Click
 			Next
 
 			ctxPlayerListSetGroup.Items.Clear()
 
 
-			For Each GroupName In PlayerGroups
-				Dim _group As New RadMenuItem
-				_group.Text = GroupName.Value.GName
-				_group.Tag = GroupName.Value.GTag
-				_group.Name = GroupName.Value.GName
-				AddHandler _group.Click, AddressOf menuSetPlayerGroup_Click
+			For Each group In PlayerGroups
+				Dim groupItem As New RadMenuItem
+				groupItem.Text = group.Value.GName
+				groupItem.Tag = group.Value.GTag
+				groupItem.Name = group.Value.GName
+				AddHandler groupItem.Click, AddressOf menuSetPlayerGroup_Click
 
 
-				ctxPlayerListSetGroup.Items.Add(_group)
+				ctxPlayerListSetGroup.Items.Add(groupItem)
 			Next
 
 

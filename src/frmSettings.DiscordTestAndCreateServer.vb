@@ -97,15 +97,15 @@ Partial Public Class frmSettings
 
         If Server.Install(txtCSServerPath.Text, True, "", Nothing) Then
             If RadMessageBox.Show(Me, "Server files downloaded successfully, click OK to start the server and begin the game world generation.", "Server Downloaded", MessageBoxButtons.OKCancel, RadMessageIcon.Info) = DialogResult.OK Then
-                Dim x As Boolean
+                Dim started As Boolean
                 'Started the server, moving on.
                 Server.ServerManuallyStopped = False
                 RATInternalTimers("RESTARTSERVER").Enabled = False  'Disable restart during generation, re-enable later.
-                x = Server.StartServer()
-                frmMain.UpdateServerStatusDisplay(x)
+                started = Server.StartServer()
+                frmMain.UpdateServerStatusDisplay(started)
                 ' If the start fails, this exits with the restart timer still disabled and without
                 ' trying telnet.
-                If Not x Then
+                If Not started Then
                     RadMessageBox.Show(Me, "There was an error starting the server.", "Server Start Error", MessageBoxButtons.OK, RadMessageIcon.Exclamation)
                     Exit Sub
                 End If
