@@ -292,7 +292,7 @@ Partial Public Class FrmGroupEditor
 
         Next
 
-        ' Selecting the first item fires lstAtrrs_SelectedItemChanged, which sets CurrentAttr.
+        ' Selecting the first item fires lstAttrs_SelectedItemChanged, which sets CurrentAttr.
         If lstAttrs.Items.Count > 0 Then lstAttrs.SelectedIndex = 0
     End Sub
 
@@ -334,7 +334,7 @@ Partial Public Class FrmGroupEditor
 
 
     End Sub
-    Private Sub lstAtrrs_SelectedItemChanged(sender As Object, e As EventArgs) Handles lstAttrs.SelectedItemChanged
+    Private Sub lstAttrs_SelectedItemChanged(sender As Object, e As EventArgs) Handles lstAttrs.SelectedItemChanged
 
         NewAttr = False
         If lstAttrs.SelectedIndex < 0 Then Return

@@ -19,7 +19,7 @@ Public Class FrmRATInstance
         _dbSQLite.OpenFile((dataFolder & "\7d2d_rat4_clean.db").Replace("\"c, Path.DirectorySeparatorChar)).Dispose()
     End Sub
 
-    Private Sub RadButton1_Click(sender As Object, e As EventArgs) Handles btnCreateInstance.Click
+    Private Sub btnCreateInstance_Click(sender As Object, e As EventArgs) Handles btnCreateInstance.Click
 
         ' Cleared so the log shows only this run's results.
         txtRATInstanceLog.Text = ""

@@ -225,7 +225,7 @@ Partial Public Class frmMain
         txtGameChat.Text = ""
     End Sub
 
-    Private Sub tbShowEventVars_ToggleStateChanged_1(sender As Object, args As Telerik.WinControls.UI.StateChangedEventArgs) Handles tbShowEventVars.ToggleStateChanged
+    Private Sub tbShowEventVars_ToggleStateChanged(sender As Object, args As Telerik.WinControls.UI.StateChangedEventArgs) Handles tbShowEventVars.ToggleStateChanged
         ' The toggle state is copied straight to the parser flag that shows event variables in the
         ' console.
         GS_Parser.ShowEventVarsInConsole = tbShowEventVars.IsChecked
