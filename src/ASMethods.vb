@@ -118,10 +118,8 @@ Module ASMethods
         Dim rolepos As Integer = -1
 
         Try
-            Dim posTask = frmMain.dBot.GetUserHighestRole(discordUserId)
             ' Result waits synchronously for the role lookup.
-            Dim pos = posTask.Result
-            rolepos = pos
+            rolepos = frmMain.dBot.GetUserHighestRole(discordUserId).Result
         Catch ex As Exception
             RATLog("ERROR: RSCRIPT - GETDISCORDROLEPOS: " & ex.Message)
             LogException(ex)

@@ -51,8 +51,7 @@ Public Class FrmScheduledEvents
         For Each res As String In strResources
             Dim resCheck As Boolean = False
             For Each s As Telerik.WinControls.UI.IResource In SchedulerResource
-                Dim s2 As String = s.Name
-                If s2.ToUpper = res.ToUpper Then
+                If s.Name.ToUpper = res.ToUpper Then
                     resCheck = True
                 End If
             Next
@@ -215,8 +214,7 @@ Public Class FrmScheduledEvents
         Dim cmbShowTimeAsLabel As Control = dialog.Controls.Find("cmbShowTimeAs", True)(0)
         If cmbShowTimeAsLabel IsNot Nothing Then cmbShowTimeAsLabel.Visible = False
 
-        Dim timeComboBox As RadDropDownList = reminderDropdown
-        timeComboBox.SelectedIndex = 1
+        reminderDropdown.SelectedIndex = 1
         Dim timeval As Integer = 1
     End Sub
 

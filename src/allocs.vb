@@ -12,10 +12,8 @@ Module allocs
     Private Property Port As String = Server.Config.WDPort
 
     Friend Sub LoadToken()
-        Dim ADUser As String = modGroups.GetGroupAttr("DEFAULT", "WebTokenAdminUser")
-        Dim ADToken As String = modGroups.GetGroupAttr("DEFAULT", "WebTokenAdminToken")
-        User = ADUser
-        Token = ADToken
+        User = modGroups.GetGroupAttr("DEFAULT", "WebTokenAdminUser")
+        Token = modGroups.GetGroupAttr("DEFAULT", "WebTokenAdminToken")
         Return
     End Sub
 
@@ -46,14 +44,12 @@ Module allocs
 
     Friend Async Function GetOnlinePlayers() As Task(Of String)
         Dim PlayerURL As String = "http://" & Host & ":" & Port & "/api/getplayersonline"
-        Dim Response As String = Await WebAPI(PlayerURL)
-        Return Response
+        Return Await WebAPI(PlayerURL)
     End Function
 
     Friend Async Function GetPlayerInventory(SteamId As String) As Task(Of String)
         Dim PlayerURL As String = "http://" & Host & ":" & Port & "/api/getplayerinventory?userid=" & SteamId
-        Dim Response As String = Await WebAPI(PlayerURL)
-        Return Response
+        Return Await WebAPI(PlayerURL)
     End Function
 
     Private Async Function WebAPI(URL As String) As Task(Of String)

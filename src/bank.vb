@@ -205,14 +205,12 @@ Module bank
             ' set the event variable
             cev.SetEventVar("bank_funds_amount", price.Replace("-", ""))
 
-            Dim youpayyou As String
             Dim payee As Players._player
 
             If commands.Length = 5 Then
 
                 ' transfers to a different account
-                youpayyou = commands(4)
-                payee = Players.GetPlayer(youpayyou)
+                payee = Players.GetPlayer(commands(4))
                 If player.Info.CrossID = payee.Info.CrossID Then
                     Server.Send(cev.ParseAllTokens(GetGroupAttr(player.Info.GroupName, "bank_pay_self_txt"), player, Nothing), False, Nothing)
                     Exit Sub

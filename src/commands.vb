@@ -25,16 +25,14 @@ Module commands
     Friend Function GetCommandParameters(ratCommand As String, scriptLine As String) As String()
         Try
             Dim tmpparams As String = cev.ParseAllTokens(Split(scriptLine, vbCrLf).First(Function(tmpScriptLine) tmpScriptLine.StartsWith(ratCommand & ":")))
-            Dim tmpArray() As String = tmpparams.Split(":"c)
-            Return tmpArray
+            Return tmpparams.Split(":"c)
         Catch ex As Exception
         End Try
         Return Nothing
     End Function
     Friend Function GetConditionParameters(ratCommand As String, scriptLine As String) As String()
         Dim tmpparams As String = cev.ParseAllTokens(scriptLine.Split(New String() {"||", vbNewLine}, StringSplitOptions.None).First(Function(tmpScriptLine) tmpScriptLine.StartsWith(ratCommand & ":")))
-        Dim tmpArray() As String = tmpparams.Split(":"c)
-        Return tmpArray
+        Return tmpparams.Split(":"c)
     End Function
     Friend Sub ListEventVars(rawParams As String, Optional dataObject As Dictionary(Of String, Object) = Nothing)
         cev.SetEventVar("vars", Join(gVars.globalVars.Keys.ToArray, ",") & "," & Join(cev.EventVars.Keys.ToArray, ","))

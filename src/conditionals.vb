@@ -178,8 +178,7 @@ Module conditionals
                                 Dim requiredRolePosition As Integer = -1
 
                                 ' Retrieve the highest role position of the user
-                                Dim QT As Task(Of Integer) = dBot.GetUserHighestRole(userID)
-                                Dim userHighestRole As Integer = QT.Result
+                                Dim userHighestRole As Integer = dBot.GetUserHighestRole(userID).Result
                                 Dim comparisonType As String = DataArray(1)
                                 ' Determine the position of the required role
                                 requiredRolePosition = dBot.GetRolePosition(DataArray(2))

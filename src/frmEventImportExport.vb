@@ -18,10 +18,9 @@ Public Class frmEventImportExport
         ' EventList is refreshed first, because the export later reads events from it by the
         ' grid's ID.
         cev.GetEvents()
-        Dim tmpEventList As Dictionary(Of String, cev._event) = cev.EventList
         gridExportEvents.Rows.Clear()
 
-        For Each ev In tmpEventList.Values
+        For Each ev In cev.EventList.Values
             gridExportEvents.Rows.Add({ev.ID,
                                        ev.Name,
                                        ev.Type,
@@ -73,8 +72,7 @@ Public Class frmEventImportExport
             If sid = -1 Then
                 Continue For
             Else
-                Dim tmpEv As cev._event = cev.EventList(sid)
-                OutputEventList.Add(tmpEv)
+                OutputEventList.Add(cev.EventList(sid))
             End If
 
         Next

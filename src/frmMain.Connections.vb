@@ -96,8 +96,7 @@ Partial Public Class frmMain
 
     ' -- This causes a new line to be appended to the gridDiscordChat
     Friend Async Function AddToDiscordWindow(Content As String, ChannelId As ULong, Optional ChatUserName As String = Nothing) As Task
-        Dim currentDateTime As Date = Now
-        Dim currentLocalDateTime As String = currentDateTime.ToString(My.Settings.DateTimeFormat)
+        Dim currentLocalDateTime As String = Now.ToString(My.Settings.DateTimeFormat)
         ' In VB an empty string also equals Nothing, so an empty name falls back to the bot name.
         If ChatUserName = Nothing Then
             ' -- this is NOT a player chat entry, so get the Server.Config.Discord.BotName

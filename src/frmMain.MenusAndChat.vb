@@ -140,9 +140,7 @@ Partial Public Class frmMain
 
     Friend Sub AddToDiscordWindow(Content As String)
 
-        Dim timevar = Now()
-
-        Dim cTimeStamp = timevar.ToString(My.Settings.DateTimeFormat)
+        Dim cTimeStamp = Now().ToString(My.Settings.DateTimeFormat)
         gridDiscordChat.Rows.Add(cTimeStamp, Server.Config.Discord.BotName, Content)
         ' One row is removed per added row, so the grid stays capped at 1000. The 1001st row
         ' pushes out the oldest one.

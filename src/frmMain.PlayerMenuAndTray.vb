@@ -177,8 +177,7 @@ Partial Public Class frmMain
         timers.RATInternalTimers("RESTARTSERVER").Enabled = False
         ' The Boolean returned by StartServer drives the status display, whether the start worked
         ' or failed.
-        Dim sRet As Boolean = Server.StartServer
-        UpdateServerStatusDisplay(sRet)
+        UpdateServerStatusDisplay(Server.StartServer)
     End Sub
 
     Private Sub cbarDiscordConnection_Click(sender As Object, e As EventArgs) Handles cbarDiscordConnection.Click

@@ -603,8 +603,7 @@ Namespace RAT4
 			' The selected command and the typed text are joined by a space, then trimmed. For
 			' example, "say" with "hello" sends "say hello", and an empty command with "hello"
 			' sends "hello".
-			Dim __CMD As String = (cmbConsoleCommands.Text & " " & txtConsoleCommand.Text).Trim()
-			Send(__CMD, False, Nothing)
+			Send((cmbConsoleCommands.Text & " " & txtConsoleCommand.Text).Trim(), False, Nothing)
 			txtConsoleCommand.Text = ""
 			' Resets the command picker after every send, so the next command starts from the
 			' first entry.
