@@ -32,7 +32,7 @@ Partial Public Class frmMain
             If Not IsNothing(dBot) Then
                 ' Disconnected is the zero value of Discord's ConnectionState, so the old client
                 ' is stopped in every other state, including while connecting.
-                If dBot.Client.ConnectionState <> 0 Then
+                If dBot.Client.ConnectionState <> ConnectionState.Disconnected Then
                     dBot.Client.StopAsync()
                 End If
             End If
