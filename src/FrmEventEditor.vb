@@ -19,8 +19,8 @@ Public Class FrmEventEditor
         gridEvents.Rows.Clear()
         Dim found As Boolean = False
         For Each ev As cev._event In cev.EventList.Values
-            gridEvents.Rows.Add(CStr(ev.ID), ev.Name, ev.Type, If(ev.Enabled, "Yes", "No"))
-            If CStr(ev.ID) = selectId Then
+            gridEvents.Rows.Add(ev.ID, ev.Name, ev.Type, If(ev.Enabled, "Yes", "No"))
+            If ev.ID = selectId Then
                 gridEvents.CurrentRow = gridEvents.Rows(gridEvents.Rows.Count - 1)
                 found = True
             End If
@@ -46,7 +46,7 @@ Public Class FrmEventEditor
         Dim ev As cev._event = Nothing
         If Not cev.EventList.TryGetValue(gridEvents.SelectedRows(0).Cells("id").Value & "", ev) Then Exit Sub
 
-        currentId = CStr(ev.ID)
+        currentId = ev.ID
         txtName.Text = ev.Name
         cmbType.Text = ev.Type
         txtDescription.Text = ev.Description

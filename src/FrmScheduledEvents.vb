@@ -159,7 +159,7 @@ Public Class FrmScheduledEvents
     ''' </summary>
     Private Sub checkedCmbResource_ItemCheckedChanged(ByVal sender As Object, ByVal e As RadCheckedListDataItemEventArgs)
         If e.Item.Checked Then
-            Select Case CType(e.Item, Telerik.WinControls.UI.RadListDataItem).Text.ToUpper()
+            Select Case e.Item.Text.ToUpper()
                 Case "LOCAL SERVER RESTART"
                     Dim DrDesc As Control = CurrentAppointmentDialog.Controls.Find("textBoxDescription", True)(0)
                     If IsNothing(DrDesc) Or DrDesc.Text = "" Then
