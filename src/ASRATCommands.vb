@@ -529,20 +529,20 @@ Module ASRATCommands
         Try
             Dim paramList As List(Of String) = New List(Of String)(rawParams.Split(" "))
             Dim ShellCmd As String = paramList(0)
-            Dim Proc As New System.Diagnostics.ProcessStartInfo(ShellCmd)
-            Dim pShell As New Process
+            Dim startInfo As New System.Diagnostics.ProcessStartInfo(ShellCmd)
+            Dim shellProcess As New Process
             paramList.Remove(paramList(0))
             Dim CmdParams As String = String.Join(" ", paramList)
-            Proc.WindowStyle = ProcessWindowStyle.Minimized
-            Proc.WorkingDirectory = Application.StartupPath
-            Proc.Arguments = cev.ParseAllTokens(CmdParams, Nothing, Nothing)
-            Proc.RedirectStandardOutput = True
-            Proc.UseShellExecute = False
-            Proc.CreateNoWindow = True
+            startInfo.WindowStyle = ProcessWindowStyle.Minimized
+            startInfo.WorkingDirectory = Application.StartupPath
+            startInfo.Arguments = cev.ParseAllTokens(CmdParams, Nothing, Nothing)
+            startInfo.RedirectStandardOutput = True
+            startInfo.UseShellExecute = False
+            startInfo.CreateNoWindow = True
             Dim wait As Boolean = True
-            Dim Response = Await ShellCallBack(pShell, Proc)
-            pShell.Close()
-            pShell.Dispose()
+            Dim Response = Await ShellCallBack(shellProcess, startInfo)
+            shellProcess.Close()
+            shellProcess.Dispose()
 
         Catch ex As Exception
             Utils.RATLog("Error performing SHELL command: " & rawParams, False, Nothing, False)

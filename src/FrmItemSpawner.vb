@@ -35,7 +35,7 @@ Public Class FrmItemSpawner
         For Each itm As gameItem In AllItems
 
             Dim name As String = itm.Name
-            Dim n As String = GetLocalString(itm.Name)
+            Dim localName As String = GetLocalString(itm.Name)
             Dim Category As String = itm.Category
 
             ' The icon file name comes from the item name, with a custom icon taking priority. For
@@ -101,7 +101,7 @@ Public Class FrmItemSpawner
             End If
             ' Values follow the designer's column order: slotId, ItemKey, itemCategory, itemImage,
             ' itemName, quality, count. Quality and count start at 0.
-            gridItems.Rows.Add("", name, Category, Img, n, 0, 0)
+            gridItems.Rows.Add("", name, Category, Img, localName, 0, 0)
         Next
         gridItems.EndUpdate()
     End Sub

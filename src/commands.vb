@@ -448,29 +448,29 @@ Module commands
     End Sub
     Friend Sub GetSpecifiedGrabBag(ev As cev._event, rawParams As String)
         Try
-            Dim specBag As String()
+            Dim bagParams As String()
             Dim specBagId As Integer
 
             'Get the command parameters from the event script, parse tokens/substitutions
-            specBag = GetCommandParameters(".GETGRABBAG", ev.Script)
+            bagParams = GetCommandParameters(".GETGRABBAG", ev.Script)
 
             'Get the id of the bag from the command parameters 
-            specBagId = GetBagIdFromName(specBag(2))
+            specBagId = GetBagIdFromName(bagParams(2))
 
             ' Get number of items 
-            Dim itemCount As Integer = specBag(3)
+            Dim itemCount As Integer = bagParams(3)
 
             ' Get player object of target                
-            Dim _pl As Players._player = GetPlayer(specBag(1))
+            Dim _pl As Players._player = GetPlayer(bagParams(1))
 
             ' Check for the allow-duplicates flag, set to false if not present
-            Dim allowDuplicates As Boolean = If(specBag.Length = 5 AndAlso specBag(4).ToLower() = "true", True, False)
+            Dim allowDuplicates As Boolean = If(bagParams.Length = 5 AndAlso bagParams(4).ToLower() = "true", True, False)
 
             If specBagId = 0 Then
-                RATLog("Unable to locate a bag with name: " & specBag(2))
+                RATLog("Unable to locate a bag with name: " & bagParams(2))
                 Exit Sub
             End If
-            cev.SetEventVar("gb_bag_name", specBag(2))
+            cev.SetEventVar("gb_bag_name", bagParams(2))
             GetGrabBag(ev, specBagId, itemCount, _pl, allowDuplicates)
 
         Catch ex As Exception
@@ -753,21 +753,21 @@ Module commands
         Try
             Dim shellCmd As List(Of String) = rawParams.Split(" "c).ToList
             Dim shellFile As String = shellCmd(0)
-            Dim shellProc As New ProcessStartInfo(shellFile)
-            Dim Proc As New Process
+            Dim startInfo As New ProcessStartInfo(shellFile)
+            Dim shellProcess As New Process
             shellCmd.Remove(shellCmd(0))
             Dim shellArgs As String = String.Join(" ", shellCmd)
-            shellProc.WindowStyle = ProcessWindowStyle.Minimized
-            shellProc.WorkingDirectory = Application.StartupPath
-            shellProc.Arguments = ParseAllTokens(shellArgs, ev.PlayerInfo)
-            shellProc.RedirectStandardOutput = True
-            shellProc.UseShellExecute = False
-            shellProc.CreateNoWindow = True
+            startInfo.WindowStyle = ProcessWindowStyle.Minimized
+            startInfo.WorkingDirectory = Application.StartupPath
+            startInfo.Arguments = ParseAllTokens(shellArgs, ev.PlayerInfo)
+            startInfo.RedirectStandardOutput = True
+            startInfo.UseShellExecute = False
+            startInfo.CreateNoWindow = True
 
-            Dim response = Await ShellCallBack(Proc, shellProc)
+            Dim response = Await ShellCallBack(shellProcess, startInfo)
 
-            Proc.Close()
-            Proc.Dispose()
+            shellProcess.Close()
+            shellProcess.Dispose()
         Catch ex As Exception
             RATLog("Error performing SHELL command: " & rawParams)
             LogException(ex)
