@@ -133,14 +133,14 @@ Public Class FrmRestoreFromBackup
 				RestoreLog("Restoring serverconfig.xml...")
 				' Side files share the set's base name plus a suffix, so "W_G_3.zip" becomes
 				' "W_G_3_serverconfig.xml".
-				Dim serverConfigFreshInstance As String = BackupFolder & "\" & backupName.Replace(".zip", "") & "_" & Config.ServerConfigFilename
-				File.Copy(serverConfigFreshInstance, Config.ServerPath & "\" & Config.ServerConfigFilename, True)
+				Dim serverConfigBackup As String = BackupFolder & "\" & backupName.Replace(".zip", "") & "_" & Config.ServerConfigFilename
+				File.Copy(serverConfigBackup, Config.ServerPath & "\" & Config.ServerConfigFilename, True)
 			End If
 
 			If chkRestoreCustomBatchFile.Checked = True Then
 				RestoreLog("Restoring custom start batch file...")
-				Dim batchFreshInstance As String = BackupFolder & "\" & backupName.Replace(".zip", "") & "rat_server_start.bat"
-				File.Copy(batchFreshInstance, CustomStartFile, True)
+				Dim batchBackup As String = BackupFolder & "\" & backupName.Replace(".zip", "") & "rat_server_start.bat"
+				File.Copy(batchBackup, CustomStartFile, True)
 			End If
 
 			If chkRestoreRATDB.Checked = True Then
@@ -148,20 +148,20 @@ Public Class FrmRestoreFromBackup
 				' The connection is closed first so the database file is not held open while it is
 				' overwritten.
 				frmMain.ratDB.CloseConnection()
-				Dim ratDBFreshInstance As String = BackupFolder & "\" & backupName.Replace(".zip", "") & "_7d2d_rat4.db"
-				File.Copy(ratDBFreshInstance, GetRATDataFolder() & "\7d2d_rat4.db", True)
+				Dim ratDBBackup As String = BackupFolder & "\" & backupName.Replace(".zip", "") & "_7d2d_rat4.db"
+				File.Copy(ratDBBackup, GetRATDataFolder() & "\7d2d_rat4.db", True)
 			End If
 
 			If chkRestoreRATSchedules.Checked = True Then
 				RestoreLog("Restoring RAT Schedule file...")
-				Dim scheduleFreshInstance As String = BackupFolder & "\" & backupName.Replace(".zip", "") & "_schedule.dat"
-				File.Copy(scheduleFreshInstance, GetRATDataFolder() & "\" & Config.DisplayName & "_schedule.dat", True)
+				Dim scheduleBackup As String = BackupFolder & "\" & backupName.Replace(".zip", "") & "_schedule.dat"
+				File.Copy(scheduleBackup, GetRATDataFolder() & "\" & Config.DisplayName & "_schedule.dat", True)
 			End If
 
 			If chkRestoreRATCooldowns.Checked = True Then
 				RestoreLog("Restoring RAT Cooldown file...")
-				Dim cooldownFreshInstance As String = BackupFolder & "\" & backupName.Replace(".zip", "") & "_cooldowns.dat"
-				File.Copy(cooldownFreshInstance, GetRATDataFolder() & "\" & Config.DisplayName & "_cooldowns.dat", True)
+				Dim cooldownBackup As String = BackupFolder & "\" & backupName.Replace(".zip", "") & "_cooldowns.dat"
+				File.Copy(cooldownBackup, GetRATDataFolder() & "\" & Config.DisplayName & "_cooldowns.dat", True)
 				cooldown.Import()
 			End If
 
