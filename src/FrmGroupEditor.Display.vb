@@ -143,13 +143,13 @@ Partial Public Class FrmGroupEditor
         Attr = (From x As _GroupAttrs In CurrentGroup.GAttrs
                 Where x.AKey = key).
                 FirstOrDefault
-        Dim DefaultGroupName As String
+        Dim description As String
         ' An empty description falls back to the DEFAULT group's one. For example, "(bank_enabled)
         ' Enables the bank" is shown.
-        If Not Attr.ADesc = "" Then DefaultGroupName = Attr.ADesc Else DefaultGroupName = GetAttr(key, "DEFAULT").ADesc
+        If Not Attr.ADesc = "" Then description = Attr.ADesc Else description = GetAttr(key, "DEFAULT").ADesc
 
 
-        ttGroups.SetToolTip(ctrl, $"({key}) {DefaultGroupName}")
+        ttGroups.SetToolTip(ctrl, $"({key}) {description}")
 
     End Function
     Private Sub DisplayRATAttrs()
@@ -292,7 +292,7 @@ Partial Public Class FrmGroupEditor
 
         Next
 
-        ' Selecting the first item fires lstAtrrs_SelectedItemChanged, which sets CurrentAttr.
+        ' Selecting the first item fires lstAttrs_SelectedItemChanged, which sets CurrentAttr.
         If lstAttrs.Items.Count > 0 Then lstAttrs.SelectedIndex = 0
     End Sub
 
@@ -334,7 +334,7 @@ Partial Public Class FrmGroupEditor
 
 
     End Sub
-    Private Sub lstAtrrs_SelectedItemChanged(sender As Object, e As EventArgs) Handles lstAttrs.SelectedItemChanged
+    Private Sub lstAttrs_SelectedItemChanged(sender As Object, e As EventArgs) Handles lstAttrs.SelectedItemChanged
 
         NewAttr = False
         If lstAttrs.SelectedIndex < 0 Then Return

@@ -25,16 +25,14 @@ Module commands
     Friend Function GetCommandParameters(ratCommand As String, scriptLine As String) As String()
         Try
             Dim tmpparams As String = cev.ParseAllTokens(Split(scriptLine, vbCrLf).First(Function(tmpScriptLine) tmpScriptLine.StartsWith(ratCommand & ":")))
-            Dim tmpArray() As String = tmpparams.Split(":"c)
-            Return tmpArray
+            Return tmpparams.Split(":"c)
         Catch ex As Exception
         End Try
         Return Nothing
     End Function
     Friend Function GetConditionParameters(ratCommand As String, scriptLine As String) As String()
         Dim tmpparams As String = cev.ParseAllTokens(scriptLine.Split(New String() {"||", vbNewLine}, StringSplitOptions.None).First(Function(tmpScriptLine) tmpScriptLine.StartsWith(ratCommand & ":")))
-        Dim tmpArray() As String = tmpparams.Split(":"c)
-        Return tmpArray
+        Return tmpparams.Split(":"c)
     End Function
     Friend Sub ListEventVars(rawParams As String, Optional dataObject As Dictionary(Of String, Object) = Nothing)
         cev.SetEventVar("vars", Join(gVars.globalVars.Keys.ToArray, ",") & "," & Join(cev.EventVars.Keys.ToArray, ","))
@@ -293,16 +291,16 @@ Module commands
 
         Dim whereClause As String = " Status = 'Online'"
         Dim whereClauseOptions As String = ""
-        Dim fullWhereClause As String
+        Dim playerSQL As String
         Dim sqlParams As New Dictionary(Of String, Object)
 
         Dim playerDR As DataTableReader
 
         Dim recParams As String() = rawParams.Split(":")
         recParams(0) = cev.ParseAllTokens(recParams(0), ev.PlayerInfo) ' the template's {player_*} are each row's, filled below
-        fullWhereClause = "SELECT * FROM players LEFT JOIN players_rat USING (cross_id) WHERE " & whereClause & whereClauseOptions
+        playerSQL = "SELECT * FROM players LEFT JOIN players_rat USING (cross_id) WHERE " & whereClause & whereClauseOptions
 
-        playerDR = ratDB.QueryResultsNew(fullWhereClause, sqlParams)
+        playerDR = ratDB.QueryResultsNew(playerSQL, sqlParams)
 
         Dim message As String = ""
         Dim RecordTemplate As String
@@ -450,29 +448,29 @@ Module commands
     End Sub
     Friend Sub GetSpecifiedGrabBag(ev As cev._event, rawParams As String)
         Try
-            Dim specBag As String()
+            Dim bagParams As String()
             Dim specBagId As Integer
 
             'Get the command parameters from the event script, parse tokens/substitutions
-            specBag = GetCommandParameters(".GETGRABBAG", ev.Script)
+            bagParams = GetCommandParameters(".GETGRABBAG", ev.Script)
 
             'Get the id of the bag from the command parameters 
-            specBagId = GetBagIdFromName(specBag(2))
+            specBagId = GetBagIdFromName(bagParams(2))
 
             ' Get number of items 
-            Dim itemCount As Integer = specBag(3)
+            Dim itemCount As Integer = bagParams(3)
 
             ' Get player object of target                
-            Dim _pl As Players._player = GetPlayer(specBag(1))
+            Dim _pl As Players._player = GetPlayer(bagParams(1))
 
             ' Check for the allow-duplicates flag, set to false if not present
-            Dim allowDuplicates As Boolean = If(specBag.Length = 5 AndAlso specBag(4).ToLower() = "true", True, False)
+            Dim allowDuplicates As Boolean = If(bagParams.Length = 5 AndAlso bagParams(4).ToLower() = "true", True, False)
 
             If specBagId = 0 Then
-                RATLog("Unable to locate a bag with name: " & specBag(2))
+                RATLog("Unable to locate a bag with name: " & bagParams(2))
                 Exit Sub
             End If
-            cev.SetEventVar("gb_bag_name", specBag(2))
+            cev.SetEventVar("gb_bag_name", bagParams(2))
             GetGrabBag(ev, specBagId, itemCount, _pl, allowDuplicates)
 
         Catch ex As Exception
@@ -517,11 +515,11 @@ Module commands
 
                     cev.SetEventVar("gb_item_quantity", itm.Quantity)
 
-                    Dim val1 As String = GetGroupAttr(pInfo.Info.GroupName, "cpm_installed")
+                    Dim cpmInstalledAttr As String = GetGroupAttr(pInfo.Info.GroupName, "cpm_installed")
                     Dim cpmInstalled As Boolean
                     Dim qualityToken As String
 
-                    If Boolean.TryParse(val1, cpmInstalled) Then
+                    If Boolean.TryParse(cpmInstalledAttr, cpmInstalled) Then
                         qualityToken = If(cpmInstalled AndAlso cev.GetEventVar("gb_item_quality") <> "", " 0", "")
                     Else
                         'Something is terribly wrong if we can't detect if CPM is installed
@@ -755,36 +753,36 @@ Module commands
         Try
             Dim shellCmd As List(Of String) = rawParams.Split(" "c).ToList
             Dim shellFile As String = shellCmd(0)
-            Dim shellProc As New ProcessStartInfo(shellFile)
-            Dim Proc As New Process
+            Dim startInfo As New ProcessStartInfo(shellFile)
+            Dim shellProcess As New Process
             shellCmd.Remove(shellCmd(0))
             Dim shellArgs As String = String.Join(" ", shellCmd)
-            shellProc.WindowStyle = ProcessWindowStyle.Minimized
-            shellProc.WorkingDirectory = Application.StartupPath
-            shellProc.Arguments = ParseAllTokens(shellArgs, ev.PlayerInfo)
-            shellProc.RedirectStandardOutput = True
-            shellProc.UseShellExecute = False
-            shellProc.CreateNoWindow = True
+            startInfo.WindowStyle = ProcessWindowStyle.Minimized
+            startInfo.WorkingDirectory = Application.StartupPath
+            startInfo.Arguments = ParseAllTokens(shellArgs, ev.PlayerInfo)
+            startInfo.RedirectStandardOutput = True
+            startInfo.UseShellExecute = False
+            startInfo.CreateNoWindow = True
 
-            Dim response = Await ShellCallBack(Proc, shellProc)
+            Dim response = Await ShellCallBack(shellProcess, startInfo)
 
-            Proc.Close()
-            Proc.Dispose()
+            shellProcess.Close()
+            shellProcess.Dispose()
         Catch ex As Exception
             RATLog("Error performing SHELL command: " & rawParams)
             LogException(ex)
         End Try
 
     End Sub
-    Private Async Function ShellCallBack(serverUpdate As Process, startInfo As ProcessStartInfo) As Task(Of String)
+    Private Async Function ShellCallBack(shellProcess As Process, startInfo As ProcessStartInfo) As Task(Of String)
         Dim response As String
         Dim reader As StreamReader
-        serverUpdate.StartInfo = startInfo
-        serverUpdate.Start()
-        reader = serverUpdate.StandardOutput
+        shellProcess.StartInfo = startInfo
+        shellProcess.Start()
+        reader = shellProcess.StandardOutput
 
         response = reader.ReadToEnd()
-        serverUpdate.Dispose()
+        shellProcess.Dispose()
         response = response.Replace(vbCrLf, "")
         response = response.Replace(vbLf, "")
         response = response.Trim

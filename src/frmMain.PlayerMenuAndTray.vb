@@ -177,8 +177,7 @@ Partial Public Class frmMain
         timers.RATInternalTimers("RESTARTSERVER").Enabled = False
         ' The Boolean returned by StartServer drives the status display, whether the start worked
         ' or failed.
-        Dim sRet As Boolean = Server.StartServer
-        UpdateServerStatusDisplay(sRet)
+        UpdateServerStatusDisplay(Server.StartServer)
     End Sub
 
     Private Sub cbarDiscordConnection_Click(sender As Object, e As EventArgs) Handles cbarDiscordConnection.Click
@@ -225,7 +224,7 @@ Partial Public Class frmMain
         txtGameChat.Text = ""
     End Sub
 
-    Private Sub tbShowEventVars_ToggleStateChanged_1(sender As Object, args As Telerik.WinControls.UI.StateChangedEventArgs) Handles tbShowEventVars.ToggleStateChanged
+    Private Sub tbShowEventVars_ToggleStateChanged(sender As Object, args As Telerik.WinControls.UI.StateChangedEventArgs) Handles tbShowEventVars.ToggleStateChanged
         ' The toggle state is copied straight to the parser flag that shows event variables in the
         ' console.
         GS_Parser.ShowEventVarsInConsole = tbShowEventVars.IsChecked
