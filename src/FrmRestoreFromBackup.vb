@@ -22,18 +22,11 @@ Public Class FrmRestoreFromBackup
 		txtUserDataFolder.Text = Config.UserDataFolder
 	End Sub
 
-	' Each backup run writes its sets to every comma-separated destination; they are read from the first.
-	Private ReadOnly Property BackupFolder As String
-		Get
-			Return Config.Backup.OutputLocation.Split(","c)(0)
-		End Get
-	End Property
-
 	Private Sub PopulateBackupSets()
 		Try
 			cmbBackupSet.Items.Clear()
-			If Directory.Exists(BackupFolder) Then
-				Dim backupFiles As String() = Directory.GetFileSystemEntries(BackupFolder, "*.zip", SearchOption.TopDirectoryOnly)
+			If Directory.Exists(FirstBackupFolder) Then
+				Dim backupFiles As String() = Directory.GetFileSystemEntries(FirstBackupFolder, "*.zip", SearchOption.TopDirectoryOnly)
 				If backupFiles.Length > 0 Then
 					For Each file As String In backupFiles
 						' Items keep only the file name; PerformRestore rebuilds the full path
@@ -79,7 +72,7 @@ Public Class FrmRestoreFromBackup
 
 	Private Sub PerformRestore()
 		Dim backupName As String = cmbBackupSet.SelectedItem.ToString
-		Dim zipFile As String = BackupFolder & "\" & backupName
+		Dim zipFile As String = FirstBackupFolder & "\" & backupName
 		Dim userDataFolder As String = Config.UserDataFolder
 		' The backup names a set World_Game_Stamp.zip from the configured world and game, either of
 		' which may hold "_", so what follows "World_Game_" is the stamp (as modBackups reads it).
@@ -110,7 +103,7 @@ Public Class FrmRestoreFromBackup
 				RestoreLog("Restoring Game World...")
 				' The world comes from its own archive, named after the world part of the set
 				' name, not from the selected set.
-				Dim gwFileLocation As String = BackupFolder & "\" & gameWorld & ".zip"
+				Dim gwFileLocation As String = FirstBackupFolder & "\" & gameWorld & ".zip"
 
 				If Directory.Exists(gwBackupDestination) Then Directory.Delete(gwBackupDestination, True)
 				Using archive As ZipArchive = ZipArchive.Open(gwFileLocation)
@@ -133,13 +126,13 @@ Public Class FrmRestoreFromBackup
 				RestoreLog("Restoring serverconfig.xml...")
 				' Side files share the set's base name plus a suffix, so "W_G_3.zip" becomes
 				' "W_G_3_serverconfig.xml".
-				Dim serverConfigBackup As String = BackupFolder & "\" & backupName.Replace(".zip", "") & "_" & Config.ServerConfigFilename
+				Dim serverConfigBackup As String = FirstBackupFolder & "\" & backupName.Replace(".zip", "") & "_" & Config.ServerConfigFilename
 				File.Copy(serverConfigBackup, Config.ServerPath & "\" & Config.ServerConfigFilename, True)
 			End If
 
 			If chkRestoreCustomBatchFile.Checked = True Then
 				RestoreLog("Restoring custom start batch file...")
-				Dim batchBackup As String = BackupFolder & "\" & backupName.Replace(".zip", "") & "rat_server_start.bat"
+				Dim batchBackup As String = FirstBackupFolder & "\" & backupName.Replace(".zip", "") & "rat_server_start.bat"
 				File.Copy(batchBackup, CustomStartFile, True)
 			End If
 
@@ -148,19 +141,19 @@ Public Class FrmRestoreFromBackup
 				' The connection is closed first so the database file is not held open while it is
 				' overwritten.
 				frmMain.ratDB.CloseConnection()
-				Dim ratDBBackup As String = BackupFolder & "\" & backupName.Replace(".zip", "") & "_7d2d_rat4.db"
+				Dim ratDBBackup As String = FirstBackupFolder & "\" & backupName.Replace(".zip", "") & "_7d2d_rat4.db"
 				File.Copy(ratDBBackup, GetRATDataFolder() & "\7d2d_rat4.db", True)
 			End If
 
 			If chkRestoreRATSchedules.Checked = True Then
 				RestoreLog("Restoring RAT Schedule file...")
-				Dim scheduleBackup As String = BackupFolder & "\" & backupName.Replace(".zip", "") & "_schedule.dat"
+				Dim scheduleBackup As String = FirstBackupFolder & "\" & backupName.Replace(".zip", "") & "_schedule.dat"
 				File.Copy(scheduleBackup, GetRATDataFolder() & "\" & Config.DisplayName & "_schedule.dat", True)
 			End If
 
 			If chkRestoreRATCooldowns.Checked = True Then
 				RestoreLog("Restoring RAT Cooldown file...")
-				Dim cooldownBackup As String = BackupFolder & "\" & backupName.Replace(".zip", "") & "_cooldowns.dat"
+				Dim cooldownBackup As String = FirstBackupFolder & "\" & backupName.Replace(".zip", "") & "_cooldowns.dat"
 				File.Copy(cooldownBackup, GetRATDataFolder() & "\" & Config.DisplayName & "_cooldowns.dat", True)
 				cooldown.Import()
 			End If

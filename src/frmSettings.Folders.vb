@@ -39,7 +39,7 @@ Partial Public Class frmSettings
 	''' </summary>
 	Friend Sub getBackupFiles(compressed As Boolean)
 		lstBackups.Items.Clear()
-		Dim folder As String = Server.Config.Backup.OutputLocation.Split(","c)(0)
+		Dim folder As String = FirstBackupFolder
 		If folder = "" OrElse Not Directory.Exists(folder) Then Exit Sub
 		Dim sets As String() = If(compressed, Directory.GetFileSystemEntries(folder, "*.zip", SearchOption.TopDirectoryOnly), Directory.GetDirectories(folder))
 		For Each entry In sets

@@ -404,6 +404,13 @@ Module modBackups
 
     End Function
 
+    ''' <summary>The first of the comma-separated backup folders. Each run writes its sets to every one; they are read from this one.</summary>
+    Friend ReadOnly Property FirstBackupFolder As String
+        Get
+            Return Config.Backup.OutputLocation.Split(","c)(0)
+        End Get
+    End Property
+
     ''' <summary>
     ''' Restores one archive of the first backup folder: a save game (it holds Region/) into the save
     ''' folder of the world and game named in the set name, or a game world (it holds map_info.xml)
@@ -412,7 +419,7 @@ Module modBackups
     Friend Async Function Restore(ByVal filePath As String) As Task(Of Dictionary(Of String, String))
         Dim feedback As New Dictionary(Of String, String)
         Dim success As Boolean = True
-        Dim zipPath As String = Config.Backup.OutputLocation.Split(","c)(0) & "\" & filePath
+        Dim zipPath As String = FirstBackupFolder & "\" & filePath
         Dim isGameWorld As Boolean = False
         Dim isSaveGame As Boolean = False
 
