@@ -75,7 +75,7 @@ Module ASRATCommands
             For Each param As String In paramList
 
 
-                Dim paramSplit As String() = param.Split("=")
+                Dim paramSplit As String() = param.Split(New Char() {"="c}, 2)
                 Dim cmd As String = paramSplit(0)
                 Dim cmdParams As String = paramSplit(1)
 
@@ -84,6 +84,7 @@ Module ASRATCommands
                         channel = cmdParams
                     Case "COLOR"
                         Try
+                            If Not Color.FromName(cmdParams).IsKnownColor Then Throw New ArgumentException(cmdParams)
                             eb.WithColor(Color.FromName(cmdParams).R, Color.FromName(cmdParams).G, Color.FromName(cmdParams).B)
                         Catch ex As Exception
                             Utils.RATLog("Error parsing embed color: " & cmdParams, False, Nothing, False)
@@ -139,6 +140,11 @@ Module ASRATCommands
         End Try
 
 
+        If discordChannel Is Nothing Then
+            Utils.RATLog("Error: channel not found: " & channel, False, Nothing, False)
+            Exit Sub
+        End If
+
         If dBot.IsConnected Then discordChannel.SendMessageAsync(embed:=eb.Build())
     End Sub
     Friend Sub DiscordPlayersEmbed(rawParams As String, Optional dataObject As Dictionary(Of String, Object) = Nothing)
@@ -167,6 +173,10 @@ Module ASRATCommands
             Utils.RATLog("Error: " & ex.Message, False, Nothing, False)
             Exit Sub
         End Try
+        If discordChannel Is Nothing Then
+            Utils.RATLog("Error: channel not found: " & channelName, False, Nothing, False)
+            Exit Sub
+        End If
 
 
         Dim whereClause As String = "Status = 'Online'"
@@ -217,7 +227,7 @@ Module ASRATCommands
                             Case "DID"
                                 eb.AddField("DiD", If(playerReader("didModeEnabled") = 0, "No", "Yes"), False)
                             Case "CURRENCY", "BALANCE"
-                                eb.AddField("Balance", If(Not IsNothing(playerReader("currency")), playerReader("currency"), "0"), True)
+                                eb.AddField("Balance", If(Not IsDBNull(playerReader("currency")), playerReader("currency"), "0"), True)
                         End Select
                     Next
 
@@ -264,21 +274,21 @@ Module ASRATCommands
                     Dim row As String = rowTemplate
 
                     row = row.Replace("{player_name}", playerReader("PlayerName").ToString)
-                    row = row.Replace("{player_steamid}", playerReader("SteamID"))
-                    row = row.Replace("{player_status}", playerReader("Status"))
-                    row = row.Replace("{player_level}", playerReader("PlayerLevel"))
-                    row = row.Replace("{player_gamestage}", playerReader("GameStage"))
-                    row = row.Replace("{player_health}", playerReader("Health"))
-                    row = row.Replace("{player_kills}", playerReader("Kills"))
-                    row = row.Replace("{player_kills_pvp}", playerReader("PlayerKills"))
-                    row = row.Replace("{player_deaths}", playerReader("Deaths"))
-                    row = row.Replace("{player_score}", playerReader("Score"))
-                    row = row.Replace("{player_ip}", playerReader("IP"))
-                    row = row.Replace("{player_ping}", playerReader("Ping"))
-                    row = row.Replace("{player_country}", playerReader("country"))
-                    row = row.Replace("{player_position}", playerReader("pos"))
-                    row = row.Replace("{player_did}", playerReader("didModeEnabled"))
-                    row = row.Replace("{player_currency}", playerReader("currency"))
+                    row = row.Replace("{player_steamid}", playerReader("SteamID").ToString)
+                    row = row.Replace("{player_status}", playerReader("Status").ToString)
+                    row = row.Replace("{player_level}", playerReader("PlayerLevel").ToString)
+                    row = row.Replace("{player_gamestage}", playerReader("GameStage").ToString)
+                    row = row.Replace("{player_health}", playerReader("Health").ToString)
+                    row = row.Replace("{player_kills}", playerReader("Kills").ToString)
+                    row = row.Replace("{player_kills_pvp}", playerReader("PlayerKills").ToString)
+                    row = row.Replace("{player_deaths}", playerReader("Deaths").ToString)
+                    row = row.Replace("{player_score}", playerReader("Score").ToString)
+                    row = row.Replace("{player_ip}", playerReader("IP").ToString)
+                    row = row.Replace("{player_ping}", playerReader("Ping").ToString)
+                    row = row.Replace("{player_country}", playerReader("country").ToString)
+                    row = row.Replace("{player_position}", playerReader("pos").ToString)
+                    row = row.Replace("{player_did}", playerReader("didModeEnabled").ToString)
+                    row = row.Replace("{player_currency}", playerReader("currency").ToString)
 
 
                     playerData &= row & vbNewLine
@@ -406,7 +416,9 @@ Module ASRATCommands
         Dim params As String() = RawParams.Split(",")
         Try
             cev.SetEventVar("random_number", Utils.GetRandom(CInt(params(0)), CInt(params(1))))
-        Catch
+        Catch ex As Exception
+            cev.SetEventVar("random_number", "")
+            Utils.RATLog("Error in RandomNumber, Params: " & RawParams, False, Nothing, False)
 
         End Try
 
