@@ -94,13 +94,13 @@ Module Buffs
         tmpList.RemoveRange(0, 2)
 
         For Each tmpLine As String In tmpList
-            ' The third token is the command. Only a four-token line carries a separate
+            ' The third token is the command. A line with four or more tokens carries a separate
             ' description. For example, "a b cmd (Desc)" gives key "cmd" and description "Desc".
-            ' Any other length uses the command itself as the description.
+            ' A three-token line uses the command itself as the description.
             Dim tmpSplit() As String = tmpLine.Split(" ")
             If tmpSplit.Length < 3 Then Continue For
             Dim tmpDesc As String
-            If tmpSplit.Length = 4 Then
+            If tmpSplit.Length >= 4 Then
                 tmpDesc = String.Join(" ", tmpSplit.Skip(3).Take(20))
             Else
                 tmpDesc = tmpSplit(2)
