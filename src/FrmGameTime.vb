@@ -29,7 +29,7 @@ Public Class FrmGameTime
     Private Sub btnSetTime_Click(sender As Object, e As EventArgs) Handles btnSetTime.Click
         Dim Hour As Integer = Convert.ToInt32(nudHour.Value)
         ' Converts back to 24-hour form for the command, so 3 with PM sends 15.
-        If rdoPM.IsChecked = True Then Hour = Hour + 12
+        If rdoPM.IsChecked = True AndAlso Hour < 12 Then Hour = Hour + 12
 
         Utils.RATLog("Manually reset game time to: " & nudDay.Value & " " & Hour & " " & nudMinute.Value, False, Nothing, False)
 
