@@ -269,7 +269,7 @@ Partial Class FrmGrabBags
         Me.gridBags.MasterTemplate.Columns.AddRange(New Telerik.WinControls.UI.GridViewDataColumn() {GridViewTextBoxColumn11, GridViewCheckBoxColumn2, GridViewCheckBoxColumn3, GridViewTextBoxColumn12, GridViewTextBoxColumn13, GridViewTextBoxColumn14})
         Me.gridBags.MasterTemplate.EnableGrouping = False
         Me.gridBags.MasterTemplate.ShowRowHeaderColumn = False
-        SortDescriptor2.PropertyName = "itemName"
+        SortDescriptor2.PropertyName = "bagName"
         Me.gridBags.MasterTemplate.SortDescriptors.AddRange(New Telerik.WinControls.Data.SortDescriptor() {SortDescriptor2})
         Me.gridBags.MasterTemplate.ViewDefinition = TableViewDefinition2
         Me.gridBags.Name = "gridBags"
