@@ -61,8 +61,9 @@ Public Class FrmGrabBags
     ''' </summary>
     Private Function SaveBag(bagId As Integer) As Boolean
         ' Check to make sure we don't disable all bags
-        If bagId <> 0 AndAlso gridBags.SelectedRows.Count = 0 OrElse
-            gridBags.Rows.Count = 1 AndAlso gridBags.SelectedRows(0).Cells("bagEnabled").Value = False Then
+        If bagId <> 0 AndAlso (gridBags.SelectedRows.Count = 0 OrElse
+            gridBags.SelectedRows(0).Cells("bagEnabled").Value = False AndAlso
+            Not gridBags.Rows.Cast(Of GridViewRowInfo)().Any(Function(r) r IsNot gridBags.SelectedRows(0) AndAlso r.Cells("bagEnabled").Value = True)) Then
             RadMessageBox.Show(Me, "Unable to save bag, there must be at least one enabled bag!", "Save Bag", MessageBoxButtons.OK, Telerik.WinControls.RadMessageIcon.Exclamation)
             Return (False)
         End If
@@ -113,6 +114,7 @@ Public Class FrmGrabBags
             End If
         Catch ex As Exception
             RATLog($"Error in SaveBag: {ex.Message}", False, Nothing, False)
+            lResult = -1
         End Try
 
         ' A negative result from SqlCommand counts as a failed save.
@@ -252,6 +254,7 @@ Public Class FrmGrabBags
             End If
         Catch ex As Exception
             RATLog($"Error in SaveItem: {ex.Message}", False, Nothing, False)
+            lResult = -1
         End Try
 
         If lResult > -1 Then
@@ -298,7 +301,7 @@ Public Class FrmGrabBags
         ' Confirm Delete?
         If RadMessageBox.Show(Me, "Are you sure you want to delete this bag and all of its contents?", "Delete Grab Bag",
                               MessageBoxButtons.YesNo, Telerik.WinControls.RadMessageIcon.Exclamation) <> DialogResult.Yes Then
-            Return (True)
+            Return (False)
         End If
 
         Dim result As Integer
@@ -323,9 +326,10 @@ Public Class FrmGrabBags
             End If
         Catch ex As Exception
             RATLog($"Error in DeleteBag: {ex.Message}", False, Nothing, False)
+            result = -1
         End Try
 
-        Return (result <> 0)
+        Return (result <> -1)
     End Function
 
     Private Sub btnItemDelete_Click(sender As Object, e As EventArgs) Handles btnItemDelete.Click
@@ -358,9 +362,10 @@ Public Class FrmGrabBags
             End If
         Catch ex As Exception
             RATLog($"Error in DeleteBagItem: {ex.Message}", False, Nothing, False)
+            result = -1
         End Try
 
-        Return (result <> 0)
+        Return (result <> -1)
 
     End Function
 
