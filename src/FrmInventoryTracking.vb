@@ -70,6 +70,7 @@ Public Class FrmInventoryTracking
         'check if there is a position entered, if so, add it to the query'
         Dim strPos() As String
         Dim radius As Integer
+        Dim posFiltered As Boolean = False
         Dim XMin, XMax, YMin, YMax, ZMin, ZMax As Integer
         Try
             ' The position must be three numbers separated by single spaces. With fewer parts, or
@@ -108,6 +109,7 @@ Public Class FrmInventoryTracking
 
                 strQuery &= " AND player_pos_x BETWEEN {0} and {1} AND player_pos_y BETWEEN {2} and {3} AND player_pos_z BETWEEN {4} and {5}"
                 strQuery = String.Format(strQuery, XMin, XMax, YMin, YMax, ZMin, ZMax)
+                posFiltered = True
             End If
         Catch ex As Exception
             Utils.RATLog("Error processing position data: " & ex.Message)
@@ -166,7 +168,7 @@ Public Class FrmInventoryTracking
                         'if we are doing a position check, work out how far the player was'
                         'from the given position along the X and Z axes and display the smaller one'
                         Dim distance As Integer
-                        If txtPosition.Text <> "" Then
+                        If posFiltered Then
                             Dim dbX As Integer = CType(dbRes("player_pos_x"), Integer)
                             Dim dbY As Integer = CType(dbRes("player_pos_y"), Integer)
                             Dim dbZ As Integer = CType(dbRes("player_pos_z"), Integer)
@@ -190,8 +192,8 @@ Public Class FrmInventoryTracking
                                 distance = XDist
                             End If
                         End If
-                        ' With no position entered, distance stays 0, so the Distance column
-                        ' shows 0.
+                        ' With no valid position entered, distance stays 0, so the Distance
+                        ' column shows 0.
                         distance = distance * -1
                         ' A row that fails here is left out of the grid and prevLine is not
                         ' updated.
