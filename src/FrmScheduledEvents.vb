@@ -12,7 +12,7 @@ Public Class FrmScheduledEvents
     Private Sub btnNewEvent_Click(sender As Object, e As EventArgs) Handles btnNewEvent.Click
         Dim MyNewApp As New Appointment(DateTime.Now.AddMinutes(1), TimeSpan.FromMinutes(1), "Summary", "Description")
         MyNewApp.StatusId = 2
-        MyNewApp.BackgroundId = 6
+        MyNewApp.BackgroundId = 104
         Me.calScheduledEvents.Appointments.Add(MyNewApp)
     End Sub
 
