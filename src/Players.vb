@@ -115,7 +115,7 @@ Module Players
             p.Info.CrossID = If(IsDBNull(ds("cross_id")), "", ds("cross_id"))
             p.Info.XBLId = If(IsDBNull(ds("xbl_id")), "", ds("xbl_id"))
             p.Info.IP = If(IsDBNull(ds("ip")), "", ds("ip"))
-            p.Info.Ping = If(IsDBNull(ds("ping")), "", ds("ping"))
+            p.Info.Ping = If(IsDBNull(ds("ping")), 0, ds("ping"))
             p.Info.Position = If(IsDBNull(ds("pos")), "", ds("pos"))
             If p.Info.Position <> "" Then
               ' Only an exact three-part value is split: "12 65 -340" gives X "12", Y "65", Z
@@ -129,7 +129,7 @@ Module Players
             End If
 
             'Find the last time the player logged in, a minimum date is given if its not set.
-            p.Info.LastSeen = If(IsDBNull(ds("last_seen")) Or ds("last_seen") = "", Now.AddMonths(-96).ToString, ds("last_seen"))
+            p.Info.LastSeen = If(IsDBNull(ds("last_seen")) OrElse ds("last_seen") = "", Now.AddMonths(-96).ToString, ds("last_seen"))
             p.Info.LastTeleport = If(IsDBNull(ds("last_teleport")), "", ds("last_teleport"))
             p.Info.Country = If(IsDBNull(ds("country")), "", ds("country"))
             p.Info.Status = If(IsDBNull(ds("status")), "", ds("status"))
