@@ -116,10 +116,10 @@ Module WD
         If playerData.data.players.Count = 0 Then Return playerList
 
         For Each p In playerData.data.players
-            If Filter = "ONLINE" OrElse Filter = "" And p.online = True Then
-                playerList.Add(p)
-            ElseIf Filter = "OFFLINE" And p.online = False Then
-                playerList.Add(p)
+            If Filter = "ONLINE" OrElse Filter = "" Then
+                If p.online = True Then playerList.Add(p)
+            ElseIf Filter = "OFFLINE" Then
+                If p.online = False Then playerList.Add(p)
             Else
                 playerList.Add(p)
             End If
@@ -145,6 +145,7 @@ Module WD
             requestUri = New Uri(String.Format("http://{0}:{1}/api/{2}", Host, Port, "command"))
         Catch ex As Exception
             RATLog("Error in SendCommand: " & ex.Message, False, Nothing, False)
+            Return Nothing
         End Try
 
         Dim textEncoding = Encoding.UTF8
@@ -202,6 +203,7 @@ Module WD
             requestUri = New Uri(String.Format("http://{0}:{1}/api/{2}", Host, Port, endPoint))
         Catch ex As Exception
             RATLog("Error in SendRequest: " & ex.Message, False, Nothing, False)
+            Return Nothing
         End Try
 
         Dim textEncoding = Encoding.UTF8
