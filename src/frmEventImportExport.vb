@@ -103,7 +103,6 @@ Public Class frmEventImportExport
         If IO.File.Exists(txtImportFilename.Text) Then
             DisplayImports(False)
         End If
-        ofdMain.Dispose()
     End Sub
 
     Private Sub DisplayImports(Optional FromClipboard As Boolean = False)
@@ -275,8 +274,11 @@ Public Class frmEventImportExport
     End Sub
 
     Private Sub gridImportEvents_RowFormatting(sender As Object, e As RowFormattingEventArgs) Handles gridImportEvents.RowFormatting
-        ' Rows missing either value are left with whatever formatting the element already has.
+        ' Rows missing either value get their local fill values cleared and are not checked.
         If IsNothing(e.RowElement.RowInfo.Cells("evParams").Value) = True Or IsNothing(e.RowElement.RowInfo.Cells("evScript").Value) = True Then
+            e.RowElement.ResetValue(VisualElement.BackColorProperty, Telerik.WinControls.ValueResetFlags.Local)
+            e.RowElement.ResetValue(LightVisualElement.GradientStyleProperty, Telerik.WinControls.ValueResetFlags.Local)
+            e.RowElement.ResetValue(LightVisualElement.DrawFillProperty, Telerik.WinControls.ValueResetFlags.Local)
             Exit Sub
         End If
 
