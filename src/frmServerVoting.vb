@@ -68,7 +68,16 @@ Public Class FrmServerVoting
         End If
 
         Dim request As WebRequest = WebRequest.Create("https://7daystodie-servers.com/api/?object=servers&element=voters&key=" & Server.Config.ServerVoting.APIKey & "&month=" & timePeriod & "&format=json&limit=1000")
-        Dim response As WebResponse = request.GetResponse()
+        Dim response As WebResponse
+        Try
+            response = request.GetResponse()
+        Catch WEX As WebException
+            If WEX.Response Is Nothing Then
+                RATLog("Error requesting voting data, GetVoters: " & WEX.Message, False, Nothing, False)
+                Exit Sub
+            End If
+            response = WEX.Response
+        End Try
         Dim dataStream As Stream = response.GetResponseStream()
         Dim reader As New StreamReader(dataStream)
         Dim responseFromServer As String = reader.ReadToEnd()
@@ -79,6 +88,8 @@ Public Class FrmServerVoting
                 data = JsonConvert.DeserializeObject(Of _voters)(responseFromServer)
             Catch EX As Exception
                 RATLog("Error parsing voting data, GetVoters: " & EX.Message, False, Nothing, False)
+                reader.Close()
+                response.Close()
                 Exit Sub
             End Try
             ' Rows are cleared only after a successful parse, so a response that fails to parse
@@ -104,7 +115,16 @@ Public Class FrmServerVoting
         End If
         ' Unlike the voters request, this sends no month.
         Dim request As WebRequest = WebRequest.Create("https://7daystodie-servers.com/api/?object=servers&element=votes&key=" & Server.Config.ServerVoting.APIKey & "&format=json&limit=1000")
-        Dim response As WebResponse = request.GetResponse()
+        Dim response As WebResponse
+        Try
+            response = request.GetResponse()
+        Catch WEX As WebException
+            If WEX.Response Is Nothing Then
+                RATLog("Error requesting voting data, GetVotes: " & WEX.Message, False, Nothing, False)
+                Exit Sub
+            End If
+            response = WEX.Response
+        End Try
         Dim dataStream As Stream = response.GetResponseStream()
         Dim reader As New StreamReader(dataStream)
         Dim responseFromServer As String = reader.ReadToEnd()
@@ -115,6 +135,8 @@ Public Class FrmServerVoting
                 data = JsonConvert.DeserializeObject(Of _vote)(responseFromServer)
             Catch EX As Exception
                 RATLog("Error parsing voting data, GetVotes: " & EX.Message, False, Nothing, False)
+                reader.Close()
+                response.Close()
                 Exit Sub
             End Try
             dgVoteList.Rows.Clear()
