@@ -385,12 +385,12 @@ Partial Public Class frmSettings
 
 	End Sub
 	''' <summary>
-	''' Returns the same RGB(30, 30, 30) for both theme branches. The value passes through
+	''' Returns white for the dark themes and RGB(30, 30, 30) otherwise. The value passes through
 	''' Discord.Color before it is assigned to a WinForms ForeColor.
 	''' </summary>
 	Friend Function getForeColor() As Discord.Color
-		If My.Settings.DefaultTheme = "RAT4_dark" Then
-			Return System.Drawing.Color.FromArgb(30, 30, 30)
+		If My.Settings.DefaultTheme = "RAT4_dark" OrElse My.Settings.DefaultTheme = "VisualStudio2022Dark" Then
+			Return System.Drawing.Color.White
 		Else
 			Return System.Drawing.Color.FromArgb(30, 30, 30)
 		End If
