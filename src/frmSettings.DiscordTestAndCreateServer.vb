@@ -178,9 +178,9 @@ Public Class SchedulerICalendarImporter2
         ' Status and background come from custom X-RAT3 properties written alongside the standard
         ' calendar fields.
         Dim statusId As Scheduler.ICalendar.CalProperty = calObject("X-RAT3-STATUS")
-        appointment.StatusId = statusId.Value
+        If statusId IsNot Nothing Then appointment.StatusId = statusId.Value
         Dim backgroundId As Scheduler.ICalendar.CalProperty = calObject("X-RAT3-BACKGROUND")
-        appointment.BackgroundId = backgroundId.Value
+        If backgroundId IsNot Nothing Then appointment.BackgroundId = backgroundId.Value
     End Sub
 
     Private Sub AddResourceIds(ByVal prop As Scheduler.ICalendar.CalProperty, ByVal appointment As IEvent)
