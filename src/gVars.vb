@@ -25,12 +25,9 @@ Module gVars
                     RATLog("Error in SetGlobalVar: globalVars is nothing")
                 End If
 
-                ' Remove then add, so an existing key gets the new value rather than TryAdd
+                ' Set through the indexer, so an existing key gets the new value rather than TryAdd
                 ' leaving the old one.
-                If globalVars.ContainsKey(eKey) Then
-                    globalVars.TryRemove(eKey, "")
-                End If
-                globalVars.TryAdd(eKey, eValue)
+                globalVars(eKey) = eValue
             End SyncLock
         Catch ex As Exception
             Try
@@ -54,8 +51,9 @@ Module gVars
     Friend Function GetGlobalVar(eKey) As String
 
         Dim value = ""
-        If globalVars.ContainsKey(eKey) Then
-            value = globalVars(eKey)
+        Dim found As Object = Nothing
+        If globalVars.TryGetValue(eKey, found) Then
+            value = found
         End If
         Return value
 
@@ -93,10 +91,7 @@ Module gVars
                     RATLog("Error in SetCGlobalVar: SetCGlobalVar is nothing")
                 End If
 
-                If globalCVars.ContainsKey(eKey) Then
-                    globalCVars.TryRemove(eKey, "")
-                End If
-                globalCVars.TryAdd(eKey, eValue)
+                globalCVars(eKey) = eValue
             Catch ex As Exception
                 RATLog("Error in SetCGlobalVar: " & eKey & " - Error: " & ex.Message)
             End Try
@@ -157,6 +152,7 @@ Module gVars
         Catch ex As Exception
             RATLog("Error writing global vars to file: " & ex.Message)
             LogException(ex)
+            Return False
         End Try
         Return True
 
@@ -181,6 +177,7 @@ Module gVars
         Catch ex As Exception
             RATLog("Error reading global vars from file: " & ex.Message)
             LogException(ex)
+            Return False
         End Try
 
         Return True
