@@ -32,7 +32,7 @@ Module modEntities
 			ResultDict.Clear()
 			If theResults.HasRows Then
 				While theResults.Read()
-					ResultDict.Add(theResults.Item("entity_name"), theResults.Item("entity_description"))
+					ResultDict.Add(theResults.Item("entity_name"), theResults.Item("entity_description").ToString())
 				End While
 			End If
 			theResults.Close()
@@ -47,6 +47,7 @@ Module modEntities
 		Dim dictionary As New Dictionary(Of String, String)
 
 		Dim rEntity = Await WD.SendCommand("se")
+		If rEntity Is Nothing Then Return
 
 
 		Dim replyLines As List(Of String)
