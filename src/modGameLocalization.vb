@@ -108,7 +108,8 @@ Module modGameLocalization
 				End If
 				item.AltText = words(6)
 				' Column 5 holds the English text, and columns 7 to 19 hold the languages in the
-				' order listed above. An empty cell or an unknown language keeps the English text.
+				' order listed above. An empty or missing cell or an unknown language keeps the
+				' English text.
 				Select Case CurrentLanguage.ToUpper
 					Case "GERMAN"
 						item.PrimaryText = If(words(7) <> "", words(7), item.PrimaryText)
@@ -133,9 +134,9 @@ Module modGameLocalization
 					Case "SIMPLIFIED CHINESE"
 						item.PrimaryText = If(words(17) <> "", words(17), item.PrimaryText)
 					Case "TRADITIONAL CHINESE"
-						item.PrimaryText = If(words(18) <> "", words(18), item.PrimaryText)
+						item.PrimaryText = If(words.Length > 18 AndAlso words(18) <> "", words(18), item.PrimaryText)
 					Case "SPANISH"
-						item.PrimaryText = If(words(19) <> "", words(19), item.PrimaryText)
+						item.PrimaryText = If(words.Length > 19 AndAlso words(19) <> "", words(19), item.PrimaryText)
 				End Select
 
 				' The first row for a key wins, compared without regard to case.
