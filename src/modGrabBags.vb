@@ -78,8 +78,8 @@ Module modGrabBags
     End Function
 
     ''' <summary>
-    ''' Returns exactly itemCount items. With allowDuplicates off, the bag needs at least itemCount
-    ''' enabled items, because each pick is removed.
+    ''' Returns itemCount items, or fewer once no enabled item with a chance above 0 remains. With
+    ''' allowDuplicates off, each pick is removed.
     ''' </summary>
     Friend Function GetBagItems(bagId As Integer, itemCount As Integer, Optional allowDuplicates As Boolean = True) As List(Of _ResultItem)
         Dim foundItems As New List(Of _ResultItem)
@@ -99,6 +99,9 @@ Module modGrabBags
         Dim addedItemCount As Integer = 0
 
         While Not addedItemCount = itemCount
+            If Not tmpBag.Items.Any(Function(bi) bi.Enabled AndAlso bi.Chance > 0) Then
+                Exit While
+            End If
             Dim rndItemSelect As Boolean = False
             While Not rndItemSelect
                 Dim itemIdx As Integer = Utils.GetRandom(0, (bagItemCount - 1))
