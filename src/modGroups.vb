@@ -39,7 +39,7 @@ Module modGroups
             If groupName = "" Then groupName = "DEFAULT"
 
             ' PlayerGroups is keyed by group tag, not group name. An unknown key throws, and the
-            ' outer catch returns the empty structure without trying DEFAULT.
+            ' outer catch logs it and tries DEFAULT.
             groupAttr = PlayerGroups(groupName.ToUpper).GAttrs.FirstOrDefault(Function(tmpAttr) tmpAttr.AKey.ToUpper = attr.ToUpper)
             groupAttr.AValue = cev.ParseAllTokens(groupAttr.AValue, Nothing, Nothing)
 
@@ -63,7 +63,8 @@ Module modGroups
                 End If
             End If
         Catch ex As Exception
-
+            Utils.RATLog("Unable to retrieve group attribute: " & groupName & ", attribute name: " & attr, False, Nothing, False)
+            If groupName.ToUpper <> "DEFAULT" Then Return GetGroupAttrObj("DEFAULT", attr)
         End Try
         Return groupAttr
     End Function
@@ -76,8 +77,8 @@ Module modGroups
         Try
             If groupName = "" Then groupName = "DEFAULT"
 
-            ' Same lookup as GetGroupAttrObj. An unknown group throws into the outer catch and
-            ' returns Nothing rather than "".
+            ' Same lookup as GetGroupAttrObj. An unknown group throws into the outer catch, which
+            ' logs it and tries DEFAULT.
             groupAttr = PlayerGroups(groupName.ToUpper).GAttrs.FirstOrDefault(Function(tmpAttr) tmpAttr.AKey.ToUpper = attr.ToUpper)
             groupAttr.AValue = cev.ParseAllTokens(groupAttr.AValue, Nothing, Nothing)
 
@@ -92,6 +93,7 @@ Module modGroups
                             Utils.RATLog("Could not find group attribute (" & attr & ") in group: " & groupName & " or the DEFAULT group", False, Nothing, False)
                             Return ""
                         End If
+                        groupAttr.AValue = cev.ParseAllTokens(groupAttr.AValue, Nothing, Nothing)
                     Catch ex As Exception
                         Utils.RATLog("Unable to retrieve group attribute: " & groupName & ", attribute name: " & attr, False, Nothing, False)
                         Return ""
@@ -99,7 +101,9 @@ Module modGroups
                 End If
             End If
         Catch ex As Exception
-
+            Utils.RATLog("Unable to retrieve group attribute: " & groupName & ", attribute name: " & attr, False, Nothing, False)
+            If groupName.ToUpper <> "DEFAULT" Then Return GetGroupAttr("DEFAULT", attr)
+            Return ""
         End Try
         Return groupAttr.AValue
     End Function
@@ -241,8 +245,9 @@ Module modGroups
 
     Friend Function UpdateAttr(GroupName As String, key As String, value As Object) As Boolean
         Try
-            ' The lookup under GroupName supplies the row Id for an update. A new attribute is
-            ' always saved under group id 1.
+            ' The lookup under GroupName supplies the row Id for an update. An attribute that only
+            ' DEFAULT holds is inserted under the group's id instead. An unknown group saves under
+            ' group id 1.
             Dim AttrObj As _GroupAttrs = GetGroupAttrObj(GroupName, key)
             If IsNothing(AttrObj.AKey) Then
                 AttrObj.AName = key
@@ -252,7 +257,10 @@ Module modGroups
             AttrObj.AValue = value.ToString
 
             ' SaveAttr's result is ignored. This returns False only when an exception is thrown.
-            SaveAttr(AttrObj, False, 1)
+            Dim groupId As Integer = 1
+            If GroupName <> "" AndAlso PlayerGroups.ContainsKey(GroupName.ToUpper) Then groupId = CInt(PlayerGroups(GroupName.ToUpper).GId)
+            If groupId <> 1 AndAlso Not PlayerGroups(GroupName.ToUpper).GAttrs.Exists(Function(a) a.Id = AttrObj.Id) Then AttrObj.Id = Nothing
+            SaveAttr(AttrObj, False, groupId)
         Catch ex As Exception
             Try
                 Utils.RATLog($"Error setting attribute, group: {GroupName}, key: {key}, value: {value}", False, Nothing, False)
@@ -339,8 +347,8 @@ Module modGroups
         newAttr = False
         ' Reloaded so the next existence check sees rows added above.
         PlayerGroups = GetGroups()
-        ' Any nonzero result counts as success.
-        Return If(result <> 0, True, False)
+        ' Any positive result counts as success.
+        Return If(result > 0, True, False)
     End Function
 
     ' Removes a attribute from database
