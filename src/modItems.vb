@@ -36,7 +36,7 @@ Friend Module modItems
                     ' Descriptions are always left blank here, even when the column has a value.
                     newItem.Description = ""
 
-                    If Not AllItems.Contains(newItem) Then
+                    If Not AllItems.Exists(Function(i) i.Name = newItem.Name) Then
                         AllItems.Add(newItem)
                     End If
 
