@@ -40,9 +40,10 @@ Module modTracking
             Return False
         End If
 
-        ' X, Y and Z are read by index below, so Position is expected to hold three
-        ' space-separated parts, for example "12.5 3.0 -40".
+        ' X, Y and Z are read by index below from three space-separated parts, for example
+        ' "12.5 3.0 -40". Missing parts are stored as 0.
         playerPos = Split(player.Info.Position, " ")
+        If playerPos.Length < 3 Then ReDim Preserve playerPos(2)
 
         dataArgs.Add("cross_id", SetVarOrDefault(player.Info.CrossID, "unknown"))
         ' CleanupInventoryHistory reads date_time as Unix epoch seconds, so ts must be in that
@@ -99,6 +100,14 @@ Module modTracking
     End Function
 
 
+    Private Function CsvField(value As String) As String
+        If value Is Nothing Then Return ""
+        If value.IndexOfAny({","c, """"c, ControlChars.Cr, ControlChars.Lf}) >= 0 Then
+            Return """" & value.Replace("""", """""") & """"
+        End If
+        Return value
+    End Function
+
     ''' <summary>
     ''' Appends one line per online player to a per-server CSV named by today's local date as
     ''' yyyyMMdd, so a new file starts each day.
@@ -110,7 +119,7 @@ Module modTracking
             Dim PlayerPositions As String = ""
             For Each Player In Players.PlayerList.Values.Where(Function(p) p.Info.Status = "Online")
                 ' The field order must match the header written below.
-                PlayerPositions &= $"{Now()},{cev.CurrentGameTime("FULL")},{Player.Info.CrossID},{Player.Info.Name},{Player.Info.Position}" & vbNewLine
+                PlayerPositions &= $"{Now()},{CsvField(cev.CurrentGameTime("FULL"))},{Player.Info.CrossID},{CsvField(Player.Info.Name)},{Player.Info.Position}" & vbNewLine
             Next
 
             ' The header is written only when the file is new, so later calls on the same day add
