@@ -17,7 +17,8 @@ Module modWindows
     Friend Sub Import()
         Try
             Dim jsonData As String = File.ReadAllText(GetRATDataFolder() & "\windows.dat")
-            WinLoc = JsonConvert.DeserializeObject(Of WinLocs)(jsonData)
+            Dim loaded As WinLocs = JsonConvert.DeserializeObject(Of WinLocs)(jsonData)
+            If loaded IsNot Nothing Then WinLoc = loaded
         Catch ex As Exception
             RATLog("Error importing window positions, error: " & ex.Message, False, Nothing, False)
         End Try
