@@ -24,6 +24,7 @@ Module scheduled_events
     Public Function Import(scheduler As RadScheduler, Optional fileName As String = "") As RadScheduler
         If fileName = "" Then fileName = Server.Config.DisplayName & "_schedule.dat"
         Dim calendarImporter As ISchedulerImporter = New SchedulerICalendarImporter2(scheduler.Resources)
+        Dim saved = scheduler.Appointments.ToList()
         Try
             Dim localpath As String = GetRATDataFolder() & "\" & fileName
             If File.Exists(localpath) Then
@@ -40,13 +41,17 @@ Module scheduled_events
         Catch ex As Exception
             Utils.RATLog("Error importing scheduler data", False, Nothing, False)
             LogException(ex)
+            scheduler.Appointments.Clear()
+            For Each a In saved
+                scheduler.Appointments.Add(a)
+            Next
         End Try
         Return scheduler
     End Function
     Friend Function CheckForEvent() As String
         If IsNothing(frmMain.SEvents) Then Return ""
         For Each apt As Appointment In frmMain.SEvents.Appointments.Where(Function(a) Not a.Dismissed)
-            Dim sTime = apt.StartDateTime.ToString("g")
+            Dim sTime = apt.StartDateTime.ToString("g").Replace(". ", ".")
             ' Culture formats that put a space after each dot have it removed so CDate can parse
             ' the string back. The "g" format drops seconds, so matching is to the minute, and a
             ' second check in the same minute matches again.
