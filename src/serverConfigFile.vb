@@ -126,9 +126,9 @@ Module serverConfigFile
                     Case "REGION" : xmlElem.Attributes("value").Value = TempConfig.Region
                     Case "QUESTPROGRESSIONDAILYLIMIT" : xmlElem.Attributes("value").Value = TempConfig.QuestProgressionDailyLimit
                     ' Each unmatched entry is collected under its exact name, and the element
-                    ' itself is left untouched in the document. Add throws when a name appears
-                    ' twice, which lands in the Catch and leaves the file unwritten.
-                    Case Else : serverSettings.Add(xmlElem.Attributes("name").Value, xmlElem.Attributes("value").Value)
+                    ' itself is left untouched in the document. A name that appears twice keeps
+                    ' its last value, and a missing value attribute is collected as "".
+                    Case Else : serverSettings(xmlElem.Attributes("name").Value) = xmlElem.GetAttribute("value")
                 End Select
             Next
 
@@ -146,13 +146,12 @@ Module serverConfigFile
             ' any matching node; this block only decides whether that node is removed, added or
             ' updated.
             If TempConfig.UserDataFolder = "" Then
-                ' RemoveChild below goes through settingsDoc.ChildNodes(1), so the document's
-                ' second child node must be the ServerSettings element, as it is when the file
-                ' opens with an XML declaration. If that node is not the entry's parent,
-                ' RemoveChild throws and the Catch skips the save.
+                ' RemoveChild below goes through the entry's own parent node, so the entry is
+                ' removed wherever the ServerSettings element sits among the document's child
+                ' nodes.
                 If userDataFolder IsNot Nothing Then
                     ' Remove the node if TempConfig.UserDataFolder is "" and the node exists
-                    settingsDoc.ChildNodes(1).RemoveChild(userDataFolder)
+                    userDataFolder.ParentNode.RemoveChild(userDataFolder)
                 End If
             Else
                 If userDataFolder Is Nothing Then
