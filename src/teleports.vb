@@ -51,6 +51,7 @@ Module teleports
                 newTeleName = newTeleName.ToString.ToUpper
             Else
                 RATLog("Error in AttemptTeleport: newTeleName is nothing")
+                Exit Sub
             End If
         Catch ex As Exception
             RATLog("Error performing teleport: " & eventContent)
@@ -156,6 +157,11 @@ Module teleports
         cev.SetEventVar("tele_enabled", enabled)
         If Not enabled Then
             Server.Send(cev.ParseAllTokens(modGroups.GetGroupAttr(ev.PlayerInfo.Info.GroupName, "tele_disabled_txt"), ev.PlayerInfo), False)
+            Exit Sub
+        End If
+
+        If IsNothing(playerInfo) OrElse IsNothing(playerInfo.Info) Then
+            RATLog("Error listing teleport destinations, player not found: " & playerName)
             Exit Sub
         End If
 
@@ -265,9 +271,10 @@ Module teleports
         sqlParams.Add("cross_id", playerInfo.Info.CrossID)
         sqlParams.Add("port_name", newTeleName)
         sqlParams.Add("port_coords", newTeleCoords)
-        ' Overwrite changes the coordinates of the existing row. Otherwise a new row is inserted.
+        ' Overwrite changes the coordinates of the existing row, matched without regard to case.
+        ' Otherwise a new row is inserted.
         If OverwriteExisting Then
-            sqlStr = sqlConn.SqlCommandTextBuilder("UPDATE", "teleport_dests", sqlParams, "WHERE cross_id = @cross_id And port_name = @port_name")
+            sqlStr = sqlConn.SqlCommandTextBuilder("UPDATE", "teleport_dests", sqlParams, "WHERE cross_id = @cross_id And port_name = @port_name COLLATE NOCASE")
         Else
             sqlStr = sqlConn.SqlCommandTextBuilder("INSERT", "teleport_dests", sqlParams, "")
         End If
