@@ -131,6 +131,7 @@ Module upgrade
             RATLog($"Upgrade complete, new DB version is: {GetRatDBVersion()}")
         Catch ex As Exception
             RATLog($"Error during DB upgrade: {ex.Message}")
+            ok = False
             LogException(ex)
         End Try
 
