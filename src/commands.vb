@@ -133,7 +133,7 @@ Module commands
 
         Try
             For Each embedParam In embedParams
-                Dim tmpParams() As String = embedParam.Split("=")
+                Dim tmpParams() As String = embedParam.Split(New Char() {"="c}, 2)
                 Dim pName As String = tmpParams(0)
                 Dim pValue As String = cev.ParseAllTokens(tmpParams(1))
                 Dim rawValue As String = tmpParams(1)
