@@ -142,6 +142,7 @@ Module commands
                         eChannel = cev.ParseAllTokens(pValue)
                     Case Is = "COLOR"
                         Try
+                            If Not Drawing.Color.FromName(pValue).IsKnownColor Then Throw New ArgumentException(pValue)
                             eBuilder.WithColor(Color.FromName(pValue).R, Color.FromName(pValue).G, Color.FromName(pValue).B)
                         Catch ex As Exception
                             RATLog("Error parsing embed color: " & pValue)
