@@ -181,6 +181,16 @@ Public Class DiscordTests
 		WaitOutbox("Bob level 7 has 120")
 	End Sub
 
+	<Fact>
+	Public Sub PlayersRawListsAPlayerWithoutABankRow()
+		Connected()
+		AddPlayer("Cid", online:=True)
+		frmMain.ratDB.SqlCommand("DELETE FROM players_rat WHERE cross_id = 'EOS_Cid'", Nothing)
+		AddEvent("Discord Public Chat", ".DPLAYERSRAW:admin:{player_name} has {player_currency}.", "STARTSWITH:!bank")
+		Say("general|Alice|!bank")
+		WaitOutbox("Cid has .")
+	End Sub
+
 	''' <summary>CHECKDISCORDROLE for a player linked to Alice (Member, position 1) or Boss (Admin 5 and Member).</summary>
 	<Theory>
 	<InlineData("1001", ">=:Member", True)>

@@ -144,6 +144,10 @@ Public Class WindowsTests
 		Assert.Equal(30, many.Count)
 		Assert.True(many.All(Function(i) i.ItemCode = "a" OrElse i.ItemCode = "b"))
 		Assert.Equal("2", many.First(Function(i) i.ItemCode = "a").Quantity)
+		' Once a and b are taken, only the chance-0 and the disabled item are left: the picks stop there.
+		Dim rest = Task.Run(Function() modGrabBags.GetBagItems(id, 3, False))
+		WaitFor(Function() rest.IsCompleted, 10)
+		Assert.Equal(2, rest.Result.Count)
 		frmMain.ratDB.SqlCommand($"DELETE FROM gb_bags WHERE id = {id}; DELETE FROM gb_bag_items WHERE bag_id = {id}", Nothing)
 	End Sub
 
