@@ -181,6 +181,33 @@ Public Class WindowsTests
 	End Sub
 
 	<Fact>
+	Public Sub InventoryOfAPlayerWithNoPositionYetIsRecordedAtZero()
+		StartProgram()
+		frmMain.ratDB.SqlCommand("INSERT INTO players (player_name, cross_id) VALUES ('Fresh', 'EOS_fresh')", Nothing)
+		Dim pl As New Players._player
+		pl.Info.CrossID = "EOS_fresh" : pl.Info.Position = ""
+		Assert.True(WritePlayerInventoryItem(pl, New Players._invItem With {.Name = "gunPistol", .Count = 1, .Location = "bag"}, Utils.TimeToUnix(Now.AddMinutes(-5))))
+		Assert.Equal("0 0 0", Scalar("SELECT player_pos_x || ' ' || player_pos_y || ' ' || player_pos_z FROM inv_history WHERE cross_id = 'EOS_fresh'"))
+	End Sub
+
+	<Fact>
+	Public Sub InventoryTrackingWithAnIncompletePositionSearchesOnTimeAlone()
+		StartProgram()
+		frmMain.ratDB.SqlCommand("INSERT INTO players (player_name, cross_id) VALUES ('Partial', 'EOS_partial')", Nothing)
+		Dim pl As New Players._player
+		pl.Info.CrossID = "EOS_partial" : pl.Info.Position = "-3000 64 -3000"
+		WritePlayerInventoryItem(pl, New Players._invItem With {.Name = "gunPistol", .Count = 1, .Location = "bag"}, Utils.TimeToUnix(Now.AddMinutes(-5)))
+
+		Dim f = Opened(New FrmInventoryTracking)
+		f.txtPosition.Text = "100 64"
+		f.chkDisplayCleanView.Checked = False
+		f.btnStartSearch.PerformClick()
+		Dim names = f.gridInvItems.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(f.gridInvItems.Columns("player_name").Index).Value))
+		Assert.Contains("Partial", names)
+		f.Close()
+	End Sub
+
+	<Fact>
 	Public Sub ServerVotingSavesTheKey()
 		StartProgram()
 		Dim f = Opened(New FrmServerVoting)
@@ -303,6 +330,25 @@ Public Class WindowsTests
 		Assert.Equal({apt.Summary, apt.Description, apt.RecurrenceRule}, {back.Summary, back.Description, back.RecurrenceRule})
 		Assert.Equal({3, 112}, {back.StatusId, back.BackgroundId})
 		Assert.Equal("Local Server Restart", loaded.Resources.GetById(back.ResourceId).Name)
+	End Sub
+
+	<Fact>
+	Public Sub AScheduleWithoutTheStatusAndBackgroundPropertiesImports()
+		StartProgram()
+		File.WriteAllText(GetRATDataFolder() & "\other_schedule.dat", "BEGIN:VCALENDAR" & vbCrLf & "VERSION:2.0" & vbCrLf & "BEGIN:VEVENT" & vbCrLf & "UID:other-1" & vbCrLf &
+			"DTSTART:20300102T030400" & vbCrLf & "DTEND:20300102T030900" & vbCrLf & "SUMMARY:From elsewhere" & vbCrLf & "END:VEVENT" & vbCrLf & "END:VCALENDAR" & vbCrLf)
+		Dim loaded = scheduled_events.Import(New RadScheduler, "other_schedule.dat")
+		Assert.Equal("From elsewhere", loaded.Appointments.Single.Summary)
+	End Sub
+
+	<Fact>
+	Public Sub AScheduleFileThatFailsToImportKeepsTheEventsHeld()
+		StartProgram()
+		Dim held As New RadScheduler
+		held.Appointments.Add(New Appointment(New DateTime(2030, 1, 2, 3, 4, 0), TimeSpan.FromMinutes(5), "Nightly", ""))
+		File.WriteAllText(GetRATDataFolder() & "\corrupt_schedule.dat", "BEGIN:VCALENDAR" & vbCrLf & "BEGIN:VEVENT" & vbCrLf & "DTSTART:2030-01-02" & vbCrLf & "END:VEVENT" & vbCrLf & "END:VCALENDAR" & vbCrLf)
+		Dim loaded = scheduled_events.Import(held, "corrupt_schedule.dat")
+		Assert.Equal("Nightly", loaded.Appointments.Single.Summary)
 	End Sub
 
 	<Fact>
