@@ -88,6 +88,7 @@ Module Buffs
         Dim tmpDict As New Dictionary(Of String, String)
 
         Dim tmpResult = Await WD.SendCommand("buffplayer")
+        If tmpResult Is Nothing Then Return
 
         Dim tmpList As List(Of String) = tmpResult.data.result.Split(vbCr).ToList
         ' The first two lines of the command output are skipped.
