@@ -122,6 +122,22 @@ Public Class GameServerTests
 		GS.Type("leave Dee")
 		WaitFor(Function() Scalar("SELECT status FROM players WHERE player_name='Dee'") = "Offline", 15)
 		listTimer.Interval = 30000
+		' The web API still lists Dee, offline; the online players asked for leave Dee out.
+		Assert.DoesNotContain("Dee", Done(WD.GetPlayers()).Result.Select(Function(p) p.name))
+	End Sub
+
+	<Fact>
+	Public Sub APlayerRowWithoutPingOrLastSeenIsLoadedWithTheOthers()
+		StartProgram()
+		frmMain.ratDB.SqlCommand("INSERT INTO players (player_name, cross_id, status) VALUES ('Nil', 'EOS_Nil', 'Offline')", Nothing)
+		Try
+			AddPlayer("Noa")
+			Assert.Equal("Nil", Players.GetPlayer("EOS_Nil").Info.Name)
+			Assert.Equal("Noa", Players.GetPlayer("EOS_Noa").Info.Name)
+		Finally
+			frmMain.ratDB.SqlCommand("DELETE FROM players WHERE cross_id IN ('EOS_Nil', 'EOS_Noa'); DELETE FROM players_rat WHERE cross_id = 'EOS_Noa'", Nothing)
+			Players.GetPlayers()
+		End Try
 	End Sub
 
 	<Fact>
