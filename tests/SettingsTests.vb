@@ -68,6 +68,26 @@ Public Class SettingsTests
 	End Sub
 
 	<Fact>
+	Public Sub TheLanguageChosenIsReadPastRowsThatEndBeforeItsColumn()
+		Dim work As String = Path.Combine(Path.GetTempPath(), "rat_loc_" & Guid.NewGuid.ToString("N"))
+		Directory.CreateDirectory(Path.Combine(work, "Data", "Config"))
+		' The chili row ends after the Simplified Chinese column.
+		File.WriteAllLines(Path.Combine(work, "Data", "Config", "Localization.txt"), {
+			"Key,File,Type,UsedInMainMenu,NoTranslate,english,Context / Alternate Text,german,latam,french,italian,japanese,koreana,polish,brazilian,russian,turkish,schinese,tchinese,spanish",
+			"foodCanChili,items,Item,,,Can of Chili,,,,,,,,,,,,",
+			"resourceWood,items,Item,,,Wood,,,,,,,,,,,,,,Madera"})
+		Server.Config.ServerPath = work
+		Try
+			SetCurrentLanguage("Spanish")
+			Assert.Equal("Can of Chili", GetLocalString("foodCanChili"))
+			Assert.Equal("Madera", GetLocalString("resourceWood"))
+		Finally
+			Server.Config.ServerPath = Saved.ServerPath
+			SetCurrentLanguage(My.Settings.Language)
+		End Try
+	End Sub
+
+	<Fact>
 	Public Sub GameWorldsAndGamesAreListedFromTheSavesAndTheNewestIsTheCreatedGame()
 		Dim work As String = Path.Combine(Path.GetTempPath(), "rat_saves_" & Guid.NewGuid.ToString("N"))
 		Directory.CreateDirectory(Path.Combine(work, "Saves", "Navezgane", "OldGame"))
