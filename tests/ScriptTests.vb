@@ -122,7 +122,7 @@ Public Class ScriptTests
 	End Sub
 
 	''' <summary>The voting site's requests go to a local listener on this port.</summary>
-	Private Class VotingSite
+	Friend Class VotingSite
 		Implements Net.IWebRequestCreate
 		Friend Shared Port As Integer
 		Public Function Create(uri As Uri) As Net.WebRequest Implements Net.IWebRequestCreate.Create

@@ -219,6 +219,35 @@ Public Class WindowsTests
 	End Sub
 
 	<Fact>
+	Public Sub ServerVotingTellsTheErrorStatusOfTheSite()
+		StartProgram()
+		' The site refuses the key on every request.
+		Dim site As New TcpListener(IPAddress.Loopback, 0)
+		site.Start()
+		ScriptTests.VotingSite.Port = CType(site.LocalEndpoint, IPEndPoint).Port
+		WebRequest.RegisterPrefix("https://7daystodie-servers.com/", New ScriptTests.VotingSite)
+		Task.Run(Sub()
+					 While True
+						 Using c = site.AcceptTcpClient(), r As New StreamReader(c.GetStream()), w As New StreamWriter(c.GetStream())
+							 While r.ReadLine() <> "" : End While
+							 w.Write("HTTP/1.1 403 Forbidden" & vbCrLf & "Content-Length: 11" & vbCrLf & "Connection: close" & vbCrLf & vbCrLf & "invalid key")
+						 End Using
+					 End While
+				 End Sub)
+		Dim key = Server.Config.ServerVoting.APIKey
+		Server.Config.ServerVoting.APIKey = "bad-key"
+		Dim f As FrmServerVoting = Nothing
+		Try
+			' The voters are asked for when the period is first chosen and again with the votes.
+			Assert.Equal(Enumerable.Repeat("7daystodie-servers.com Error", 3), Answering(DialogResult.OK, Sub() f = Opened(New FrmServerVoting)))
+		Finally
+			Server.Config.ServerVoting.APIKey = key
+			If f IsNot Nothing Then f.txtServerVoteAPIKey.Text = key : f.Close()
+			site.Stop()
+		End Try
+	End Sub
+
+	<Fact>
 	Public Sub MainWindowTrayThemesCloseAndNotify()
 		Dim main = StartProgram()
 		main.menuMainThemeRat4Dark.PerformClick()
