@@ -80,6 +80,8 @@ Public Class WindowsTests
 		Assert.Equal(GetGroupAttr("DEFAULT", "tele_max_destinations"), GetGroupAttr("fallback", "tele_max_destinations"))
 		Assert.Equal("", GetGroupAttr("FALLBACK", "no_such_key"))
 		DeleteGroup(g)
+		' A player's group that is not (or no longer) in the DB reads the DEFAULT group's value.
+		Assert.Equal(GetGroupAttr("DEFAULT", "tele_max_destinations"), GetGroupAttr("GONE", "tele_max_destinations"))
 	End Sub
 
 	<Fact>
