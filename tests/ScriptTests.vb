@@ -72,6 +72,15 @@ Public Class ScriptTests
 	End Sub
 
 	<Fact>
+	Public Sub ATeleportSavedAgainInOtherLetterCaseKeepsTheNewPosition()
+		Dim kit = AddPlayer("Kit")
+		Run(".ADDTELEPORT:", kit, "home")
+		kit.Info.Position = "40 50 60"
+		Run(".ADDTELEPORT:", kit, "HOME")
+		Assert.Contains("teleportplayer EOS_Kit 40 50 60", Run(".TELEPORT:", kit, "home"))
+	End Sub
+
+	<Fact>
 	Public Sub VariablesGlobalVariablesAndConsoleLines()
 		Dim fay = AddPlayer("Fay")
 		Dim lines = Run(".SVAR:greet:hi {player_name}" & vbCrLf & ".GSVAR:motd:welcome {greet}" & vbCrLf & ".LISTVARS" & vbCrLf &
