@@ -88,6 +88,24 @@ Public Class SettingsTests
 	End Sub
 
 	<Fact>
+	Public Sub AServerConfigWithARepeatedUnknownEntryOrNoDeclarationIsStillWritten()
+		Dim work As String = Path.Combine(Path.GetTempPath(), "rat_cfg_" & Guid.NewGuid.ToString("N"))
+		Directory.CreateDirectory(work)
+		Dim cfg = Server.GetServerInfo()
+		cfg.ServerName = "Exported"
+		cfg.UserDataFolder = ""
+		Dim sources = {"<?xml version=""1.0""?><ServerSettings><property name=""ServerName"" value="""" /><property name=""ModOption"" value=""1"" /><property name=""ModOption"" value=""2"" /></ServerSettings>",
+					   "<ServerSettings><property name=""ServerName"" value="""" /><property name=""UserDataFolder"" value=""old"" /></ServerSettings>"}
+		For i = 0 To sources.Length - 1
+			Dim source As String = Path.Combine(work, i & ".xml"), exported As String = Path.Combine(work, i & "_out.xml")
+			File.WriteAllText(source, sources(i))
+			serverConfigFile.WriteServerConfigFile(cfg, source, exported)
+			Assert.Contains("value=""Exported""", File.ReadAllText(exported))
+			Assert.DoesNotContain("UserDataFolder", File.ReadAllText(exported))
+		Next
+	End Sub
+
+	<Fact>
 	Public Sub GameWorldsAndGamesAreListedFromTheSavesAndTheNewestIsTheCreatedGame()
 		Dim work As String = Path.Combine(Path.GetTempPath(), "rat_saves_" & Guid.NewGuid.ToString("N"))
 		Directory.CreateDirectory(Path.Combine(work, "Saves", "Navezgane", "OldGame"))
