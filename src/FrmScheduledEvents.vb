@@ -161,17 +161,17 @@ Public Class FrmScheduledEvents
         If e.Item.Checked Then
             Select Case e.Item.Text.ToUpper()
                 Case "LOCAL SERVER RESTART"
-                    Dim DrDesc As Control = CurrentAppointmentDialog.Controls.Find("textBoxDescription", True)(0)
-                    If IsNothing(DrDesc) Or DrDesc.Text = "" Then
+                    Dim descriptionBox As Control = CurrentAppointmentDialog.Controls.Find("textBoxDescription", True)(0)
+                    If IsNothing(descriptionBox) Or descriptionBox.Text = "" Then
                         ' Local restart text is three lines: RESTART=TRUE, MINUTES=5, SECONDS=10.
                         ' Remote restart below omits the RESTART line, and Perform Commands writes
                         ' nothing.
-                        DrDesc.Text = "RESTART=TRUE" & vbCrLf & "MINUTES=5" & vbCrLf & "SECONDS=10"
+                        descriptionBox.Text = "RESTART=TRUE" & vbCrLf & "MINUTES=5" & vbCrLf & "SECONDS=10"
                     End If
                 Case "REMOTE SERVER RESTART"
-                    Dim DrDesc As Control = CurrentAppointmentDialog.Controls.Find("textBoxDescription", True)(0)
-                    If IsNothing(DrDesc) Or DrDesc.Text = "" Then
-                        DrDesc.Text = "MINUTES=5" & vbCrLf & "SECONDS=10"
+                    Dim descriptionBox As Control = CurrentAppointmentDialog.Controls.Find("textBoxDescription", True)(0)
+                    If IsNothing(descriptionBox) Or descriptionBox.Text = "" Then
+                        descriptionBox.Text = "MINUTES=5" & vbCrLf & "SECONDS=10"
                     End If
                 Case "PERFORM COMMANDS"
             End Select
@@ -203,16 +203,16 @@ Public Class FrmScheduledEvents
 
         Dim LabelLocationLabel As Control = dialog.Controls.Find("labelLocation", True)(0)
         If LabelLocationLabel IsNot Nothing Then LabelLocationLabel.Visible = False
-        Dim txtLocationLabel As Control = dialog.Controls.Find("txtLocation", True)(0)
-        If txtLocationLabel IsNot Nothing Then txtLocationLabel.Visible = False
+        Dim txtLocation As Control = dialog.Controls.Find("txtLocation", True)(0)
+        If txtLocation IsNot Nothing Then txtLocation.Visible = False
 
         Dim LabelSubjectLabel As Control = dialog.Controls.Find("labelSubject", True)(0)
         If LabelSubjectLabel IsNot Nothing Then LabelSubjectLabel.Text = "Event Name:"
 
         Dim LabelStatusLabel As Control = dialog.Controls.Find("labelStatus", True)(0)
         If LabelStatusLabel IsNot Nothing Then LabelStatusLabel.Visible = False
-        Dim cmbShowTimeAsLabel As Control = dialog.Controls.Find("cmbShowTimeAs", True)(0)
-        If cmbShowTimeAsLabel IsNot Nothing Then cmbShowTimeAsLabel.Visible = False
+        Dim cmbShowTimeAs As Control = dialog.Controls.Find("cmbShowTimeAs", True)(0)
+        If cmbShowTimeAs IsNot Nothing Then cmbShowTimeAs.Visible = False
 
         reminderDropdown.SelectedIndex = 1
         Dim timeval As Integer = 1
