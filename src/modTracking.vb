@@ -24,7 +24,7 @@ Module modTracking
         Dim dataArgs As New Dictionary(Of String, Object)
         Dim bWriteEntry As Boolean
         Dim playerPos() As String
-        Dim sqlArgs As String
+        Dim sqlQuery As String
         Dim sqlRows As Integer
 
         bWriteEntry = False
@@ -60,8 +60,8 @@ Module modTracking
 
         ' The same dataArgs supplies both the column list of the statement and its parameter
         ' values.
-        sqlArgs = ratDB.SqlCommandTextBuilder("INSERT", "inv_history", dataArgs, "")
-        sqlRows = ratDB.SqlCommand(sqlArgs, dataArgs)
+        sqlQuery = ratDB.SqlCommandTextBuilder("INSERT", "inv_history", dataArgs, "")
+        sqlRows = ratDB.SqlCommand(sqlQuery, dataArgs)
         If sqlRows <= 0 Then
             RATLog("ERROR: WritePlayerInventoryItem - Update of player inventory for " & player.Info.Name & " failed.", False, Nothing, False)
             Return False
