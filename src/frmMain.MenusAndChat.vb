@@ -403,9 +403,9 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub cbarReprocessTelnetData_Click(sender As Object, e As EventArgs) Handles cbarReprocessTelnetData.Click
-        Dim pcText = InputBox("Enter telnet row to reprocess: ", "Reprocess Telnet Data")
-        If pcText <> "" Then
-            AppendTelnetOutput(pcText)
+        Dim telnetRow = InputBox("Enter telnet row to reprocess: ", "Reprocess Telnet Data")
+        If telnetRow <> "" Then
+            AppendTelnetOutput(telnetRow)
         End If
 
     End Sub
