@@ -39,10 +39,10 @@ Module bank
         Dim buyCount As Integer
         Dim itemCost As Integer
         ' handle multibuy if @ is present process otherwise process as funds transfer
-        Dim c As String = ev.Parameters.Split(":"c).Last
-        If c.Contains("@") Then
+        Dim lastParameter As String = ev.Parameters.Split(":"c).Last
+        If lastParameter.Contains("@") Then
             buyCount = CInt(conditions(1).Split("@"c)(0))
-            itemCost = CInt(c.Split("@"c)(1))
+            itemCost = CInt(lastParameter.Split("@"c)(1))
             price = "-" & buyCount * itemCost
             cev.SetEventVar("item_count", buyCount)
             cev.SetEventVar("item_cost", itemCost)
@@ -190,12 +190,12 @@ Module bank
             If commands.Length >= 4 Then message = CBool(commands(3))
 
             ' handle multibuy if @ is present process otherwise process as funds transfer
-            Dim c As String = commands.Last
-            If c.Contains("@") Then
+            Dim lastParameter As String = commands.Last
+            If lastParameter.Contains("@") Then
                 ' parse tokens for the item count
-                c = cev.ParseAllTokens(c, ev.PlayerInfo, Nothing)
-                Dim buyCount As Integer = CInt(c.Split("@"c)(0))
-                Dim itemCost As Integer = CInt(c.Split("@"c)(1))
+                lastParameter = cev.ParseAllTokens(lastParameter, ev.PlayerInfo, Nothing)
+                Dim buyCount As Integer = CInt(lastParameter.Split("@"c)(0))
+                Dim itemCost As Integer = CInt(lastParameter.Split("@"c)(1))
                 price = "-" & buyCount * itemCost
                 cev.SetEventVar("item_count", buyCount)
                 cev.SetEventVar("item_cost", itemCost)
@@ -278,12 +278,12 @@ Module bank
             If commands.Length = 4 Then message = CBool(commands(3))
 
             ' handle multibuy if @ is present process otherwise process as funds transfer
-            Dim c As String = commands.Last
-            If c.Contains("@") Then
+            Dim lastParameter As String = commands.Last
+            If lastParameter.Contains("@") Then
                 ' parse tokens for the item count
-                c = cev.ParseAllTokens(c, ev.PlayerInfo, Nothing)
-                Dim buyCount As Integer = CInt(c.Split("@"c)(0))
-                Dim itemCost As Integer = CInt(c.Split("@"c)(1))
+                lastParameter = cev.ParseAllTokens(lastParameter, ev.PlayerInfo, Nothing)
+                Dim buyCount As Integer = CInt(lastParameter.Split("@"c)(0))
+                Dim itemCost As Integer = CInt(lastParameter.Split("@"c)(1))
                 price = "-" & buyCount * itemCost
                 cev.SetEventVar("item_count", buyCount)
                 cev.SetEventVar("item_cost", itemCost)
