@@ -34,7 +34,7 @@ Partial Public Class frmMain
             outputText = outputText.Replace(vbLf, "")
             outputText = outputText.Replace(vbCr, "")
             outputText = outputText.Replace(vbCrLf, "")
-            outputText = outputText.Replace(Chr(13) & Chr(10), "")
+            outputText = outputText.Replace(ControlChars.CrLf, "")
             If outputText <> "" Then
                 Dim currentUTCDateTime As Date = DateTime.UtcNow
                 Dim currentLocalDateTime As String = currentUTCDateTime.ToLocalTime.ToString(My.Settings.DateTimeFormat)
