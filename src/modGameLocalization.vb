@@ -99,7 +99,7 @@ Module modGameLocalization
 				item.LType = words(2)
 				item.UsedInMainMenu = words(3)
 				' Only an exact "x" marks the row as not translated.
-				item.NoTranslate = If(words(4) = "x", True, False)
+				item.NoTranslate = words(4) = "x"
 				item.PrimaryText = words(5)
 				' A quoted text may contain commas that shift the later columns, so such rows are
 				' skipped.

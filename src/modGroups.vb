@@ -348,7 +348,7 @@ Module modGroups
         ' Reloaded so the next existence check sees rows added above.
         PlayerGroups = GetGroups()
         ' Any positive result counts as success.
-        Return If(result > 0, True, False)
+        Return result > 0
     End Function
 
     ' Removes a attribute from database
