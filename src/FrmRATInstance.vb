@@ -26,9 +26,7 @@ Public Class FrmRATInstance
 
         ' On failure the function has already shown its own message box, so only success needs one
         ' here.
-        Dim newInstHappened As Boolean = CreateRATInstance(txtNewDBPath.Text)
-
-        If newInstHappened Then
+        If CreateRATInstance(txtNewDBPath.Text) Then
             MsgBox("Your new RAT, RAT DB and Game Server are now available")
         End If
 

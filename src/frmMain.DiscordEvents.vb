@@ -199,9 +199,7 @@ Partial Public Class frmMain
         Server.Send("getgamepref ServerMaxPlayerCount")
 
         'reload tele data
-        Dim GameTime = Await WD.GetTimeAndBloodmoon()
-
-        SetGameTime(GameTime)
+        SetGameTime(Await WD.GetTimeAndBloodmoon())
 
         Await GetWDPlayers()
 
