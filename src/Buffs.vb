@@ -27,7 +27,7 @@ Module Buffs
 
             newItem = New Telerik.WinControls.UI.RadListDataItem
 
-            newText = kvp.Key.ToString
+            newText = kvp.Key
             ' Buff keys are looked up with "name" appended. A result that still ends in "name" is
             ' taken as a missing translation, so the raw key is shown.
             If newText.ToLower.StartsWith("buff") Then

@@ -40,7 +40,7 @@ Module serverConfigFile
                 ' and nothing is saved. A name listed twice gets the same value in both places. A
                 ' setting added here needs the matching case in ReadServerConfigFile, or it is
                 ' written but never read back.
-                Select Case xmlElem.Attributes("name").Value.ToString.ToUpper
+                Select Case xmlElem.Attributes("name").Value.ToUpper
                     Case "SERVERPORT" : xmlElem.Attributes("value").Value = TempConfig.ServerPort
                     Case "SERVERVISIBILITY" : xmlElem.Attributes("value").Value = TempConfig.ServerVisibility
                     Case "SERVERNAME" : xmlElem.Attributes("value").Value = TempConfig.ServerName
@@ -209,7 +209,7 @@ Module serverConfigFile
                 ' convert, or a property with no value attribute, throws, and the whole read
                 ' returns Nothing. Names match case-insensitively, names not listed here are
                 ' skipped, and when a name repeats the last occurrence wins.
-                Select Case xmlElem.Attributes("name").Value.ToString.ToUpper
+                Select Case xmlElem.Attributes("name").Value.ToUpper
                     Case "SERVERPORT" : tempConfig.ServerPort = xmlElem.Attributes("value").Value
                     Case "SERVERVISIBILITY" : tempConfig.ServerVisibility = xmlElem.Attributes("value").Value
                     Case "SERVERNAME" : tempConfig.ServerName = xmlElem.Attributes("value").Value
