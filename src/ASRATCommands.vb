@@ -315,12 +315,10 @@ Module ASRATCommands
     Friend Sub RestartServer(rawParams As String)
     End Sub
     Friend Sub DiscordW(rawParams As String)
-        Dim params As String = cev.ParseAllTokens(rawParams, Nothing, Nothing)
-        frmMain.AddToDiscordWindow(params, 0, Nothing)
+        frmMain.AddToDiscordWindow(cev.ParseAllTokens(rawParams, Nothing, Nothing), 0, Nothing)
     End Sub
     Friend Sub CHATW(RawParams As String)
-        Dim params As String = cev.ParseAllTokens(RawParams, Nothing, Nothing)
-        frmMain.AddToChatWindow("", params, "CHAT", Nothing)
+        frmMain.AddToChatWindow("", cev.ParseAllTokens(RawParams, Nothing, Nothing), "CHAT", Nothing)
     End Sub
     Friend Sub SendEmail(RawParams As String, Optional DataObject As Dictionary(Of String, Object) = Nothing)
     End Sub
@@ -451,8 +449,7 @@ Module ASRATCommands
 
         cev.EventQueue.Add(queueId, q)
 
-        Dim command As String = "rat-lp /json /strpos /online /filter=steamid,name,position /tag=RAT-POS-GUID-" & queueId
-        Server.Send(command, False, Nothing)
+        Server.Send("rat-lp /json /strpos /online /filter=steamid,name,position /tag=RAT-POS-GUID-" & queueId, False, Nothing)
 
 
     End Sub
@@ -568,8 +565,7 @@ Module ASRATCommands
         shellProcess.StartInfo = startInfo
         shellProcess.Start()
 
-        Dim SR As System.IO.StreamReader = shellProcess.StandardOutput
-        Dim stdOut As String = SR.ReadToEnd
+        Dim stdOut As String = shellProcess.StandardOutput.ReadToEnd
         shellProcess.Dispose()
 
         stdOut = stdOut.Replace(vbCrLf, "")

@@ -219,8 +219,7 @@ Public Class FrmItemSpawner
                 Dim SpawnCMD As String = modGroups.GetGroupAttr(P.Info.GroupName, "spawn_item_cmd")
 
                 ' Trim drops the spaces left when tokens resolve to empty.
-                Dim Msg As String = ParseAllTokens(SpawnCMD & q_code, P, Nothing).Trim
-                Send(Msg, False, Nothing)
+                Send(ParseAllTokens(SpawnCMD & q_code, P, Nothing).Trim, False, Nothing)
 
                 Dim itemtxtFooter As String = modGroups.GetGroupAttr(P.Info.GroupName, "spawn_item_footer_txt")
                 If itemtxtFooter <> "" Then

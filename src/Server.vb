@@ -963,8 +963,7 @@ Module Server
 
             aProcess = Process.Start(psInfo)
 
-            Dim strm As StreamReader = aProcess.StandardOutput
-            Dim Message As String = strm.ReadToEnd
+            Dim Message As String = aProcess.StandardOutput.ReadToEnd
 
             aProcess.Close()
             aProcess.Dispose()

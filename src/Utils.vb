@@ -100,8 +100,7 @@ Module Utils
     Friend Function TimeToUnix(Optional ByVal dt As DateTime = Nothing) As Integer 'convert local time to unix time (seconds since epoch
         Dim UnixEpoch As DateTime = #1/1/1970#
         If IsNothing(dt) Then dt = DateTime.UtcNow
-        Dim Unix = dt - UnixEpoch
-        Return Unix.TotalSeconds
+        Return (dt - UnixEpoch).TotalSeconds
     End Function
 
     Public Function UnixToTime(strUnixTime As String) As Date 'Convert Unix time value to a DateTime
@@ -289,8 +288,7 @@ Module Utils
     Friend Function GetEpochTime(Optional ByVal Modifier As DateTime = Nothing) As Integer 'convert local time to unix time (seconds since epoch
         Dim UnixEpoch As DateTime = New DateTime(1970, 1, 1, 0, 0, 0)
         If Modifier = Nothing Then Modifier = DateTime.Now
-        Dim Unix = Modifier - UnixEpoch
-        Return Unix.TotalSeconds
+        Return (Modifier - UnixEpoch).TotalSeconds
     End Function
 
     Public Function RemoveColorsFromName(ByVal playerName As String) As String
@@ -509,8 +507,7 @@ Module Utils
         Try
 
 
-            Dim sURL As String = "https://www.beldelio.net/files/rat4_version.txt"
-            Dim request As WebRequest = WebRequest.Create(sURL)
+            Dim request As WebRequest = WebRequest.Create("https://www.beldelio.net/files/rat4_version.txt")
             Dim response As WebResponse = request.GetResponse()
             Dim dataStream As IO.Stream = response.GetResponseStream()
             Dim reader As New IO.StreamReader(dataStream)

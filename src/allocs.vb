@@ -43,13 +43,11 @@ Module allocs
     End Function
 
     Friend Async Function GetOnlinePlayers() As Task(Of String)
-        Dim PlayerURL As String = "http://" & Host & ":" & Port & "/api/getplayersonline"
-        Return Await WebAPI(PlayerURL)
+        Return Await WebAPI("http://" & Host & ":" & Port & "/api/getplayersonline")
     End Function
 
     Friend Async Function GetPlayerInventory(SteamId As String) As Task(Of String)
-        Dim PlayerURL As String = "http://" & Host & ":" & Port & "/api/getplayerinventory?userid=" & SteamId
-        Return Await WebAPI(PlayerURL)
+        Return Await WebAPI("http://" & Host & ":" & Port & "/api/getplayerinventory?userid=" & SteamId)
     End Function
 
     Private Async Function WebAPI(URL As String) As Task(Of String)
