@@ -57,7 +57,7 @@ Module ASRATCommands
         Dim timeStamp As Date
         Dim embedChannel As String
         Dim AddFields As New List(Of String)
-        Dim fieldValues() As String
+        Dim fieldNames() As String
         Dim df As String = "GREEN"
         Dim eb As New Discord.EmbedBuilder
 
@@ -113,14 +113,14 @@ Module ASRATCommands
                         eb.WithThumbnailUrl(cmdParams)
                     Case "FIELDS"
                         Try
-                            fieldValues = cmdParams.Split(",")
+                            fieldNames = cmdParams.Split(",")
                         Catch ex As Exception
                         End Try
                     Case "VALUES"
                         Try
-                            Dim dv As String() = cmdParams.Split(",")
-                            For fc = 0 To dv.Count - 1
-                                eb.AddField(fieldValues(fc), dv(fc), False)
+                            Dim values As String() = cmdParams.Split(",")
+                            For fc = 0 To values.Count - 1
+                                eb.AddField(fieldNames(fc), values(fc), False)
                             Next
                         Catch ex As Exception
                             Utils.RATLog("Error setting field/value pairs: " & ex.Message, False, Nothing, False)
@@ -194,8 +194,8 @@ Module ASRATCommands
                     Dim eb As New Discord.EmbedBuilder
                     eb.WithColor(System.Drawing.Color.FromName(col).R, Drawing.Color.FromName(col).G, Drawing.Color.FromName(col).B)
 
-                    For Each prms In cmdParams
-                        Select Case prms.Trim.ToUpper
+                    For Each fieldKey In cmdParams
+                        Select Case fieldKey.Trim.ToUpper
                             Case "COUNTRY"
                                 eb.AddField("Country", playerReader("country"), True)
                             Case "NAME"
