@@ -796,15 +796,15 @@ Module Server
         Try
             ' The backup always reads from Config.ServerPath, even when a different serverPath is
             ' passed in.
-            Dim serverConfigF As String = Config.ServerPath & "\" & Config.ServerConfigFilename
-            Dim serverConfigB As String = serverConfigF & "_" & dtStr
+            Dim configPath As String = Config.ServerPath & "\" & Config.ServerConfigFilename
+            Dim configBackupPath As String = configPath & "_" & dtStr
 
-            If System.IO.File.Exists(serverConfigF) Then
+            If System.IO.File.Exists(configPath) Then
 
                 ' File.Copy does not overwrite. A second backup with the same timestamp suffix
                 ' throws, and the update stops before anything is changed.
-                System.IO.File.Copy(serverConfigF, serverConfigB)
-                RATLog("Your current serverconfig file has been backed up, you can find it at: " & serverConfigB, False, Nothing, False)
+                System.IO.File.Copy(configPath, configBackupPath)
+                RATLog("Your current serverconfig file has been backed up, you can find it at: " & configBackupPath, False, Nothing, False)
 
             Else
                 RATLog("Unable to locate serverconfig file for backup.  If this is a new install, you can ignore this message.", False, Nothing, False)
@@ -975,7 +975,7 @@ Module Server
             gameInfoJSON = Message.Substring(Message.IndexOf("{", StringComparison.Ordinal))
             gameInfoJSON = gameInfoJSON.Substring(0, gameInfoJSON.IndexOf("AppID : 294420, change number", StringComparison.Ordinal))
 
-            Dim j As JObject = JsonConvert.DeserializeObject(SteamDataToJSON(gameInfoJSON))
+            Dim appInfo As JObject = JsonConvert.DeserializeObject(SteamDataToJSON(gameInfoJSON))
 
             Dim currentVersionNumber As Integer = 0
             If currentGameVersion <> "" Then currentVersionNumber = CInt(currentGameVersion)
@@ -984,14 +984,14 @@ Module Server
             ' Only the "branches" entry under depots is examined. The prompt, the install and the
             ' closing of the wait form all happen inside that branch, so without it no update is
             ' offered.
-            For Each i As Object In j("depots")
+            For Each depotsEntry As Object In appInfo("depots")
 
                 Dim count = 1
 
                 FrmWait.IncPB(5, False)
 
-                If i.name = "branches" Then
-                    For Each branches In i
+                If depotsEntry.name = "branches" Then
+                    For Each branches In depotsEntry
 
 
                         FrmWait.IncPB(5, False)
@@ -1147,14 +1147,14 @@ Module Server
             ' as "buildid""1234" (tabs already removed) yields five parts: empty, key, empty,
             ' value, empty. A line holding only a key yields three parts. A value containing a
             ' quote yields more parts and falls to the raw-line branch.
-            Dim q As String() = line.Split(ControlChars.Quote)
+            Dim parts As String() = line.Split(ControlChars.Quote)
 
-            Select Case q.Count
+            Select Case parts.Count
 
                 Case = 5
-                    jsonData = jsonData & ControlChars.Quote & q(1) & ControlChars.Quote & ":" & ControlChars.Quote & q(3) & ControlChars.Quote & ","
+                    jsonData = jsonData & ControlChars.Quote & parts(1) & ControlChars.Quote & ":" & ControlChars.Quote & parts(3) & ControlChars.Quote & ","
                 Case = 3
-                    jsonData = jsonData & ControlChars.Quote & q(1) & ControlChars.Quote & ":"
+                    jsonData = jsonData & ControlChars.Quote & parts(1) & ControlChars.Quote & ":"
                 ' Braces and any line not matching the two quoted shapes are appended unchanged.
                 Case Else ' For items that are alone on a line  
                     jsonData = jsonData & line
