@@ -4,18 +4,18 @@ Module Buffs
     Private ratDB As DBSQLite._dbSQLite = frmMain.ratDB
 
     Friend Sub DisplayBuffs(tmpForm As frmMain)
-        Dim theDict As Dictionary(Of String, String)
+        Dim allBuffs As Dictionary(Of String, String)
         Dim newItem As Telerik.WinControls.UI.RadListDataItem
         Dim newText As String
 
         tmpForm.cbPlayersBuffList.Items.Clear()
         tmpForm.ctxPlayerListBuffs.Items.Clear()
 
-        theDict = GetAll()
+        allBuffs = GetAll()
 
         ' Keys starting with "test" or "trigger" are hidden. Twitch keys are listed only for the
         ' "twitchaction_" and "twitchbuff_" prefixes.
-        For Each kvp As KeyValuePair(Of String, String) In theDict
+        For Each kvp As KeyValuePair(Of String, String) In allBuffs
             If kvp.Key.ToLower.StartsWith("test") OrElse kvp.Key.ToLower.StartsWith("trigger") Then
                 Continue For
             End If

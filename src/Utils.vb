@@ -319,7 +319,7 @@ Module Utils
         Return Generator.Next(Min, Max + 1)
     End Function
     Public Function GetRandomString(ByRef len As Integer, Optional ByRef upper As Boolean = False) As String
-        Dim Slice As Char() = "abcdefghijklmnopqrstuvwxyzABCDEFGHIJKLOMNOPQRSTUVWXYZ0123456789".ToCharArray
+        Dim alphabet As Char() = "abcdefghijklmnopqrstuvwxyzABCDEFGHIJKLOMNOPQRSTUVWXYZ0123456789".ToCharArray
         Dim pass As String = String.Empty
         Dim buffer(3) As Byte
         ' Build um ein Password der als Parameter länge
@@ -327,7 +327,7 @@ Module Utils
             For i As Integer = 0 To len - 1
                 ' Hole ein zufälliges Charakter (0-Highest(abcdefghijklmn..)
                 rng.GetBytes(buffer)
-                pass += Slice(CInt(BitConverter.ToUInt32(buffer, 0) Mod CUInt(Slice.Length - 1)))
+                pass += alphabet(CInt(BitConverter.ToUInt32(buffer, 0) Mod CUInt(alphabet.Length - 1)))
             Next
         End Using
         If upper = True Then

@@ -252,14 +252,14 @@ Partial Public Class frmMain
     End Sub
 
 
-    Friend Sub SetStatusBarImage(o As Telerik.WinControls.UI.RadLabelElement, Status As Boolean)
+    Friend Sub SetStatusBarImage(statusLabel As Telerik.WinControls.UI.RadLabelElement, Status As Boolean)
         ' A missing label is ignored. The key names must match images in ilStatusBar.
-        If o Is Nothing Then Exit Sub
+        If statusLabel Is Nothing Then Exit Sub
 
         If Status Then
-            o.Image = ilStatusBar.Images("GreenLight.png")
+            statusLabel.Image = ilStatusBar.Images("GreenLight.png")
         Else
-            o.Image = ilStatusBar.Images("RedLight.png")
+            statusLabel.Image = ilStatusBar.Images("RedLight.png")
         End If
     End Sub
 

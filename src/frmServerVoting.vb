@@ -95,9 +95,9 @@ Public Class FrmServerVoting
             ' Rows are cleared only after a successful parse, so a response that fails to parse
             ' leaves the previous list on screen.
             dgVoters.Rows.Clear()
-            For Each dt As _votersItems In data.voters
-                dgVoters.Rows.Add(dt.nickname, dt.votes)
-                Debug.WriteLine("Name: " & dt.nickname & ", " & dt.votes)
+            For Each voter As _votersItems In data.voters
+                dgVoters.Rows.Add(voter.nickname, voter.votes)
+                Debug.WriteLine("Name: " & voter.nickname & ", " & voter.votes)
             Next
 
 
@@ -140,12 +140,12 @@ Public Class FrmServerVoting
                 Exit Sub
             End Try
             dgVoteList.Rows.Clear()
-            For Each dt As _voteItems In data.votes
+            For Each vote As _voteItems In data.votes
                 ' The Claimed column is a checkbox, so claimed is turned into a Boolean: any
                 ' nonzero integer gives True, e.g. "1" is True and "0" is False. A value CInt
                 ' cannot convert throws.
-                dgVoteList.Rows.Add(dt.date, dt.nickname, dt.steamid, Convert.ToBoolean(CInt(dt.claimed)))
-                Debug.WriteLine("Date: " & dt.date & ", Name: " & dt.nickname & ", Claimed: " & Convert.ToBoolean(CInt(dt.claimed)))
+                dgVoteList.Rows.Add(vote.date, vote.nickname, vote.steamid, Convert.ToBoolean(CInt(vote.claimed)))
+                Debug.WriteLine("Date: " & vote.date & ", Name: " & vote.nickname & ", Claimed: " & Convert.ToBoolean(CInt(vote.claimed)))
             Next
         Else
             MsgBox("Invalid response from 7daystodie-servers.com, Error Code: " & CType(response, HttpWebResponse).StatusCode & ", Message: " & responseFromServer, MsgBoxStyle.Exclamation, "7daystodie-servers.com Error")

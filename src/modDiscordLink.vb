@@ -99,20 +99,20 @@ Module modDiscordLink
     End Function
     Friend Async Function LinkAccount(pInfo As _player, AuthCode As String) As Task(Of Boolean)
         Try
-            Dim r = GetAuthRequest(pInfo, AuthCode)
-            If IsNothing(r.AuthCode) Then
+            Dim authRequest = GetAuthRequest(pInfo, AuthCode)
+            If IsNothing(authRequest.AuthCode) Then
                 Send(ParseAllTokens(GetGroupAttr(pInfo.Info.GroupName, "dlink_code_invalid_txt"), pInfo, Nothing), False, Nothing)
                 Return False
             End If
 
             ' Case is ignored here, so a code typed in lower case still matches.
-            If AuthCode.ToUpper <> r.AuthCode.ToUpper Then
+            If AuthCode.ToUpper <> authRequest.AuthCode.ToUpper Then
                 Send(ParseAllTokens(GetGroupAttr(pInfo.Info.GroupName, "dlink_code_notfound_txt"), pInfo, Nothing), False, Nothing)
                 Return False
             End If
 
             ' A code only links the player it was issued for, even if another player enters it.
-            If IsNothing(r.PlayerCrossId) OrElse r.PlayerCrossId <> pInfo.Info.CrossID Then
+            If IsNothing(authRequest.PlayerCrossId) OrElse authRequest.PlayerCrossId <> pInfo.Info.CrossID Then
                 Send(ParseAllTokens(GetGroupAttr(pInfo.Info.GroupName, "dlink_code_notfound_txt"), pInfo, Nothing), False, Nothing)
                 Return False
             End If
@@ -122,7 +122,7 @@ Module modDiscordLink
                 {"disposition_date", Now().ToString},
                 {"request_status", "Approved"}
             }
-            Dim qry = ratDB.SqlCommandTextBuilder("UPDATE", "discord_auth_requests", dParams, $"WHERE id = {r.Id}")
+            Dim qry = ratDB.SqlCommandTextBuilder("UPDATE", "discord_auth_requests", dParams, $"WHERE id = {authRequest.Id}")
             Dim dbRes = ratDB.SqlCommand(qry, dParams)
 
             ' If no row was updated, the player record is left unlinked.
@@ -132,7 +132,7 @@ Module modDiscordLink
             End If
 
             ' The Discord id is written to the player only after the request is approved.
-            pInfo.Info.DiscordLinkAccount = r.RequesterID
+            pInfo.Info.DiscordLinkAccount = authRequest.RequesterID
             Await WritePlayerToDB(pInfo)
 
 

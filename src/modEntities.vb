@@ -9,12 +9,12 @@ Module modEntities
 		Dim AllEntities = GetAll()
 
 		For Each kvp In AllEntities
-			Dim DI As New Telerik.WinControls.UI.RadListDataItem
+			Dim entityItem As New Telerik.WinControls.UI.RadListDataItem
 			' Falls back to the raw entity name when the localized text is empty or a single
 			' space.
-			DI.Text = If(GetLocalString(kvp.Key) <> "" And GetLocalString(kvp.Key) <> " ", GetLocalString(kvp.Key), kvp.Key)
-			DI.Tag = kvp.Key
-			tmpForm.cbPlayersEntityList.Items.Add(DI)
+			entityItem.Text = If(GetLocalString(kvp.Key) <> "" And GetLocalString(kvp.Key) <> " ", GetLocalString(kvp.Key), kvp.Key)
+			entityItem.Tag = kvp.Key
+			tmpForm.cbPlayersEntityList.Items.Add(entityItem)
 		Next
 		tmpForm.cbPlayersEntityList.SelectedIndex = 0
 	End Sub
