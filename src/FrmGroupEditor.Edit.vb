@@ -216,7 +216,7 @@ Partial Public Class FrmGroupEditor
         Dim groupAttr As _GroupAttrs = CurrentGroup.GAttrs.FirstOrDefault(Function(tmpAttr) tmpAttr.AKey.ToUpper = attrKey.ToUpper)
         If IsNothing(groupAttr) OrElse IsNothing(groupAttr.AKey) Then
             'if the attribute key is missing - inherit the default attribute values...
-            Dim defaultAttr As _GroupAttrs = PlayerGroups("DEFAULT").GAttrs.FirstOrDefault(Function(tmpAttr2) tmpAttr2.AKey.ToUpper = attrKey.ToUpper)
+            Dim defaultAttr As _GroupAttrs = PlayerGroups("DEFAULT").GAttrs.FirstOrDefault(Function(tmpAttr) tmpAttr.AKey.ToUpper = attrKey.ToUpper)
             ' Scope is always "RAT" here. Id is Nothing and the True argument make SaveAttr insert
             ' rather than update.
             SaveAttr(New _GroupAttrs With {.AKey = attrKey, .AValue = attrValue, .AName = defaultAttr.AName, .ADesc = defaultAttr.ADesc, .ACategory = defaultAttr.ACategory, .AScope = "RAT", .Id = Nothing}, True, CInt(CurrentGroup.GId))

@@ -49,8 +49,8 @@ Module notification
     End Sub
 
     Friend Sub ShowPopup()
-        Dim RadNotifyIcon1 As New RadNotifyIcon
-        RadNotifyIcon1.ShowTrayIcon = True
+        Dim notifyIcon As New RadNotifyIcon
+        notifyIcon.ShowTrayIcon = True
     End Sub
 
 
