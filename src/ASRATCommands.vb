@@ -57,7 +57,7 @@ Module ASRATCommands
         Dim timeStamp As Date
         Dim embedChannel As String
         Dim AddFields As New List(Of String)
-        Dim fieldValues() As String
+        Dim fieldNames() As String
         Dim df As String = "GREEN"
         Dim eb As New Discord.EmbedBuilder
 
@@ -113,14 +113,14 @@ Module ASRATCommands
                         eb.WithThumbnailUrl(cmdParams)
                     Case "FIELDS"
                         Try
-                            fieldValues = cmdParams.Split(",")
+                            fieldNames = cmdParams.Split(",")
                         Catch ex As Exception
                         End Try
                     Case "VALUES"
                         Try
-                            Dim dv As String() = cmdParams.Split(",")
-                            For fc = 0 To dv.Count - 1
-                                eb.AddField(fieldValues(fc), dv(fc), False)
+                            Dim values As String() = cmdParams.Split(",")
+                            For fc = 0 To values.Count - 1
+                                eb.AddField(fieldNames(fc), values(fc), False)
                             Next
                         Catch ex As Exception
                             Utils.RATLog("Error setting field/value pairs: " & ex.Message, False, Nothing, False)
@@ -194,8 +194,8 @@ Module ASRATCommands
                     Dim eb As New Discord.EmbedBuilder
                     eb.WithColor(System.Drawing.Color.FromName(col).R, Drawing.Color.FromName(col).G, Drawing.Color.FromName(col).B)
 
-                    For Each prms In cmdParams
-                        Select Case prms.Trim.ToUpper
+                    For Each fieldKey In cmdParams
+                        Select Case fieldKey.Trim.ToUpper
                             Case "COUNTRY"
                                 eb.AddField("Country", playerReader("country"), True)
                             Case "NAME"
@@ -315,12 +315,10 @@ Module ASRATCommands
     Friend Sub RestartServer(rawParams As String)
     End Sub
     Friend Sub DiscordW(rawParams As String)
-        Dim params As String = cev.ParseAllTokens(rawParams, Nothing, Nothing)
-        frmMain.AddToDiscordWindow(params, 0, Nothing)
+        frmMain.AddToDiscordWindow(cev.ParseAllTokens(rawParams, Nothing, Nothing), 0, Nothing)
     End Sub
     Friend Sub CHATW(RawParams As String)
-        Dim params As String = cev.ParseAllTokens(RawParams, Nothing, Nothing)
-        frmMain.AddToChatWindow("", params, "CHAT", Nothing)
+        frmMain.AddToChatWindow("", cev.ParseAllTokens(RawParams, Nothing, Nothing), "CHAT", Nothing)
     End Sub
     Friend Sub SendEmail(RawParams As String, Optional DataObject As Dictionary(Of String, Object) = Nothing)
     End Sub
@@ -451,8 +449,7 @@ Module ASRATCommands
 
         cev.EventQueue.Add(queueId, q)
 
-        Dim command As String = "rat-lp /json /strpos /online /filter=steamid,name,position /tag=RAT-POS-GUID-" & queueId
-        Server.Send(command, False, Nothing)
+        Server.Send("rat-lp /json /strpos /online /filter=steamid,name,position /tag=RAT-POS-GUID-" & queueId, False, Nothing)
 
 
     End Sub
@@ -568,8 +565,7 @@ Module ASRATCommands
         shellProcess.StartInfo = startInfo
         shellProcess.Start()
 
-        Dim SR As System.IO.StreamReader = shellProcess.StandardOutput
-        Dim stdOut As String = SR.ReadToEnd
+        Dim stdOut As String = shellProcess.StandardOutput.ReadToEnd
         shellProcess.Dispose()
 
         stdOut = stdOut.Replace(vbCrLf, "")
