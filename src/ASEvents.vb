@@ -249,9 +249,7 @@ Module ASEvents
         Dim endOf As Integer = eventContent.LastIndexOf("from") - (startOf + 1)
         Dim kickBy = eventContent.Substring(startOf, endOf)
 
-        Dim logMessage As String = "Player " & player.Info.Name & " was kicked from the server by " & kickBy & ", reason: " & kickMessage
-
-        RATLog(logMessage)
+        RATLog("Player " & player.Info.Name & " was kicked from the server by " & kickBy & ", reason: " & kickMessage)
         cev.SetEventVar("kicker_name", kickBy)
         cev.SetEventVar("kicker_reason", kickMessage)
 

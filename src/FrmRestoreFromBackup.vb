@@ -60,8 +60,7 @@ Public Class FrmRestoreFromBackup
 				If IsRunning(Config.ServerPath & "\7DaysToDieServer.exe") Then
 					MsgBox("Please stop the server before restoring a backup.", vbExclamation)
 				Else
-					Dim result As MsgBoxResult = MsgBox("The restore will overwrite existing files for that restore type, do you want to overwrite the existing data?", vbQuestion + vbYesNo)
-					If result = vbNo Then
+					If MsgBox("The restore will overwrite existing files for that restore type, do you want to overwrite the existing data?", vbQuestion + vbYesNo) = vbNo Then
 						Exit Sub
 					End If
 					PerformRestore()

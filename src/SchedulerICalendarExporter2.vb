@@ -20,8 +20,7 @@ Public Class SchedulerICalendarExporter2 : Inherits SchedulerICalendarExporter
         ' RESOURCES is written only when the appointment has a resource. Its value lists the names
         ' joined by commas, for example "Alpha,Beta".
         If Not (appointment.ResourceId Is Nothing) Then
-            Dim resource As String = BuildResources(appointment.ResourceIds)
-            calObject.AddProperty("RESOURCES", resource)
+            calObject.AddProperty("RESOURCES", BuildResources(appointment.ResourceIds))
         End If
         ' These two fields are written for every appointment.
         calObject.AddProperty("X-RAT3-BACKGROUND", CStr(appointment.BackgroundId))

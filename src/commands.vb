@@ -24,15 +24,13 @@ Module commands
     ''' <returns></returns>
     Friend Function GetCommandParameters(ratCommand As String, scriptLine As String) As String()
         Try
-            Dim tmpparams As String = cev.ParseAllTokens(Split(scriptLine, vbCrLf).First(Function(tmpScriptLine) tmpScriptLine.StartsWith(ratCommand & ":")))
-            Return tmpparams.Split(":"c)
+            Return cev.ParseAllTokens(Split(scriptLine, vbCrLf).First(Function(tmpScriptLine) tmpScriptLine.StartsWith(ratCommand & ":"))).Split(":"c)
         Catch ex As Exception
         End Try
         Return Nothing
     End Function
     Friend Function GetConditionParameters(ratCommand As String, scriptLine As String) As String()
-        Dim tmpparams As String = cev.ParseAllTokens(scriptLine.Split(New String() {"||", vbNewLine}, StringSplitOptions.None).First(Function(tmpScriptLine) tmpScriptLine.StartsWith(ratCommand & ":")))
-        Return tmpparams.Split(":"c)
+        Return cev.ParseAllTokens(scriptLine.Split(New String() {"||", vbNewLine}, StringSplitOptions.None).First(Function(tmpScriptLine) tmpScriptLine.StartsWith(ratCommand & ":"))).Split(":"c)
     End Function
     Friend Sub ListEventVars(rawParams As String, Optional dataObject As Dictionary(Of String, Object) = Nothing)
         cev.SetEventVar("vars", Join(gVars.globalVars.Keys.ToArray, ",") & "," & Join(cev.EventVars.Keys.ToArray, ","))
@@ -364,8 +362,7 @@ Module commands
     End Sub
     Friend Sub DiscordW(ev As cev._event, rawParams As String)
 
-        Dim dMessage As String = cev.ParseAllTokens(rawParams, ev.PlayerInfo)
-        frmMain.AddToDiscordWindow(dMessage, 0, Nothing)
+        frmMain.AddToDiscordWindow(cev.ParseAllTokens(rawParams, ev.PlayerInfo), 0, Nothing)
 
     End Sub
     Friend Sub CHATW(ev As cev._event, RawParams As String)

@@ -22,9 +22,7 @@ Module modCPM
         SetEventVar("player_new_level", _newLevel)
 
         ' A True result from the conditions stops the event; the script runs only on False.
-        Dim _conditionals As Boolean = Await conditionals.StartProcess(ev)
-
-        If Not _conditionals Then
+        If Not Await conditionals.StartProcess(ev) Then
             ProcessEventScript(ev)
         End If
 
@@ -60,9 +58,7 @@ Module modCPM
         AddPlayerToEvars(_killerPlayerObject, "killer")
         AddPlayerToEvars(_killedPlayerObject, "killed")
 
-        Dim _conditionals As Boolean = Await conditionals.StartProcess(ev)
-
-        If Not _conditionals Then
+        If Not Await conditionals.StartProcess(ev) Then
             ProcessEventScript(ev)
         End If
 
@@ -85,9 +81,7 @@ Module modCPM
         SetEventVar("cpm_zombie_name", GetLocalString(_zombieTag))
         SetEventVar("cpm_zombie_weapon", _weapon)
 
-        Dim _conditionals As Boolean = Await conditionals.StartProcess(ev)
-
-        If Not _conditionals Then
+        If Not Await conditionals.StartProcess(ev) Then
             ProcessEventScript(ev)
         End If
 
@@ -110,9 +104,7 @@ Module modCPM
         SetEventVar("cpm_animal_name", GetLocalString(_animalTag))
         SetEventVar("cpm_animal_weapon", _weapon)
 
-        Dim _conditionals As Boolean = Await conditionals.StartProcess(ev)
-
-        If Not _conditionals Then
+        If Not Await conditionals.StartProcess(ev) Then
             ProcessEventScript(ev)
         End If
     End Sub
@@ -138,9 +130,7 @@ Module modCPM
         SetEventVar("cpm_zombie_name", GetLocalString(_zombieTag))
         SetEventVar("cpm_zombie_location", _zombieLocation)
 
-        Dim _conditionals As Boolean = Await conditionals.StartProcess(ev)
-
-        If Not _conditionals Then
+        If Not Await conditionals.StartProcess(ev) Then
             ProcessEventScript(ev)
         End If
 
@@ -165,9 +155,7 @@ Module modCPM
         SetEventVar("cpm_player_location_y", Split(_locationStr, " ")(2))
         SetEventVar("cpm_player_location_z", Split(_locationStr, " ")(1))
 
-        Dim _conditionals As Boolean = Await conditionals.StartProcess(ev)
-
-        If Not _conditionals Then
+        If Not Await conditionals.StartProcess(ev) Then
             ProcessEventScript(ev)
         End If
 

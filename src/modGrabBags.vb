@@ -68,9 +68,8 @@ Module modGrabBags
     ''' </summary>
     Friend Function GetBagIdFromName(bagName As String) As Integer
         Dim bags = GetBags()
-        Dim tmpFound = bags.Where(Function(tmpBag) _
-        tmpBag.Name.ToUpper.Trim = bagName.ToUpper.Trim).FirstOrDefault
-        Return tmpFound.id
+        Return bags.Where(Function(tmpBag) _
+        tmpBag.Name.ToUpper.Trim = bagName.ToUpper.Trim).FirstOrDefault.id
     End Function
 
     Friend Function GetRandomBagItem(itemCount As Integer) As List(Of _BagItem)

@@ -195,16 +195,13 @@ Module timers
             RATInternalTimers("RESTARTSERVER").Enabled = False
             RATLog("Server has successfully shutdown, restarting it.")
 
-            Dim updateServer = Server.StartServer
-            frmMain.UpdateServerStatusDisplay(updateServer)
+            frmMain.UpdateServerStatusDisplay(Server.StartServer)
         ElseIf Now > Server.ServerForceStopTime Then
             ' Turned off before the force stop. The server is started again only when
             ' ForceStopServer reports success, otherwise it stays down.
             RATInternalTimers("RESTARTSERVER").Enabled = False
-            Dim forceStop = Server.ForceStopServer
-            If forceStop Then
-                Dim updateServer = Server.StartServer
-                frmMain.UpdateServerStatusDisplay(updateServer)
+            If Server.ForceStopServer Then
+                frmMain.UpdateServerStatusDisplay(Server.StartServer)
             End If
         End If
 
@@ -356,8 +353,7 @@ Module timers
             Exit Sub
         End If
         Dim getTimeResult As String = Await WD.SendGet("bloodmoon")
-        Dim result As String = Await WD.GetTimeAndBloodmoon()
-        SetGameTime(result)
+        SetGameTime(Await WD.GetTimeAndBloodmoon())
 
         'set the system tray information
         Try
