@@ -75,7 +75,7 @@ Public Class FrmPlayerInventory
             If IsNothing(itemProperty) OrElse itemProperty.Value.ToString = "" Then Continue For
             Try
                 ' The slot name becomes the Location shown next to belt items in the same grid.
-                NewItem.Location = itemProperty.Name.ToString
+                NewItem.Location = itemProperty.Name
                 NewItem.ItemName = GetLocalString(CStr(itemProperty.Value("name")))
                 NewItem.Quality = If(CInt(itemProperty.Value("quality")) > 0, itemProperty.Value("quality").ToString, "")
                 If Not IsNothing(itemProperty.Value("count")) Then

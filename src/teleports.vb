@@ -48,7 +48,7 @@ Module teleports
             If Not IsNothing(newTeleName) Then
                 ' The typed name is upper-cased here and PortName is upper-cased in the loop, so
                 ' matching ignores case.
-                newTeleName = newTeleName.ToString.ToUpper
+                newTeleName = newTeleName.ToUpper
             Else
                 RATLog("Error in AttemptTeleport: newTeleName is nothing")
                 Exit Sub

@@ -79,7 +79,7 @@ Public Class ConditionTests
 		cooldown.CoolDowns.Clear()
 		cooldown.Import()
 		Dim entry = cooldown.CoolDowns.Single(Function(c) c.PlayerName = "Max")
-		entry.ExpireTime = CInt(GetEpochTime(DateTime.UtcNow)) - 1
+		entry.ExpireTime = GetEpochTime(DateTime.UtcNow) - 1
 		Assert.True(Passes("COOLDOWN:1M", p:=max))
 	End Sub
 
