@@ -430,7 +430,7 @@ Module commands
 
             Dim iCount As Integer = gbParams(2)
 
-            Dim allowDuplicates As Boolean = If(gbParams.Length = 4 AndAlso gbParams(3).ToLower = "true", True, False)
+            Dim allowDuplicates As Boolean = gbParams.Length = 4 AndAlso gbParams(3).ToLower = "true"
 
             Dim _pl As Players._player = GetPlayer(gbParams(1))
 
@@ -462,7 +462,7 @@ Module commands
             Dim _pl As Players._player = GetPlayer(bagParams(1))
 
             ' Check for the allow-duplicates flag, set to false if not present
-            Dim allowDuplicates As Boolean = If(bagParams.Length = 5 AndAlso bagParams(4).ToLower() = "true", True, False)
+            Dim allowDuplicates As Boolean = bagParams.Length = 5 AndAlso bagParams(4).ToLower() = "true"
 
             If specBagId = 0 Then
                 RATLog("Unable to locate a bag with name: " & bagParams(2))

@@ -56,7 +56,7 @@ Module modGrabBags
             End If
             'looks like we got a bag and its enabled
             chance = Utils.GetRandom(1, foundBag.Chance)
-            found = If(Utils.GetRandom(1, 100) <= chance, True, False)
+            found = Utils.GetRandom(1, 100) <= chance
         End While
 
         Return foundBag
@@ -114,7 +114,7 @@ Module modGrabBags
                 ' kept only on rolls 1 to 25.
                 Dim rndRoll As Integer = Utils.GetRandom(1, 100)
 
-                rndItemSelect = If(rndRoll <= tmpItem.Chance, True, False)
+                rndItemSelect = rndRoll <= tmpItem.Chance
                 If debugBag Then
                     Debug.WriteLine("BagItem: " & tmpItem.ItemName)
                     Debug.WriteLine("Item Chance: " & tmpItem.Chance)
