@@ -193,8 +193,8 @@ Module ASEvents
         ' 5 is the length of "' by ". The length stops one character before the last "from", which
         ' drops the space in front of it.
         Dim startOf As Integer = EventContent.IndexOf("' by ") + 5
-        Dim endOf As Integer = EventContent.LastIndexOf("from") - (startOf + 1)
-        Dim banby = EventContent.Substring(startOf, endOf)
+        Dim lengthOf As Integer = EventContent.LastIndexOf("from") - (startOf + 1)
+        Dim banby = EventContent.Substring(startOf, lengthOf)
         RATLog(String.Format("Player {0} was unbanned by {1}", player.Info.Name, banby))
         cev.SetEventVar("ban_by_name", banby)
         cev.SetEventVar("ban_name", player.Info.Name)
@@ -218,13 +218,13 @@ Module ASEvents
         ' The reason is everything between the first and last double quote, so inner quotes are
         ' kept. A line with no double quote gives a negative length, and Substring throws.
         Dim bufferStartpos As Integer = eventContent.IndexOf("""") + 1
-        Dim bufferEndpos As Integer = eventContent.LastIndexOf("""") - bufferStartpos
-        Dim banReason As String = eventContent.Substring(bufferStartpos, bufferEndpos)
+        Dim bufferLength As Integer = eventContent.LastIndexOf("""") - bufferStartpos
+        Dim banReason As String = eventContent.Substring(bufferStartpos, bufferLength)
         Dim player = Players.GetPlayer(splitContent(7).Replace("'", ""))
 
         Dim startOf As Integer = eventContent.IndexOf("' by ") + 5
-        Dim endOf As Integer = eventContent.LastIndexOf("from") - (startOf + 1)
-        Dim banby = eventContent.Substring(startOf, endOf)
+        Dim lengthOf As Integer = eventContent.LastIndexOf("from") - (startOf + 1)
+        Dim banby = eventContent.Substring(startOf, lengthOf)
         RATLog(String.Format("Player {0} was banned by {1}, for {2} {3} reason: {4}", player.Info.Name, banby, banDuration, banTimespan, banReason))
         cev.SetEventVar("ban_by_name", banby)
         cev.SetEventVar("ban_name", player.Info.Name)
@@ -243,11 +243,11 @@ Module ASEvents
         Dim playerId As String = eventSplit(6)
         Dim player = Players.GetPlayer(playerId)
         Dim bufferStartpos As Integer = eventContent.IndexOf("""") + 1
-        Dim bufferEndpos As Integer = eventContent.LastIndexOf("""") - bufferStartpos
-        Dim kickMessage As String = eventContent.Substring(bufferStartpos, bufferEndpos)
+        Dim bufferLength As Integer = eventContent.LastIndexOf("""") - bufferStartpos
+        Dim kickMessage As String = eventContent.Substring(bufferStartpos, bufferLength)
         Dim startOf As Integer = eventContent.IndexOf("' by ") + 5
-        Dim endOf As Integer = eventContent.LastIndexOf("from") - (startOf + 1)
-        Dim kickBy = eventContent.Substring(startOf, endOf)
+        Dim lengthOf As Integer = eventContent.LastIndexOf("from") - (startOf + 1)
+        Dim kickBy = eventContent.Substring(startOf, lengthOf)
 
         RATLog("Player " & player.Info.Name & " was kicked from the server by " & kickBy & ", reason: " & kickMessage)
         cev.SetEventVar("kicker_name", kickBy)

@@ -129,7 +129,7 @@ Module WD
 
     End Function
 
-    Friend Async Function SendCommand(ByVal endPoint As String) As Task(Of postResult.Content)
+    Friend Async Function SendCommand(ByVal command As String) As Task(Of postResult.Content)
         ' Like the other senders, this sends nothing while the token reset timer is enabled.
         If timers.RATInternalTimers("WEBTOKENRESET").Enabled Then Return Nothing
 
@@ -153,7 +153,7 @@ Module WD
 
         ' For example, "say hi" gives the body {"command":"say hi"}.
         Dim data As New Dictionary(Of String, String) From {
-               {"command", endPoint}
+               {"command", command}
            }
         Dim content As String = JsonConvert.SerializeObject(data)
 

@@ -291,7 +291,7 @@ Public Class frmEventImportExport
         'Check for banned words
         Dim tmpParams As String = CType(e.RowElement.RowInfo.Cells("evParams").Value, String)
         Dim tmpScript As String = CType(e.RowElement.RowInfo.Cells("evScript").Value, String)
-        Dim banWord As String = banWords.FirstOrDefault(Function(warnValue As String) tmpParams.ToLower.Contains(warnValue.ToLower))
+        Dim banWord As String = banWords.FirstOrDefault(Function(banValue As String) tmpParams.ToLower.Contains(banValue.ToLower))
         Dim warnWord As String = warnWords.FirstOrDefault(Function(warnValue As String) tmpScript.ToLower.Contains(warnValue.ToLower))
 
         If Not IsNothing(banWord) Or Not IsNothing(warnWord) Then
