@@ -432,14 +432,14 @@ Module commands
 
             Dim allowDuplicates As Boolean = gbParams.Length = 4 AndAlso gbParams(3).ToLower = "true"
 
-            Dim _pl As Players._player = GetPlayer(gbParams(1))
+            Dim player As Players._player = GetPlayer(gbParams(1))
 
             If IsNothing(randomBag) OrElse randomBag.id = Nothing Then
                 RATLog("Unable to locate a bag")
                 Exit Sub
             End If
             cev.SetEventVar("gb_bag_name", randomBag.Name)
-            GetGrabBag(ev, randomBag.id, iCount, _pl, allowDuplicates)
+            GetGrabBag(ev, randomBag.id, iCount, player, allowDuplicates)
         Catch ex As Exception
             RATLog("Error processing GetRandomGrabBag for event: " & ev.Name)
         End Try
@@ -459,7 +459,7 @@ Module commands
             Dim itemCount As Integer = bagParams(3)
 
             ' Get player object of target                
-            Dim _pl As Players._player = GetPlayer(bagParams(1))
+            Dim player As Players._player = GetPlayer(bagParams(1))
 
             ' Check for the allow-duplicates flag, set to false if not present
             Dim allowDuplicates As Boolean = bagParams.Length = 5 AndAlso bagParams(4).ToLower() = "true"
@@ -469,7 +469,7 @@ Module commands
                 Exit Sub
             End If
             cev.SetEventVar("gb_bag_name", bagParams(2))
-            GetGrabBag(ev, specBagId, itemCount, _pl, allowDuplicates)
+            GetGrabBag(ev, specBagId, itemCount, player, allowDuplicates)
 
         Catch ex As Exception
             RATLog("Error processing GetSpecifiedBag for event: " & ev.Name)
@@ -694,9 +694,9 @@ Module commands
         responseParams = GetParamList(GetCommandRawParams(RawParams), Nothing, False)
 
         Dim rMessage As String = ""
-        Dim _pl As Players._player = GetPlayer(cev.GetEventVar("player_steamid"))
+        Dim player As Players._player = GetPlayer(cev.GetEventVar("player_steamid"))
 
-        cev.SendMessage(responseType, _pl.Info.Name, ParseAllTokens(rMessage))
+        cev.SendMessage(responseType, player.Info.Name, ParseAllTokens(rMessage))
 
     End Sub
     Private Function GetCommandResponseType(RawParams As String) As String
