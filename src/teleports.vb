@@ -250,7 +250,7 @@ Module teleports
         Dim sqlConn As DBSQLite._dbSQLite = frmMain.ratDB
 
         Dim sqlStr As String
-        Dim sqlQuery As Integer
+        Dim sqlResult As Integer
         Dim sqlParams As New Dictionary(Of String, Object)
 
         sqlParams.Add("cross_id", playerInfo.Info.CrossID)
@@ -258,14 +258,14 @@ Module teleports
         ' COLLATE NOCASE makes the name match ignore case, so every row of this player with that
         ' name is removed.
         sqlStr = sqlConn.SqlCommandTextBuilder("DELETE", "teleport_dests", sqlParams, "WHERE cross_id = @cross_id And port_name = @port_name COLLATE NOCASE")
-        sqlQuery = sqlConn.SqlCommand(sqlStr, sqlParams)
+        sqlResult = sqlConn.SqlCommand(sqlStr, sqlParams)
     End Sub
 
     Private Sub SaveDest(playerInfo As Players._player, newTeleName As String, newTeleCoords As String, OverwriteExisting As Boolean)
         Dim sqlConn As DBSQLite._dbSQLite = frmMain.ratDB
 
         Dim sqlStr As String
-        Dim sqlQuery As Integer
+        Dim sqlResult As Integer
         Dim sqlParams As New Dictionary(Of String, Object)
 
         sqlParams.Add("cross_id", playerInfo.Info.CrossID)
@@ -278,7 +278,7 @@ Module teleports
         Else
             sqlStr = sqlConn.SqlCommandTextBuilder("INSERT", "teleport_dests", sqlParams, "")
         End If
-        sqlQuery = sqlConn.SqlCommand(sqlStr, sqlParams)
+        sqlResult = sqlConn.SqlCommand(sqlStr, sqlParams)
     End Sub
     Private Function GetTeleportDestinations(playerinfo As Players._player) As List(Of _teleportDestination)
         Dim sqlConn As DBSQLite._dbSQLite = frmMain.ratDB
