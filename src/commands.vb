@@ -24,15 +24,13 @@ Module commands
     ''' <returns></returns>
     Friend Function GetCommandParameters(ratCommand As String, scriptLine As String) As String()
         Try
-            Dim tmpparams As String = cev.ParseAllTokens(Split(scriptLine, vbCrLf).First(Function(tmpScriptLine) tmpScriptLine.StartsWith(ratCommand & ":")))
-            Return tmpparams.Split(":"c)
+            Return cev.ParseAllTokens(Split(scriptLine, vbCrLf).First(Function(tmpScriptLine) tmpScriptLine.StartsWith(ratCommand & ":"))).Split(":"c)
         Catch ex As Exception
         End Try
         Return Nothing
     End Function
     Friend Function GetConditionParameters(ratCommand As String, scriptLine As String) As String()
-        Dim tmpparams As String = cev.ParseAllTokens(scriptLine.Split(New String() {"||", vbNewLine}, StringSplitOptions.None).First(Function(tmpScriptLine) tmpScriptLine.StartsWith(ratCommand & ":")))
-        Return tmpparams.Split(":"c)
+        Return cev.ParseAllTokens(scriptLine.Split(New String() {"||", vbNewLine}, StringSplitOptions.None).First(Function(tmpScriptLine) tmpScriptLine.StartsWith(ratCommand & ":"))).Split(":"c)
     End Function
     Friend Sub ListEventVars(rawParams As String, Optional dataObject As Dictionary(Of String, Object) = Nothing)
         cev.SetEventVar("vars", Join(gVars.globalVars.Keys.ToArray, ",") & "," & Join(cev.EventVars.Keys.ToArray, ","))
@@ -364,8 +362,7 @@ Module commands
     End Sub
     Friend Sub DiscordW(ev As cev._event, rawParams As String)
 
-        Dim dMessage As String = cev.ParseAllTokens(rawParams, ev.PlayerInfo)
-        frmMain.AddToDiscordWindow(dMessage, 0, Nothing)
+        frmMain.AddToDiscordWindow(cev.ParseAllTokens(rawParams, ev.PlayerInfo), 0, Nothing)
 
     End Sub
     Friend Sub CHATW(ev As cev._event, RawParams As String)
@@ -433,16 +430,16 @@ Module commands
 
             Dim iCount As Integer = gbParams(2)
 
-            Dim allowDuplicates As Boolean = If(gbParams.Length = 4 AndAlso gbParams(3).ToLower = "true", True, False)
+            Dim allowDuplicates As Boolean = gbParams.Length = 4 AndAlso gbParams(3).ToLower = "true"
 
-            Dim _pl As Players._player = GetPlayer(gbParams(1))
+            Dim player As Players._player = GetPlayer(gbParams(1))
 
             If IsNothing(randomBag) OrElse randomBag.id = Nothing Then
                 RATLog("Unable to locate a bag")
                 Exit Sub
             End If
             cev.SetEventVar("gb_bag_name", randomBag.Name)
-            GetGrabBag(ev, randomBag.id, iCount, _pl, allowDuplicates)
+            GetGrabBag(ev, randomBag.id, iCount, player, allowDuplicates)
         Catch ex As Exception
             RATLog("Error processing GetRandomGrabBag for event: " & ev.Name)
         End Try
@@ -462,17 +459,17 @@ Module commands
             Dim itemCount As Integer = bagParams(3)
 
             ' Get player object of target                
-            Dim _pl As Players._player = GetPlayer(bagParams(1))
+            Dim player As Players._player = GetPlayer(bagParams(1))
 
             ' Check for the allow-duplicates flag, set to false if not present
-            Dim allowDuplicates As Boolean = If(bagParams.Length = 5 AndAlso bagParams(4).ToLower() = "true", True, False)
+            Dim allowDuplicates As Boolean = bagParams.Length = 5 AndAlso bagParams(4).ToLower() = "true"
 
             If specBagId = 0 Then
                 RATLog("Unable to locate a bag with name: " & bagParams(2))
                 Exit Sub
             End If
             cev.SetEventVar("gb_bag_name", bagParams(2))
-            GetGrabBag(ev, specBagId, itemCount, _pl, allowDuplicates)
+            GetGrabBag(ev, specBagId, itemCount, player, allowDuplicates)
 
         Catch ex As Exception
             RATLog("Error processing GetSpecifiedBag for event: " & ev.Name)
@@ -697,9 +694,9 @@ Module commands
         responseParams = GetParamList(GetCommandRawParams(RawParams), Nothing, False)
 
         Dim rMessage As String = ""
-        Dim _pl As Players._player = GetPlayer(cev.GetEventVar("player_steamid"))
+        Dim player As Players._player = GetPlayer(cev.GetEventVar("player_steamid"))
 
-        cev.SendMessage(responseType, _pl.Info.Name, ParseAllTokens(rMessage))
+        cev.SendMessage(responseType, player.Info.Name, ParseAllTokens(rMessage))
 
     End Sub
     Private Function GetCommandResponseType(RawParams As String) As String
