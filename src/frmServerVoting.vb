@@ -58,6 +58,19 @@ Public Class FrmServerVoting
 
     End Sub
 
+    ''' <summary>
+    ''' The site's response, also for an error status such as an invalid key; Nothing, logged, when
+    ''' no response came.
+    ''' </summary>
+    Private Function GetVotingResponse(request As WebRequest, caller As String) As WebResponse
+        Try
+            Return request.GetResponse()
+        Catch WEX As WebException
+            If WEX.Response Is Nothing Then RATLog("Error requesting voting data, " & caller & ": " & WEX.Message, False, Nothing, False)
+            Return WEX.Response
+        End Try
+    End Function
+
     Private Sub GetVoters()
         ' The API month parameter takes the lowercased item text, e.g. "Previous" becomes
         ' "previous".
@@ -68,16 +81,8 @@ Public Class FrmServerVoting
         End If
 
         Dim request As WebRequest = WebRequest.Create("https://7daystodie-servers.com/api/?object=servers&element=voters&key=" & Server.Config.ServerVoting.APIKey & "&month=" & timePeriod & "&format=json&limit=1000")
-        Dim response As WebResponse
-        Try
-            response = request.GetResponse()
-        Catch WEX As WebException
-            If WEX.Response Is Nothing Then
-                RATLog("Error requesting voting data, GetVoters: " & WEX.Message, False, Nothing, False)
-                Exit Sub
-            End If
-            response = WEX.Response
-        End Try
+        Dim response As WebResponse = GetVotingResponse(request, "GetVoters")
+        If response Is Nothing Then Exit Sub
         Dim dataStream As Stream = response.GetResponseStream()
         Dim reader As New StreamReader(dataStream)
         Dim responseFromServer As String = reader.ReadToEnd()
@@ -115,16 +120,8 @@ Public Class FrmServerVoting
         End If
         ' Unlike the voters request, this sends no month.
         Dim request As WebRequest = WebRequest.Create("https://7daystodie-servers.com/api/?object=servers&element=votes&key=" & Server.Config.ServerVoting.APIKey & "&format=json&limit=1000")
-        Dim response As WebResponse
-        Try
-            response = request.GetResponse()
-        Catch WEX As WebException
-            If WEX.Response Is Nothing Then
-                RATLog("Error requesting voting data, GetVotes: " & WEX.Message, False, Nothing, False)
-                Exit Sub
-            End If
-            response = WEX.Response
-        End Try
+        Dim response As WebResponse = GetVotingResponse(request, "GetVotes")
+        If response Is Nothing Then Exit Sub
         Dim dataStream As Stream = response.GetResponseStream()
         Dim reader As New StreamReader(dataStream)
         Dim responseFromServer As String = reader.ReadToEnd()
