@@ -477,7 +477,7 @@ Module ASRATCommands
     Friend Sub PLAYERENTEREDAREA(RawParams As String)
         Dim ResponseType As String = GetCommandResponseType(RawParams)
         Dim ParamList As List(Of String) = GetParamList(GetCommandRawParams(RawParams), Nothing, False)
-        Dim Message As String = ""
+        Dim Message As String = ParamList(0)
         Dim p As Players._player = Players.GetPlayer(cev.GetEventVar("player_steamid"))
         cev.SendMessage(ResponseType, p.Info.Name, cev.ParseAllTokens(Message, Nothing, Nothing))
     End Sub
@@ -541,10 +541,10 @@ Module ASRATCommands
             Dim startInfo As New System.Diagnostics.ProcessStartInfo(ShellCmd)
             Dim shellProcess As New Process
             paramList.Remove(paramList(0))
-            Dim CmdParams As String = String.Join(" ", paramList)
+            Dim CmdParams As String = String.Join(" ", paramList.Select(Function(arg) commands.ShellArgument(arg, Nothing)))
             startInfo.WindowStyle = ProcessWindowStyle.Minimized
             startInfo.WorkingDirectory = Application.StartupPath
-            startInfo.Arguments = cev.ParseAllTokens(CmdParams, Nothing, Nothing)
+            startInfo.Arguments = CmdParams
             startInfo.RedirectStandardOutput = True
             startInfo.UseShellExecute = False
             startInfo.CreateNoWindow = True

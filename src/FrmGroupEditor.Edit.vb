@@ -236,7 +236,8 @@ Partial Public Class FrmGroupEditor
         'delete the attribute if "-1" or empty
         Dim c As _GroupAttrs = New _GroupAttrs
         c = CurrentGroup.GAttrs.FirstOrDefault(Function(tmpAttr) tmpAttr.AKey.ToUpper = attrKey.ToUpper)
-        If IsNothing(c.Id) Then Exit Sub
+        ' The group may not hold this key at all; then there is nothing to delete.
+        If IsNothing(c) OrElse IsNothing(c.Id) Then Exit Sub
         DeleteAttr(CInt(c.Id))
     End Sub
 

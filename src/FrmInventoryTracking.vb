@@ -176,17 +176,19 @@ Public Class FrmInventoryTracking
                             Dim searchRadius As Integer = Convert.ToInt32(spnBlockRadius.Value)
                             Dim XDist As Integer = 0
                             Dim ZDist As Integer = 0
-                            ' Each axis counts only when the row lies strictly inside the radius;
-                            ' at or beyond it that axis stays 0. For example, position "100 64
-                            ' 200", radius 50, row x 110 and z 195 gives XDist -10 and ZDist 5.
-                            ' The lower signed value, -10, is kept and then negated to 10 below.
+                            ' How far the player was from the given position along the X and Z
+                            ' axes; the smaller one is displayed. Each axis counts only when the
+                            ' row lies strictly inside the radius; at or beyond it that axis stays
+                            ' 0. For example, position "100 64 200", radius 50, row x 110 and z 195
+                            ' gives XDist -10 and ZDist -5. The nearer one, -5, is kept and then
+                            ' negated to 5 below.
                             If dbX < (pos(0)) + searchRadius AndAlso dbX > pos(0) - searchRadius Then
-                                XDist = (dbX - pos(0)) * -1
+                                XDist = Math.Abs(dbX - pos(0)) * -1
                             End If
                             If dbZ < (pos(2) + searchRadius) AndAlso dbZ > pos(2) - searchRadius Then
-                                ZDist = (dbZ - pos(2)) * -1
+                                ZDist = Math.Abs(dbZ - pos(2)) * -1
                             End If
-                            If XDist > ZDist Then
+                            If XDist < ZDist Then
                                 distance = ZDist
                             Else
                                 distance = XDist

@@ -53,7 +53,8 @@ Public Class FrmRATInstance
             End If
 
             ' No overwrite flag, so an existing file at newDBPath throws and ends the run here.
-            ' Later failures return without removing this copy.
+            ' When a check below fails, this copy is removed again, so the user can fix the entry
+            ' and create again with the same path.
             File.Copy(cleanDBPath, newDBPath)
 
         Catch ex As Exception
@@ -64,12 +65,14 @@ Public Class FrmRATInstance
         'Is there a 7d2d game server to copy?
         If Not System.IO.Directory.Exists(txtGameServerPath.Text) Then
             MsgBox("Game Server Path not found.")
+            File.Delete(newDBPath)
             Return False
         End If
 
         'Is there a destination folder for the game server?
         If txtDestinationGameServerFolder.Text = "" Then
             MsgBox("Destination Folder not specified.")
+            File.Delete(newDBPath)
             Return False
         End If
 
@@ -117,6 +120,7 @@ Public Class FrmRATInstance
 
         Else
             MsgBox("Destination Folder already exists.")
+            File.Delete(newDBPath)
             Return False
         End If
 

@@ -62,16 +62,18 @@ Module Security
         ' One timestamp for the whole pass, so all items written in this run share the same
         ' snapshot time.
         objTS = TimeToUnix(DateTime.Now)
-        For Each p As _player In (From pl In Players.PlayerList.Values Where pl.Info.Status = "Online")
+        ' A copy of the online players, so that one who joins or leaves while an inventory is
+        ' awaited does not change the list the loop walks.
+        For Each p As _player In (From pl In Players.PlayerList.Values Where pl.Info.Status = "Online").ToList
             Dim json As String
             Dim jsonToken As Newtonsoft.Json.Linq.JObject
             Dim invItems As New List(Of _invItem)
-            ' Exit For here ends the scan for all remaining players, not only this one.
-            If IsNothing(p) Then Exit For
-            If IsNothing(p.Info.CrossID) Then Exit For
+            ' A player with no cross id or no inventory yet is skipped; the scan goes on with the others.
+            If IsNothing(p) Then Continue For
+            If IsNothing(p.Info.CrossID) Then Continue For
             json = Await allocs.GetPlayerInventory(p.Info.CrossID)
             jsonToken = Newtonsoft.Json.JsonConvert.DeserializeObject(json)
-            If IsNothing(jsonToken) Then Exit For
+            If IsNothing(jsonToken) Then Continue For
 
             ' Only the first banned item per player raises an event. The flag is shared across
             ' bag, belt and equipment.
@@ -128,7 +130,7 @@ Module Security
                 Try
                     invItemName = jsonItem.Value("name").ToString
                     invItemCount = 1
-                    If Not IsNothing(jsonItem.Value("count").ToString) Then invItemCount = jsonItem.Value("count").ToString
+                    If Not IsNothing(jsonItem.Value("count")) Then invItemCount = jsonItem.Value("count").ToString
                     Dim invItem As New _invItem
                     invItem.Name = invItemName
                     invItem.Count = invItemCount

@@ -189,14 +189,15 @@ Module bank
             Dim message As Boolean = False
             If commands.Length >= 4 Then message = CBool(commands(3))
 
-            ' handle multibuy if @ is present process otherwise process as funds transfer
-            Dim lastParameter As String = commands.Last
-            If lastParameter.Contains("@") Then
+            ' handle multibuy if @ is present in the price, otherwise process as funds transfer
+            Dim priceParameter As String = commands(2)
+            If priceParameter.Contains("@") Then
                 ' parse tokens for the item count
-                lastParameter = cev.ParseAllTokens(lastParameter, ev.PlayerInfo, Nothing)
-                Dim buyCount As Integer = CInt(lastParameter.Split("@"c)(0))
-                Dim itemCost As Integer = CInt(lastParameter.Split("@"c)(1))
-                price = "-" & buyCount * itemCost
+                priceParameter = cev.ParseAllTokens(priceParameter, ev.PlayerInfo, Nothing)
+                Dim buyCount As Integer = CInt(priceParameter.Split("@"c)(0))
+                Dim itemCost As Integer = CInt(priceParameter.Split("@"c)(1))
+                ' The payer pays the total to the payee, as with a plain price.
+                price = CStr(buyCount * itemCost)
                 cev.SetEventVar("item_count", buyCount)
                 cev.SetEventVar("item_cost", itemCost)
                 cev.SetEventVar("item_total_cost", price.Replace("-", ""))
@@ -277,13 +278,13 @@ Module bank
             Dim message As Boolean = False
             If commands.Length = 4 Then message = CBool(commands(3))
 
-            ' handle multibuy if @ is present process otherwise process as funds transfer
-            Dim lastParameter As String = commands.Last
-            If lastParameter.Contains("@") Then
+            ' handle multibuy if @ is present in the price, otherwise process as funds transfer
+            Dim priceParameter As String = commands(2)
+            If priceParameter.Contains("@") Then
                 ' parse tokens for the item count
-                lastParameter = cev.ParseAllTokens(lastParameter, ev.PlayerInfo, Nothing)
-                Dim buyCount As Integer = CInt(lastParameter.Split("@"c)(0))
-                Dim itemCost As Integer = CInt(lastParameter.Split("@"c)(1))
+                priceParameter = cev.ParseAllTokens(priceParameter, ev.PlayerInfo, Nothing)
+                Dim buyCount As Integer = CInt(priceParameter.Split("@"c)(0))
+                Dim itemCost As Integer = CInt(priceParameter.Split("@"c)(1))
                 price = "-" & buyCount * itemCost
                 cev.SetEventVar("item_count", buyCount)
                 cev.SetEventVar("item_cost", itemCost)

@@ -693,7 +693,7 @@ Module commands
         responseType = GetCommandResponseType(RawParams)
         responseParams = GetParamList(GetCommandRawParams(RawParams), Nothing, False)
 
-        Dim rMessage As String = ""
+        Dim rMessage As String = responseParams(0)
         Dim player As Players._player = GetPlayer(cev.GetEventVar("player_steamid"))
 
         cev.SendMessage(responseType, player.Info.Name, ParseAllTokens(rMessage))
@@ -754,10 +754,10 @@ Module commands
             Dim startInfo As New ProcessStartInfo(shellFile)
             Dim shellProcess As New Process
             shellCmd.Remove(shellCmd(0))
-            Dim shellArgs As String = String.Join(" ", shellCmd)
+            Dim shellArgs As String = String.Join(" ", shellCmd.Select(Function(arg) ShellArgument(arg, ev.PlayerInfo)))
             startInfo.WindowStyle = ProcessWindowStyle.Minimized
             startInfo.WorkingDirectory = Application.StartupPath
-            startInfo.Arguments = ParseAllTokens(shellArgs, ev.PlayerInfo)
+            startInfo.Arguments = shellArgs
             startInfo.RedirectStandardOutput = True
             startInfo.UseShellExecute = False
             startInfo.CreateNoWindow = True
@@ -772,6 +772,16 @@ Module commands
         End Try
 
     End Sub
+    ''' <summary>
+    ''' One word of a SHELL command line. A word that holds tokens is filled and quoted as one
+    ''' argument (quotes around it are the author's and are dropped), so that the text a token brings,
+    ''' such as a player's name or chat, adds no arguments of its own. Other words stay as written.
+    ''' </summary>
+    Friend Function ShellArgument(word As String, player As Players._player) As String
+        If Not word.Contains("{") Then Return word
+        Dim value As String = cev.ParseAllTokens(word.Trim(""""c), player)
+        Return """" & Regex.Replace(Regex.Replace(value, "(\\*)""", "$1$1\"""), "(\\+)$", "$1$1") & """"
+    End Function
     Private Async Function ShellCallBack(shellProcess As Process, startInfo As ProcessStartInfo) As Task(Of String)
         Dim response As String
         Dim reader As StreamReader

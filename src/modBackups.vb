@@ -286,8 +286,9 @@ Module modBackups
 
     Friend Async Function ZipFolder(ByVal sourceFolder As String, ByVal outputFile As String, Optional ByVal compress As Boolean = True) As Task
 
-        ' The work runs off the calling thread. Exceptions are caught and logged inside the
-        ' lambda, so the returned task completes normally.
+        ' The work runs off the calling thread. Exceptions are logged inside the lambda and thrown
+        ' on, so the caller's Catch sees the backup fail; a partly written archive is removed, so
+        ' that the next run does not take it for the world's backup.
         Await Task.Run(
                 Sub()
                     Try
@@ -314,6 +315,8 @@ Module modBackups
                     Catch ex As Exception
                         RATLog("ERROR: Unable to create backup of: " & sourceFolder)
                         LogException(ex)
+                        If compress AndAlso File.Exists(outputFile) Then File.Delete(outputFile)
+                        Throw
                     End Try
                 End Sub
             )

@@ -160,6 +160,18 @@ Public Class BackupTests
 	End Sub
 
 	<Fact>
+	Public Sub AWorldFileThatCannotBeReadFailsTheBackupAndRaisesBackupFailed()
+		Dim root = NewServer()
+		' Listed in the world folder but not readable: a link to nothing.
+		Process.Start("ln", $"-s nowhere ""{root}/user/GeneratedWorlds/{World}/biomes.png""").WaitForExit()
+
+		Assert.False(BackUp())
+
+		Assert.Equal("BACKUP FAILED", cev.GetEventVar("seen"))
+		Assert.False(File.Exists(root & "/a/" & World & ".zip"))
+	End Sub
+
+	<Fact>
 	Public Sub RestoringASetPutsBackTheWorldSaveSideFilesAndTheDB()
 		' The world name has an underscore too: the set's name is read past "World_Game_".
 		Const World As String = "Old_Town"

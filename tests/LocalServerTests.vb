@@ -219,9 +219,12 @@ Public Class LocalServerTests
 		Dim newDB As String = Path.Combine(Work, "instance.db")
 		Dim name As String = "RAT instance " & Guid.NewGuid.ToString("N")
 		f.txtGameServerPath.Text = srv
-		f.txtDestinationGameServerFolder.Text = Path.Combine(Work, "instance")
 		f.txtNewDBPath.Text = newDB
 		f.txtDesktopShortcutName.Text = name
+		' The user first forgets the destination, then gives it and creates again.
+		f.txtDestinationGameServerFolder.Text = ""
+		Answering(DialogResult.OK, Sub() f.btnCreateInstance.PerformClick())
+		f.txtDestinationGameServerFolder.Text = Path.Combine(Work, "instance")
 		Answering(DialogResult.OK, Sub() f.btnCreateInstance.PerformClick())
 		Assert.Contains("Your new RAT, RAT DB and Game Server are now available", f.txtRATInstanceLog.Text)
 		f.Close()

@@ -36,6 +36,11 @@ Public Class ScriptTests
 		Assert.Contains("give EOS_Ann casinoCoin 40", Run(".BANKWITHDRAW:Ann:40", ann))
 		Assert.Equal("60", Scalar("SELECT bank_balance FROM players_rat WHERE cross_id = 'EOS_Ann'"))
 		Assert.Equal("30", Scalar("SELECT bank_balance FROM players_rat WHERE cross_id = 'EOS_Cy'"))
+		' A count@cost price before the message flag, and before a payee.
+		Run(".BANKMODIFY:Ann:2@5:false", ann)
+		Run(".BANKTRANSFER:Ann:1@20:false:Cy", ann)
+		Assert.Equal("30", Scalar("SELECT bank_balance FROM players_rat WHERE cross_id = 'EOS_Ann'"))
+		Assert.Equal("50", Scalar("SELECT bank_balance FROM players_rat WHERE cross_id = 'EOS_Cy'"))
 	End Sub
 
 	<Fact>
@@ -111,6 +116,16 @@ Public Class ScriptTests
 		Assert.Equal("11", CStr(cev.GetEventVar("sum")))
 		Assert.Equal("123", cev.GetEventVar("m"))
 		WaitFor(Function() CStr(cev.GetEventVar("shell_response")) = "hi Hal", 10)
+		' A token's text stays one argument, spaces and all.
+		Run(".SHELL:printf [%s] {player_name}", AddPlayer("Al Bo"))
+		WaitFor(Function() CStr(cev.GetEventVar("shell_response")) = "[Al Bo]", 10)
+	End Sub
+
+	<Fact>
+	Public Sub IsInAreaSendsItsMessageToThePlayer()
+		Dim jo = AddPlayer("Jo")
+		cev.SetEventVar("player_steamid", jo.Info.SteamID)
+		Assert.Contains("pm ""Jo"" ""Welcome to the arena""", Run(".ISINAREA:PM:Welcome to the arena", jo))
 	End Sub
 
 	<Fact>

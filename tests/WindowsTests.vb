@@ -43,6 +43,11 @@ Public Class WindowsTests
 		f.spnTeleMaxDestinations.Value = 5
 		f.txtGroupDesc.Focus()
 		WaitFor(Function() GetGroupAttr("VIP", "tele_max_destinations") = "5", 5)
+		' A text the group does not hold itself, cleared: there is nothing of the group's to delete.
+		f.txtTeleSaved.Focus()
+		f.txtTeleSaved.Text = ""
+		f.txtGroupDesc.Focus()
+		Assert.Equal(GetGroupAttr("DEFAULT", "tele_saved_txt"), GetGroupAttr("VIP", "tele_saved_txt"))
 
 		' A custom attribute is added, saved again with a new value, then deleted.
 		f.pvAttribs.SelectedPage = f.pvCustom
@@ -167,12 +172,14 @@ Public Class WindowsTests
 		Next
 
 		Dim f = Opened(New FrmInventoryTracking)
-		f.txtPosition.Text = "110 60 195"
+		f.txtPosition.Text = "90 60 205"
 		f.spnBlockRadius.Value = 50
 		f.chkDisplayCleanView.Checked = True
 		f.btnStartSearch.PerformClick()
 		Dim names = f.gridInvItems.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(f.gridInvItems.Columns("player_name").Index).Value.ToString).ToList
 		Assert.Equal({"Near", ""}, names)
+		' 10 away along X, 5 along Z: the smaller is shown.
+		Assert.Equal("5", f.gridInvItems.Rows(0).Cells(f.gridInvItems.Columns("distance").Index).Value.ToString)
 		Assert.Equal({"Near"}, f.lstNearbyPlayers.Items.Select(Function(i) i.Text))
 
 		Answering(DialogResult.No, Sub() f.btnExportToCSV.PerformClick())
@@ -439,6 +446,15 @@ Public Class WindowsTests
 			timers.RATInternalTimers("INVENTORYCHECK").Enabled = False
 			UpdateAttr("DEFAULT", "banned_items_enabled", "false")
 		End Try
+
+		' Nia, online here but unknown to the server, has no inventory there; Bob after her is still checked.
+		AddPlayer("Nia", online:=True)
+		Dim listed = Players.PlayerList.OrderBy(Function(kv) kv.Value.Info.Name <> "Nia").ToList
+		Players.PlayerList.Clear()
+		For Each kv In listed : Players.PlayerList.Add(kv.Key, kv.Value) : Next
+		frmMain.ratDB.SqlCommand("DELETE FROM inv_history", Nothing)
+		Done(RAT4.Security.InventoryCheck())
+		Assert.NotEqual("0", Scalar("SELECT COUNT(*) FROM inv_history"))
 	End Sub
 
 	<Fact>
