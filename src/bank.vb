@@ -38,11 +38,11 @@ Module bank
 
         Dim buyCount As Integer
         Dim itemCost As Integer
-        ' handle multibuy if @ is present process otherwise process as funds transfer
-        Dim lastParameter As String = ev.Parameters.Split(":"c).Last
-        If lastParameter.Contains("@") Then
+        ' handle multibuy if @ is present in the price, otherwise process as funds transfer
+        Dim priceParameter As String = conditions(1)
+        If priceParameter.Contains("@") Then
             buyCount = CInt(conditions(1).Split("@"c)(0))
-            itemCost = CInt(lastParameter.Split("@"c)(1))
+            itemCost = CInt(priceParameter.Split("@"c)(1))
             price = "-" & buyCount * itemCost
             cev.SetEventVar("item_count", buyCount)
             cev.SetEventVar("item_cost", itemCost)

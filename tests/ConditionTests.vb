@@ -85,7 +85,9 @@ Public Class ConditionTests
 
 	<Fact>
 	Public Sub HasFundsIsReadOnALineOfItsOwn()
-		Assert.True(Passes("CONTAINS:buy" & vbCrLf & "HASFUNDS:50", "buy", p:=AddPlayer("Lea", 50)))
+		Dim lea = AddPlayer("Lea", 50)
+		Assert.True(Passes("CONTAINS:buy" & vbCrLf & "HASFUNDS:50", "buy", p:=lea))
+		Assert.True(Passes("HASFUNDS:2@25" & vbCrLf & "CONTAINS:buy", "buy", p:=lea))
 	End Sub
 
 End Class
