@@ -41,7 +41,7 @@ Module bank
         ' handle multibuy if @ is present in the price, otherwise process as funds transfer
         Dim priceParameter As String = conditions(1)
         If priceParameter.Contains("@") Then
-            buyCount = CInt(conditions(1).Split("@"c)(0))
+            buyCount = CInt(priceParameter.Split("@"c)(0))
             itemCost = CInt(priceParameter.Split("@"c)(1))
             price = "-" & buyCount * itemCost
             cev.SetEventVar("item_count", buyCount)
